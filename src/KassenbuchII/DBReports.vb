@@ -48,6 +48,12 @@ Partial Public Class ReportMonatsübersicht
             CalculatedField5.Expression = kb.getBelegformatForReport
         End If
     End Sub
+
+    ''' <summary>
+    ''' Leere Hülle, bis das Issue "KassenbuchII: reports" die Vorschau schreibt.
+    ''' </summary>
+    Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
+    End Sub
     Private Sub createKStLegende(listOfKSt As ListOfKostenstelle)
         ' With zero or one cost centre the legend is hidden and no rows are added.
         If listOfKSt.Count <= 1 Then

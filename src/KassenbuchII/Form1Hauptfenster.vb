@@ -28,6 +28,7 @@ Partial Public Class Form1
 
 #Region "Variablen"
     Private _TempListOfBuchungszeilen As New ListOfDatensatz
+    Private bu As Process
 #End Region
 
 #Region "Controls"
@@ -207,12 +208,12 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub btnTaschenrechner_ItemClick(sender As Object, e As ItemClickEventArgs) Handles btnTaschenrechner.ItemClick
         If bu Is Nothing Then
-            bu = Process.Start("C:\Windows\system32\calc.exe")
+            bu = Process.Start("xcalc")
         Else
             Try
                 bu.Kill()
             Catch ex As Exception
-                bu = Process.Start("C:\Windows\system32\calc.exe")
+                bu = Process.Start("xcalc")
             End Try
         End If
     End Sub

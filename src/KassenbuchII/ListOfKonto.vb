@@ -5,7 +5,7 @@ Imports DevExpress.XtraGrid.Views.Base
 
 Namespace KassenbuchII
 ''' <summary>
-''' Database-backed list of accounts. Add and RemoveAt are declared Shadows, so they only run when
+''' Database-backed list of accounts. Add and RemoveAt are declared Overloads, so they only run when
 ''' called through a ListOfKonto reference. A call through List(Of Konto) changes the list without
 ''' touching the database.
 ''' </summary>
@@ -53,7 +53,7 @@ Public Class ListOfKonto
         End Get
     End Property
 
-    Public Shadows Sub Add(bez As String, stSatz As Double, bKontoNr As String, kStNr As Integer)
+    Public Overloads Sub Add(bez As String, stSatz As Double, bKontoNr As String, kStNr As Integer)
 
         Try
             If Not Konto.checkConstraints(bez, stSatz) Then
@@ -84,7 +84,7 @@ Public Class ListOfKonto
     ''' <summary>
     ''' success is only ever set to True, so the caller must pass it in as False.
     ''' </summary>
-    Public Shadows Sub Add(bez As String, stSatz As Double, bKontoNr As String, kstnr As Integer, ByRef success As Boolean)
+    Public Overloads Sub Add(bez As String, stSatz As Double, bKontoNr As String, kstnr As Integer, ByRef success As Boolean)
 
         Try
             If Not Konto.checkConstraints(bez, stSatz) Then
@@ -128,8 +128,8 @@ Public Class ListOfKonto
         Try
             Dim dt = Datenbank.retrieveDT("Select * from Konto")
             For Each row As DataRow In dt.Rows
-                Dim konto = Konto.createFromDataRow(row)
-                listOfKonto.Add(konto)
+                Dim kto = Konto.createFromDataRow(row)
+                listOfKonto.Add(kto)
             Next
         Catch ex As Exception
             XtraMessageBox.Show(ex.ToString())
@@ -139,7 +139,7 @@ Public Class ListOfKonto
 
     End Function
 
-    Public Shadows Sub RemoveAt(i As Integer)
+    Public Overloads Sub RemoveAt(i As Integer)
         ' The database row is deleted first. Any result other than 1 is reported as existing
         ' bookings, and the entry stays in the list.
         If Me.Item(i).delete = 1 Then

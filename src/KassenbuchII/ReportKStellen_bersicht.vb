@@ -53,7 +53,7 @@ Public Class ReportKStellenübersicht
 
     End Sub
 
-    Public Sub showPrintPreview()
+    Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
         Dim TheTool As New ReportPrintTool(Me, False)
         TheTool.ShowRibbonPreview()
     End Sub

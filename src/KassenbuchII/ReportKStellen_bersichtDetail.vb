@@ -81,5 +81,11 @@ Public Class ReportKStellenübersichtDetail
         End If
     End Sub
 
+    ''' <summary>
+    ''' Leere Hülle, bis das Issue "KassenbuchII: reports" die Vorschau schreibt.
+    ''' </summary>
+    Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
+    End Sub
+
 End Class
 End Namespace

@@ -35,9 +35,9 @@ Public Class ReportKontoübersichtDetail
     Public Sub setTotals(ByVal listOfMon As IEnumerable(Of Monatsübersicht))
         Dim EinnahmeSum As Double
         Dim AusgabeSum As Double
-        For Each month In listOfMon
-            EinnahmeSum += month.Einnahme
-            AusgabeSum += month.Ausgabe
+        For Each mon In listOfMon
+            EinnahmeSum += mon.Einnahme
+            AusgabeSum += mon.Ausgabe
         Next
         TableCellEinnahmeTotal.Text = EinnahmeSum.ToString("n2")
         TableCellAusgabeTotal.Text = AusgabeSum.ToString("n2")
@@ -89,7 +89,7 @@ Public Class ReportKontoübersichtDetail
         End If
     End Sub
 
-    Public Sub showPrintPreview()
+    Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
         Dim rPrintTool = New DevExpress.XtraReports.UI.ReportPrintTool(Me)
         rPrintTool.ShowRibbonPreview()
 

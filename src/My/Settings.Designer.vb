@@ -127,6 +127,102 @@ Namespace My
                 Me("hasValidLicense") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property IDOfKStelleToSearch() As String
+            Get
+                Return CType(Me("IDOfKStelleToSearch"),String)
+            End Get
+            Set
+                Me("IDOfKStelleToSearch") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property CopyFromSuggestedCosts() As Boolean
+            Get
+                Return CType(Me("CopyFromSuggestedCosts"),Boolean)
+            End Get
+            Set
+                Me("CopyFromSuggestedCosts") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>  _
+        Public Property StyleNr() As Integer
+            Get
+                Return CType(Me("StyleNr"),Integer)
+            End Get
+            Set
+                Me("StyleNr") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property SearchString() As String
+            Get
+                Return CType(Me("SearchString"),String)
+            End Get
+            Set
+                Me("SearchString") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property CB_MoneyIN_isSet() As Boolean
+            Get
+                Return CType(Me("CB_MoneyIN_isSet"),Boolean)
+            End Get
+            Set
+                Me("CB_MoneyIN_isSet") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property CB_MoneyOut_isSet() As Boolean
+            Get
+                Return CType(Me("CB_MoneyOut_isSet"),Boolean)
+            End Get
+            Set
+                Me("CB_MoneyOut_isSet") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property CB_Bank_isSet() As Boolean
+            Get
+                Return CType(Me("CB_Bank_isSet"),Boolean)
+            End Get
+            Set
+                Me("CB_Bank_isSet") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property DTP_indexString() As String
+            Get
+                Return CType(Me("DTP_indexString"),String)
+            End Get
+            Set
+                Me("DTP_indexString") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
