@@ -11,7 +11,7 @@ Public Class Datenbank
     ' Datei
     Private Shared _DBName As String = "Kassenbuch.sdf"
     Private Shared _AppDataPath As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
-    Private Shared _Folder As String = String.Format("{0}\WELVALIX Cyvedor Datensysteme GmbH\Kassenbuch\", _AppDataPath)
+    Private Shared _Folder As String = String.Format("{0}\WELVALIX Cyvedor Datensysteme GmbH\Kassenbuch\", _AppDataPath).Replace("\"c, IO.Path.DirectorySeparatorChar)
     Private Shared _Path As String = String.Format("{0}{1}", _Folder, _DBName)
     'Connection-String
     Private Shared _ConnStr As String = "DataSource=" & _Path

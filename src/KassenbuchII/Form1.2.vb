@@ -341,6 +341,55 @@ Partial Public Class Form1
         ' Cleared last so that unsaved rows from the old database do not carry over.
         _TempListOfBuchungszeilen.Clear(btnAlleSpeichern)
     End Sub
+    ''' <summary>
+    ''' Sichert die geöffnete Datenbank in eine gewählte Datei und trägt die Sicherung in die Tabelle
+    ''' Export ein.
+    ''' </summary>
+    Private Sub btnDBExportieren_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnDBExportieren.ItemClick
+        Using dlg As New SaveFileDialog With {.Filter = "Kassenbuch-Datenbank (*.sdf)|*.sdf",
+                                              .FileName = String.Format("Kassenbuch_{0:yyyy-MM-dd}.sdf", Today)}
+            If dlg.ShowDialog() = DialogResult.OK Then
+                exportDB(dlg.FileName)
+                Export.fillGridFromDT()
+            End If
+        End Using
+    End Sub
+    ''' <summary>
+    ''' Die Verbindung ist während des Kopierens geschlossen. Die Sicherung trägt das Passwort der
+    ''' Datenbank, dessen Hash im Eintrag steht.
+    ''' </summary>
+    Friend Sub exportDB(ByVal ziel As String)
+        Datenbank.closeConn()
+        Try
+            IO.File.Copy(Datenbank.Path, ziel, True)
+        Finally
+            Datenbank.openConn(If(Geschäftsdaten.UnhashedPasswort, ""))
+        End Try
+        Dim exp As New Export(IO.Path.GetFileName(ziel), Now, ziel, _CurrGDaten.Passwort)
+        exp.insert()
+    End Sub
+    ''' <summary>
+    ''' Ersetzt die Datenbank nach Rückfrage durch eine gewählte Sicherung. Eine geschützte Sicherung
+    ''' fragt beim Öffnen nach ihrem Passwort (frmPasswort).
+    ''' </summary>
+    Private Sub btnDBImportieren_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnDBImportieren.ItemClick
+        Using dlg As New OpenFileDialog With {.Filter = "Kassenbuch-Datenbank (*.sdf)|*.sdf"}
+            If dlg.ShowDialog() = DialogResult.OK AndAlso checkToSaveBuchungszeilen() Then
+                Dim msg As String = String.Format("Die aktuelle Datenbank wird durch '{0}' ersetzt." & vbCrLf & "Möchten Sie fortfahren?", dlg.FileName)
+                If XtraMessageBox.Show(msg, "Datenbank importieren", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.OK Then
+                    importDB(dlg.FileName)
+                    Export.fillGridFromDT()
+                End If
+            End If
+        End Using
+    End Sub
+    Friend Sub importDB(ByVal quelle As String)
+        Datenbank.closeConn()
+        IO.File.Copy(quelle, Datenbank.Path, True)
+        Geschäftsdaten.UnhashedPasswort = Nothing
+        Datenbank.openConn()
+        afterImportProcedures()
+    End Sub
     Private Sub setShortcutsDatenbank()
         resetShortcutsBuchung()
         resetShortcutsKB()

@@ -485,6 +485,80 @@ Partial Public Class Form1
         frmKontoSpeichern.setFormKontoText("Neues Buchungskonto")
         frmKontoSpeichern.ShowDialog()
     End Sub
+    Private Sub btnKontoändern_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnKontoändern.ItemClick
+        If GridView3.RowCount > 0 Then
+            frmKontoSpeichern.setFormKontoText("Buchungskonto ändern")
+            frmKontoSpeichern.ShowDialog()
+        End If
+    End Sub
+    ''' <summary>
+    ''' ListOfKonto.RemoveAt lehnt ein Konto ab, für das Buchungen existieren.
+    ''' </summary>
+    Private Sub btnKontolöschen_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnKontolöschen.ItemClick
+        If GridView3.RowCount = 0 Then Exit Sub
+        Dim row As DataRow = GridView3.GetFocusedDataRow
+        Dim resultDialog As DialogResult = XtraMessageBox.Show(String.Format("Möchten Sie das Buchungskonto '{0}' löschen?", row("Bezeichnung")), "Buchungskonto löschen", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+
+        If resultDialog = DialogResult.OK Then
+            _CurrListOfKontos.RemoveAt(_CurrListOfKontos.getIndexOf(row))
+            reloadKonten()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Setzt alle Konten mit dem bisherigen MwSt-Satz auf den neuen; ein Konto, das damit doppelt
+    ''' wäre, behält seinen Satz (ListOfKonto.updateMWStSatz).
+    ''' </summary>
+    Private Sub btnUpdateMWSTSatz_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnUpdateMWSTSatz.ItemClick
+        If _CurrListOfKontos.Count = 0 Then Exit Sub
+        frmMwStSatz.setSteuersätze(_CurrListOfKontos.getExistingSteuersätze, _CurrListOfKontos.getSteuersätze)
+
+        If frmMwStSatz.ShowDialog() = DialogResult.OK Then
+            _CurrListOfKontos.updateMWStSatz(CDbl(frmMwStSatz.cmbAlterSatz.EditValue), CDbl(frmMwStSatz.cmbNeuerSatz.EditValue))
+            reloadKonten()
+        End If
+    End Sub
+    Private Sub reloadKonten()
+        ListOfKonto.fillGridFromDT()
+        _CurrListOfKontos.loadGridLookUpEdits(repGridLookupBez, repGridLookupBKNummer, _CurrListofBuchungen)
+    End Sub
+
+    Private Sub btnKStNeu_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnKStNeu.ItemClick
+        frmKStSpeichern.setFormKStText("Neue Kostenstelle")
+        If frmKStSpeichern.ShowDialog() = DialogResult.OK Then reloadKStellen()
+    End Sub
+    ''' <summary>
+    ''' Die Kostenstelle "Keine" wird weder geändert noch gelöscht.
+    ''' </summary>
+    Private Sub btnKStÄndern_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnKStÄndern.ItemClick
+        If GridView4.RowCount = 0 OrElse isDefaultKStSelected("geändert") Then Exit Sub
+        frmKStSpeichern.setFormKStText("Kostenstelle ändern", GridView4.GetFocusedDataRow)
+        If frmKStSpeichern.ShowDialog() = DialogResult.OK Then reloadKStellen()
+    End Sub
+    ''' <summary>
+    ''' ListOfKostenstelle.RemoveAt lehnt eine Kostenstelle ab, auf die sich Konten oder Buchungen beziehen.
+    ''' </summary>
+    Private Sub btnKStLöschen_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnKStLöschen.ItemClick
+        If GridView4.RowCount = 0 OrElse isDefaultKStSelected("gelöscht") Then Exit Sub
+        Dim row As DataRow = GridView4.GetFocusedDataRow
+        Dim resultDialog As DialogResult = XtraMessageBox.Show(String.Format("Möchten Sie die Kostenstelle '{0}' löschen?", row("Name")), "Kostenstelle löschen", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+
+        If resultDialog = DialogResult.OK Then
+            _CurrListOfKStellen.RemoveAt(_CurrListOfKStellen.getIndexOf(row))
+            reloadKStellen()
+        End If
+    End Sub
+    Private Function isDefaultKStSelected(ByVal vorgang As String) As Boolean
+        Dim row As DataRow = GridView4.GetFocusedDataRow
+        If Kostenstelle.isDefaultKSt(row("Name").ToString, row("IDNummer").ToString) Then
+            XtraMessageBox.Show(String.Format("Die Kostenstelle '{0}' kann nicht {1} werden.", Kostenstelle.DefaultKSt, vorgang), "Kostenstelle", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return True
+        End If
+        Return False
+    End Function
+    Private Sub reloadKStellen()
+        ListOfKostenstelle.fillGridFromDT()
+        _CurrListOfKStellen.loadGridLookupEdits(repGridLookupKStName, repGridLookupKStIDNummer)
+    End Sub
 
 #End Region
 

@@ -107,6 +107,7 @@ Partial Public Class Form1
                 setShortcutsBerichte()
             Case "rpEinstellungen"
                 btnEinstSpeichern.Enabled = False
+                LayoutView1.Columns("ConfirmPasswort").OptionsColumn.AllowEdit = False
                 GridControl1.DataSource = Nothing
                 GridControl1.MainView = LayoutView1
                 Geschäftsdaten.fillGridFromDT()
