@@ -138,7 +138,7 @@ Public Class Kassenbuch
     ''' </summary>
     ''' <param name="startBelNr">erster auszugebender Beleg (Startnummer oder i.d.R. die Nr des zum Druckdatum gehörigen Monats</param>
     Friend Sub updateKBBelegnummern(ByVal startBelNr As Integer)
-        If Not startBelNr = Me.Anfangsbestand Then 'Initialisierung
+        If Not startBelNr = Me.Startnummer Then 'Initialisierung
             Dim updateValue = startBelNr - Me.Startnummer
             ' Every positive KBBelegnummer of this book is shifted by startBelNr - Startnummer.
             ' For example, Startnummer 1 and startBelNr 5 add 4 to each number. Numbers of 0 or
