@@ -55,7 +55,7 @@ Public Class Datenbank
                 Form1.Close()
             End If
         Catch ex1 As SqlCeException
-            frmPasswort.ShowDialog()
+            If frmPasswort.ShowDialog() <> DialogResult.OK Then Form1.Close()
         Catch ex2 As Exception
         End Try
     End Sub

@@ -23,13 +23,11 @@ Public Class frmPasswort
     End Sub
 
     ''' <summary>
-    ''' Schließen ohne gültiges Passwort (Abbrechen, Esc oder das Fensterkreuz) beendet das Programm.
+    ''' Schließen ohne gültiges Passwort (Abbrechen, Esc oder das Fensterkreuz) beendet das Programm
+    ''' ohne Rückfrage: Datenbank.openConn schließt danach Form1.
     ''' </summary>
     Private Sub frmPasswort_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        If Me.DialogResult <> DialogResult.OK Then
-            Geschäftsdaten.AllowFormClosing = True
-            Form1.Close()
-        End If
+        If Me.DialogResult <> DialogResult.OK Then Geschäftsdaten.AllowFormClosing = True
     End Sub
 End Class
 End Namespace
