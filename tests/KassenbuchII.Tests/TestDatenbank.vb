@@ -1,0 +1,130 @@
+Imports System.Data.SqlServerCe
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports KassenbuchII
+Imports Xunit
+
+' Die Tests teilen Datenbank (Shared) und die Standardinstanz Form1: nacheinander ausführen.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Gemeinsame Vorbereitung der Tests: eine Kassenbuch.sdf aus dem mitgelieferten Kassenbuch.sql in
+''' einem neuen temporären Ordner, auf die Datenbank zeigt; das Hauptfenster darauf; ein eigener
+''' UI-Thread für alle Fenster; und das Beantworten der modalen Dialoge und Meldungen.
+''' </summary>
+Friend Module TestDatenbank
+
+    ''' <summary>
+    ''' Legt die Datenbank an, setzt Ordner, Pfad und Verbindungszeichenfolge von Datenbank darauf und
+    ''' öffnet die Verbindung. Ein Passwort schützt die Datei wie Datenbank.setPasswort.
+    ''' </summary>
+    Friend Function neueDatenbank(Optional ByVal passwort As String = "") As String
+        Datenbank.closeConn()
+        Dim ordner As String = Path.Combine(Path.GetTempPath(), "kb2-" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(ordner)
+        Dim datei As String = ordner & "Kassenbuch.sdf"
+        File.Create(datei).Close()
+        Using conn As New SqlCeConnection("DataSource=" & datei)
+            conn.Open()
+            Call New SqlCeCommand With {.Connection = conn, .CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Kassenbuch.sql"))}.ExecuteNonQuery()
+        End Using
+        For Each feld In {"_Folder", "_Path"}
+            GetType(Datenbank).GetField(feld, BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, If(feld = "_Path", datei, ordner))
+        Next
+        Datenbank.ConnectionString = "DataSource=" & datei
+        Geschäftsdaten.UnhashedPasswort = Nothing
+        Geschäftsdaten.AllowFormClosing = False
+        Datenbank.openConn("")
+        If passwort <> "" Then Datenbank.setPasswort(passwort)
+        Return datei
+    End Function
+
+    ''' <summary>
+    ''' Eine neue Standardinstanz des Hauptfensters, geladen wie beim Programmstart (Form1_Load).
+    ''' </summary>
+    Friend Function hauptfenster() As Form1
+        Global.My.MyProject.Forms.Form1 = Nothing
+        Dim f As Form1 = Global.My.MyProject.Forms.Form1
+        f.Form1_Load(f, EventArgs.Empty)
+        Return f
+    End Function
+
+    Private _UI As Control
+
+    ''' <summary>
+    ''' Führt den Testkörper auf dem einen UI-Thread aus, auf dem alle Fenster der Tests entstehen.
+    ''' </summary>
+    Friend Sub aufUI(ByVal körper As Action)
+        If _UI Is Nothing Then
+            Dim bereit As New ManualResetEvent(False)
+            Dim t As New Thread(Sub()
+                                    _UI = New Control
+                                    _UI.CreateControl()
+                                    bereit.Set()
+                                    Application.Run()
+                                End Sub) With {.IsBackground = True}
+            t.SetApartmentState(ApartmentState.STA)
+            t.Start()
+            bereit.WaitOne()
+        End If
+        Dim fehler As Exception = Nothing
+        _UI.Invoke(New MethodInvoker(Sub()
+                                         Try
+                                             körper()
+                                         Catch ex As Exception
+                                             fehler = ex
+                                         Finally
+                                             Dialoge.beenden()
+                                         End Try
+                                     End Sub))
+        If fehler IsNot Nothing Then Throw New Exception(fehler.Message, fehler)
+    End Sub
+End Module
+
+''' <summary>
+''' Beantwortet die nächsten modalen Fenster der Reihe nach mit je einer Aktion. Gezeigte Titel und
+''' Texte sammelt Gezeigt.
+''' </summary>
+Friend Class Dialoge
+    Private Shared WithEvents _Timer As Windows.Forms.Timer
+    Private Shared ReadOnly _Aktionen As New Queue(Of Action(Of Form))
+    Private Shared ReadOnly _Offen As New List(Of Form)
+    Friend Shared ReadOnly Gezeigt As New List(Of String)
+
+    Friend Shared Sub antworte(ParamArray aktionen() As Action(Of Form))
+        For Each a In aktionen
+            _Aktionen.Enqueue(a)
+        Next
+        If _Timer Is Nothing Then _Timer = New Windows.Forms.Timer With {.Interval = 50}
+        _Timer.Start()
+    End Sub
+
+    ''' <summary>Schließt das Fenster mit diesem Ergebnis (für Meldungen: der gedrückte Knopf).</summary>
+    Friend Shared Function mit(ByVal ergebnis As DialogResult) As Action(Of Form)
+        Return Sub(f) f.DialogResult = ergebnis
+    End Function
+
+    Friend Shared Sub beenden()
+        If _Timer IsNot Nothing Then _Timer.Stop()
+        _Aktionen.Clear()
+        _Offen.Clear()
+    End Sub
+
+    Private Shared Sub _Timer_Tick(sender As Object, e As EventArgs) Handles _Timer.Tick
+        _Offen.RemoveAll(Function(f) Not f.Visible)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.Modal AndAlso f.Visible AndAlso Not _Offen.Contains(f) AndAlso _Aktionen.Count > 0 Then
+                _Offen.Add(f)
+                ' Eine Meldung hält ihren Text in einem Feld, ein Dialog in seinen Steuerelementen.
+                Dim texte = f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))
+                Gezeigt.Add(f.Text & ": " & String.Join(" ", texte.Concat(f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
+                ' Später ausgeführt: ein Timer tickt unter Mono nicht, solange sein Tick läuft, und
+                ' die Aktion kann selbst eine Meldung öffnen.
+                Dim aktion = _Aktionen.Dequeue()
+                f.BeginInvoke(New MethodInvoker(Sub() aktion(f)))
+                Exit For
+            End If
+        Next
+    End Sub
+End Class
