@@ -155,8 +155,9 @@ Public Class Konto
     ''' <param name="bkNr"></param>
     Private Sub updateBuchungen(ByVal bez As String, ByVal bkNr As String)
         'Tabelle aktualisieren
-        For Each bu As Buchung In Form1._CurrListofBuchungen
-            ' Only Buchungen in Form1._CurrListofBuchungen are updated here.
+        For Each bu As Buchung In If(Form1._CurrListofBuchungen, New ListOfBuchung)
+            ' Only Buchungen in Form1._CurrListofBuchungen are updated here; before a cash book is
+            ' chosen that list is Nothing and there is nothing to update.
             If bu.Kontonummer = Me.Kontonummer Then
                 bu.update(bez, bkNr)
             End If

@@ -20,6 +20,7 @@ Friend Module TestDatenbank
     ''' öffnet die Verbindung. Ein Passwort schützt die Datei wie Datenbank.setPasswort.
     ''' </summary>
     Friend Function neueDatenbank(Optional ByVal passwort As String = "") As String
+        Global.My.MyProject.Forms.Form1 = Nothing
         Datenbank.closeConn()
         Dim ordner As String = Path.Combine(Path.GetTempPath(), "kb2-" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(ordner)
@@ -44,11 +45,41 @@ Friend Module TestDatenbank
     ''' Eine neue Standardinstanz des Hauptfensters, geladen wie beim Programmstart (Form1_Load).
     ''' </summary>
     Friend Function hauptfenster() As Form1
-        Global.My.MyProject.Forms.Form1 = Nothing
         Dim f As Form1 = Global.My.MyProject.Forms.Form1
         f.Form1_Load(f, EventArgs.Empty)
         Return f
     End Function
+
+    ''' <summary>
+    ''' Ein Kassenbuch über ListOfKassenbuch.Add; es wird das aktuelle Kassenbuch von Form1.
+    ''' </summary>
+    Friend Function neuesKassenbuch(Optional ByVal name As String = "Kasse 2024", Optional ByVal bestand As Double = 100, Optional ByVal startnummer As Integer = 1) As Kassenbuch
+        Dim ok As Boolean
+        Call New ListOfKassenbuch().Add(name, #1/1/2024#, #12/31/2024#, bestand, startnummer, "{Jahr}-{Nr}", 3, ok)
+        Dim kb = ListOfKassenbuch.loadFromDB().Last
+        Global.My.MyProject.Forms.Form1._CurrKB = kb
+        Return kb
+    End Function
+
+    ''' <summary>
+    ''' Speichert eine Buchungszeile, wie sie das Buchungsgrid liefert, über ListOfBuchung.Add. Ohne
+    ''' Belegnummer bekommt sie die nächste des Kassenbuchs; eine schon vergebene teilt den Beleg.
+    ''' </summary>
+    Friend Sub buche(ByVal kb As Kassenbuch, ByVal datum As Date, ByVal bez As String, ByVal steuersatz As Double, ByVal ein As Double, ByVal aus As Double,
+                     Optional ByVal kstNr As Integer = 1, Optional ByVal kontonr As Integer = 0, Optional ByVal kbBelegNr As Integer = 0)
+        Dim row As DataRow = Datenbank.retrieveDT("Select * From Beleg,Buchung Where 1=0").NewRow
+        row("Belegdatum") = datum
+        row("Buchungsdatum") = datum
+        row("KBBelegnummer") = If(kbBelegNr = 0, kb.nextKBBelegNr, kbBelegNr)
+        row("Bezeichnung") = bez
+        row("BuchungskontoNr") = "4711"
+        row("Steuersatz") = steuersatz
+        row("Einnahme") = ein
+        row("Ausgabe") = aus
+        row("KStNummer") = kstNr
+        row("Kontonummer") = kontonr
+        ListOfBuchung.loadFromDB(kb.KBNummer).Add(row, ListOfBeleg.loadFromDB(kb.KBNummer))
+    End Sub
 
     Private _UI As Control
 
