@@ -172,6 +172,11 @@ namespace DevExpress.XtraEditors
         public virtual void SelectAll() { }
         public virtual bool DoValidate() => true;
         public bool IsModified { get; set; }
+
+        bool ownerReadOnly;
+        /// <summary>Set by an owner (a ribbon edit item with CanOpenEdit False): the value is shown but cannot be edited.</summary>
+        public bool OwnerReadOnly { get => ownerReadOnly; set { if (ownerReadOnly == value) return; ownerReadOnly = value; PropertiesOnChanged(this, EventArgs.Empty); } }
+        protected bool IsReadOnly => ownerReadOnly || properties.ReadOnly;
     }
 
     public class TextEdit : BaseEdit
@@ -183,8 +188,24 @@ namespace DevExpress.XtraEditors
         protected override Control CreateInnerControl()
         {
             var t = new TextBox { BorderStyle = BorderStyle.FixedSingle };
-            t.TextChanged += (s, e) => { if (!UpdatingInner && t.Focused) { IsModified = true; SetEditValue(ParseText(t.Text), true); } };
+            t.TextChanged += (s, e) => { if (!UpdatingInner && t.Focused) { IsModified = true; if (CommitsWhileTyping) SetEditValue(ParseText(t.Text), true); } };
+            t.KeyDown += (s, e) => { if (e.KeyCode == Keys.Enter && !CommitsWhileTyping) CommitText(); };
             return t;
+        }
+
+        /// <summary>True: EditValue follows every keystroke; False: the text is taken on Enter or when the editor is left.</summary>
+        protected virtual bool CommitsWhileTyping => true;
+        /// <summary>Takes the typed text as the value.</summary>
+        public void CommitText()
+        {
+            if (IsModified && TextBox != null) SetEditValue(ParseText(TextBox.Text), true);
+            IsModified = false;
+            UpdateDisplay();
+        }
+        protected override void OnInnerLeave()
+        {
+            if (!CommitsWhileTyping) CommitText();
+            base.OnInnerLeave();
         }
 
         /// <summary>The value the typed text stands for; a text editor keeps the text.</summary>
@@ -196,7 +217,7 @@ namespace DevExpress.XtraEditors
             if (p == null || TextBox == null) return;
             TextBox.MaxLength = p.MaxLength > 0 ? p.MaxLength : 32767;
             TextBox.PasswordChar = p.PasswordChar;
-            TextBox.ReadOnly = p.ReadOnly || (p is RepositoryItemButtonEdit b && b.TextEditStyle != TextEditStyles.Standard);
+            TextBox.ReadOnly = IsReadOnly || (p is RepositoryItemButtonEdit b && b.TextEditStyle != TextEditStyles.Standard);
         }
 
         protected override void ShowValue()
@@ -242,7 +263,7 @@ namespace DevExpress.XtraEditors
         protected override void OnPropertiesChanged() { base.OnPropertiesChanged(); LoadButtons(); }
 
         /// <summary>Buttons this editor draws itself (a combo box has its own drop-down arrow).</summary>
-        protected virtual bool ShowsButton(EditorButton b) => b.Visible;
+        protected virtual bool ShowsButton(EditorButton b) => b.Visible && !IsReadOnly;
 
         void LoadButtons()
         {
@@ -320,7 +341,7 @@ namespace DevExpress.XtraEditors
 
         public virtual void ShowPopup()
         {
-            if (IsPopupOpen || Properties.ReadOnly) return;
+            if (IsPopupOpen || IsReadOnly) return;
             if (popupForm == null || popupForm.IsDisposed) popupForm = CreatePopupForm();
             if (popupForm == null) return;
             var p = PointToScreen(new Point(0, Height));
@@ -380,11 +401,12 @@ namespace DevExpress.XtraEditors
         }
 
         protected override string EditText => EditValue is DateTime d ? d.ToShortDateString() : base.EditText;
+        protected override bool CommitsWhileTyping => false;
 
         protected override void OnKeyDown(KeyEventArgs e)
         {
             base.OnKeyDown(e);
-            if (e.Handled || e.Alt || (e.KeyCode != Keys.Up && e.KeyCode != Keys.Down)) return;
+            if (e.Handled || e.Alt || IsReadOnly || (e.KeyCode != Keys.Up && e.KeyCode != Keys.Down)) return;
             e.Handled = true;
             var se = new SpinEventArgs(e.KeyCode == Keys.Up);
             Spin?.Invoke(this, se);
@@ -431,6 +453,7 @@ namespace DevExpress.XtraEditors
             var p = base.Properties as RepositoryItemComboBox;
             if (p == null || Combo == null) return;
             Combo.DropDownStyle = p.TextEditStyle == TextEditStyles.Standard && !p.ReadOnly ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
+            Combo.Enabled = !OwnerReadOnly;
             Combo.BeginUpdate();
             Combo.Items.Clear();
             foreach (var o in p.Items) Combo.Items.Add(o);
@@ -476,7 +499,7 @@ namespace DevExpress.XtraEditors
             Num.Maximum = limits ? p.MaxValue : decimal.MaxValue;
             Num.Increment = p.Increment;
             Num.DecimalPlaces = p.IsFloatValue ? 2 : 0;
-            Num.ReadOnly = p.ReadOnly;
+            Num.ReadOnly = IsReadOnly;
         }
         protected override void ShowValue()
         {
@@ -507,7 +530,7 @@ namespace DevExpress.XtraEditors
         {
             if (Box == null || !(base.Properties is RepositoryItemCheckEdit p)) return;
             Box.Text = p.Caption;
-            Box.Enabled = !p.ReadOnly;
+            Box.Enabled = !IsReadOnly;
         }
         protected override void ShowValue() { Box.Checked = Checked; }
         protected override void OnEditValueChanged(EventArgs e)

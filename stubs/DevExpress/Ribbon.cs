@@ -139,8 +139,14 @@ namespace DevExpress.XtraBars.Ribbon
     /// </summary>
     public class RibbonControl : Control, ISupportInitialize
     {
+        const int TabHeight = 24, CaptionHeight = 16;
         RibbonPage selectedPage;
-        internal readonly RibbonBarManager Manager;
+        readonly FlowLayoutPanel tabStrip = new FlowLayoutPanel { Dock = DockStyle.Top, Height = TabHeight, WrapContents = false, Padding = new Padding(4, 2, 0, 0) };
+        readonly Panel groupArea = new Panel { Dock = DockStyle.Fill };
+        readonly List<GroupView> groupViews = new List<GroupView>();
+        readonly ToolTip toolTip = new ToolTip();
+        bool rebuildPending, relayoutPending, initializing;
+        Form hookedForm;
 
         public RibbonControl()
         {
@@ -149,8 +155,13 @@ namespace DevExpress.XtraBars.Ribbon
             Pages = new RibbonPageCollection(this);
             Dock = DockStyle.Top;
             Height = 117;
+            Controls.Add(groupArea);
+            Controls.Add(tabStrip);
+            LookAndFeel.UserLookAndFeel.Default.StyleChanged += SkinChanged;
+            ApplySkin();
         }
 
+        public RibbonBarManager Manager { get; }
         public RibbonBarItems Items { get; }
         public RibbonPageCollection Pages { get; }
         public RepositoryItemCollection RepositoryItems { get; } = new RepositoryItemCollection();
@@ -172,29 +183,256 @@ namespace DevExpress.XtraBars.Ribbon
                 if (value == selectedPage) return;
                 var e = new RibbonPageChangingEventArgs(value);
                 SelectedPageChanging?.Invoke(this, e);
-                if (e.Cancel) return;
+                if (e.Cancel) { RequestRebuild(); return; }
                 selectedPage = value;
-                OnStructureChanged();
+                RequestRebuild();
                 SelectedPageChanged?.Invoke(this, EventArgs.Empty);
             }
         }
 
         internal void PageChanged(object sender, EventArgs e) => OnStructureChanged();
-        internal virtual void OnStructureChanged() { }
+        internal void OnStructureChanged() => RequestRebuild();
 
-        public void BeginInit() { }
+        public void BeginInit() { initializing = true; }
         public void EndInit()
         {
+            initializing = false;
             if (selectedPage == null) foreach (var p in Pages) if (p.Visible) { selectedPage = p; break; }
-            OnStructureChanged();
+            RequestRebuild();
+        }
+
+        // ---- view ----
+
+        void SkinChanged(object sender, EventArgs e) { if (!IsDisposed) { ApplySkin(); StatusBar?.ApplySkin(); } }
+        void ApplySkin()
+        {
+            var skin = LookAndFeel.UserLookAndFeel.Default.ActiveSkin;
+            BackColor = skin.BackColor; ForeColor = skin.ForeColor;
+            tabStrip.BackColor = skin.BackColor;
+            groupArea.BackColor = ControlPaint.Light(skin.BackColor, 0.6f);
+            groupArea.ForeColor = skin.ForeColor.GetBrightness() > 0.5f ? Color.Black : skin.ForeColor;
+            RequestRebuild();
+        }
+
+        /// <summary>Rebuilds tabs and groups once the current event has been handled.</summary>
+        void RequestRebuild()
+        {
+            if (initializing || !IsHandleCreated || rebuildPending) return;
+            rebuildPending = true;
+            BeginInvoke(new Action(Rebuild));
+        }
+        void RequestRelayout()
+        {
+            if (!IsHandleCreated || relayoutPending) return;
+            relayoutPending = true;
+            BeginInvoke(new Action(() => { relayoutPending = false; LayoutGroups(); }));
+        }
+
+        protected override void OnHandleCreated(EventArgs e)
+        {
+            base.OnHandleCreated(e);
+            Rebuild();
+        }
+
+        /// <summary>The page tabs and the controls of the selected page's groups.</summary>
+        void Rebuild()
+        {
+            rebuildPending = false;
+            if (IsDisposed) return;
+            SuspendLayout();
+            tabStrip.Controls.Clear();
+            foreach (var page in Pages)
+            {
+                if (!page.Visible) continue;
+                bool sel = page == selectedPage;
+                var tab = new Button
+                {
+                    Text = page.Text, FlatStyle = FlatStyle.Flat, AutoSize = true, Height = TabHeight - 2, Margin = new Padding(0, 0, 2, 0),
+                    BackColor = sel ? groupArea.BackColor : BackColor, ForeColor = sel ? groupArea.ForeColor : ForeColor, TabStop = false,
+                    Font = sel ? new Font(Font, FontStyle.Bold) : Font, Tag = page
+                };
+                tab.FlatAppearance.BorderSize = sel ? 1 : 0;
+                var p = page;
+                tab.Click += (s, e) => SelectedPage = p;
+                tabStrip.Controls.Add(tab);
+            }
+            foreach (var gv in groupViews) gv.Dispose();
+            groupViews.Clear();
+            groupArea.Controls.Clear();
+            if (selectedPage != null)
+                foreach (RibbonPageGroup g in selectedPage.Groups)
+                    if (g.Visible) groupViews.Add(new GroupView(g, groupArea, RequestRelayout, toolTip));
+            LayoutGroups();
+            ResumeLayout();
+        }
+
+        void LayoutGroups()
+        {
+            int x = 2;
+            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height) + 2;
+        }
+        protected override void OnResize(EventArgs e) { base.OnResize(e); if (IsHandleCreated) LayoutGroups(); }
+
+        /// <summary>The shown controls of an item's links (for tests and for the status bar).</summary>
+        internal IEnumerable<Control> LinkControls(BarItem item)
+        {
+            foreach (var gv in groupViews) foreach (var lv in gv.Links) if (lv.Link.Item == item) yield return lv.Control;
+        }
+
+        // ---- shortcuts ----
+
+        protected override void OnParentChanged(EventArgs e)
+        {
+            base.OnParentChanged(e);
+            var f = FindForm();
+            if (f == hookedForm) return;
+            if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
+            hookedForm = f;
+            if (f != null) { f.KeyPreview = true; f.KeyDown += FormKeyDown; }
+        }
+
+        /// <summary>Every item reachable from the ribbon: its Items and the links of its pages.</summary>
+        IEnumerable<BarItem> AllItems()
+        {
+            var seen = new HashSet<BarItem>();
+            foreach (var i in Items) if (seen.Add(i)) yield return i;
+            foreach (var p in Pages) foreach (RibbonPageGroup g in p.Groups) foreach (var l in g.ItemLinks) if (seen.Add(l.Item)) yield return l.Item;
+        }
+
+        void FormKeyDown(object sender, KeyEventArgs e)
+        {
+            if (e.KeyData == Keys.None) return;
+            foreach (var item in AllItems())
+            {
+                if (!item.ItemShortcut.IsExist || item.ItemShortcut.Key != e.KeyData) continue;
+                if (!item.Enabled || item.Visibility == BarItemVisibility.Never) continue;
+                e.Handled = true; e.SuppressKeyPress = true;
+                item.OnClick(null);
+                return;
+            }
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+            {
+                LookAndFeel.UserLookAndFeel.Default.StyleChanged -= SkinChanged;
+                if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
+                foreach (var gv in groupViews) gv.Dispose();
+                toolTip.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
+        /// <summary>A group's panel: its links laid out as large buttons or columns of three small rows, its caption below.</summary>
+        sealed class GroupView : IDisposable
+        {
+            readonly RibbonPageGroup group;
+            readonly Panel panel = new Panel { BorderStyle = BorderStyle.FixedSingle };
+            readonly Label caption = new Label { AutoSize = false, TextAlign = ContentAlignment.MiddleCenter, Dock = DockStyle.Bottom, Height = CaptionHeight };
+            public readonly List<LinkView> Links = new List<LinkView>();
+
+            public GroupView(RibbonPageGroup group, Control parent, Action relayout, ToolTip tip)
+            {
+                this.group = group;
+                caption.Text = group.Text;
+                panel.Controls.Add(caption);
+                foreach (var link in group.ItemLinks)
+                {
+                    bool large = (link.Item.RibbonStyle & RibbonItemStyles.Large) != 0 && !(link.Item is BarEditItem) && !(link.Item is BarStaticItem);
+                    var lv = new LinkView(link, large, () => group.Enabled, relayout, tip);
+                    Links.Add(lv);
+                    panel.Controls.Add(lv.Control);
+                }
+                parent.Controls.Add(panel);
+            }
+
+            /// <summary>Places the group at x and returns its right edge.</summary>
+            public int Layout(int x, int height)
+            {
+                int cx = 3, row = 0, colWidth = 0;
+                foreach (var lv in Links)
+                {
+                    if (!lv.Visible) continue;
+                    if (lv.Large)
+                    {
+                        if (row > 0) { cx += colWidth + 3; row = 0; colWidth = 0; }
+                        lv.Control.Location = new Point(cx, 2);
+                        cx += lv.Control.Width + 3;
+                    }
+                    else
+                    {
+                        if (row > 0 && lv.Link.BeginGroup) { cx += colWidth + 3; row = 0; colWidth = 0; }
+                        lv.Control.Location = new Point(cx, 2 + row * (LinkView.RowHeight + 2));
+                        colWidth = Math.Max(colWidth, lv.Control.Width);
+                        if (++row == 3) { cx += colWidth + 3; row = 0; colWidth = 0; }
+                    }
+                }
+                if (row > 0) cx += colWidth + 3;
+                int w = Math.Max(cx, TextRenderer.MeasureText(group.Text, caption.Font).Width + 10);
+                panel.Bounds = new Rectangle(x, 1, w, Math.Max(height - 3, 3 * (LinkView.RowHeight + 2) + CaptionHeight + 4));
+                return panel.Right;
+            }
+
+            public void Dispose()
+            {
+                foreach (var lv in Links) lv.Dispose();
+                panel.Dispose();
+            }
         }
     }
 
-    /// <summary>The status bar of a ribbon form, showing its item links.</summary>
+    /// <summary>The status bar of a ribbon form, showing its item links (right-aligned ones at the right).</summary>
     public class RibbonStatusBar : Control
     {
-        public RibbonStatusBar() { Dock = DockStyle.Bottom; Height = 23; }
+        readonly FlowLayoutPanel left = new FlowLayoutPanel { Dock = DockStyle.Fill, WrapContents = false };
+        readonly FlowLayoutPanel right = new FlowLayoutPanel { Dock = DockStyle.Right, WrapContents = false, FlowDirection = FlowDirection.RightToLeft, AutoSize = true };
+        readonly List<LinkView> links = new List<LinkView>();
+        readonly ToolTip toolTip = new ToolTip();
+        bool rebuildPending;
+
+        public RibbonStatusBar()
+        {
+            Dock = DockStyle.Bottom; Height = 27;
+            Controls.Add(left); Controls.Add(right);
+            ItemLinks.CollectionChanged += (s, e) => RequestRebuild();
+            ApplySkin();
+        }
         public BarItemLinkCollection ItemLinks { get; } = new BarItemLinkCollection();
         public RibbonControl Ribbon { get; set; }
+
+        internal void ApplySkin()
+        {
+            var skin = LookAndFeel.UserLookAndFeel.Default.ActiveSkin;
+            BackColor = skin.BackColor; ForeColor = skin.ForeColor;
+        }
+
+        void RequestRebuild()
+        {
+            if (!IsHandleCreated || rebuildPending) return;
+            rebuildPending = true;
+            BeginInvoke(new Action(Rebuild));
+        }
+        protected override void OnHandleCreated(EventArgs e) { base.OnHandleCreated(e); Rebuild(); }
+
+        void Rebuild()
+        {
+            rebuildPending = false;
+            foreach (var lv in links) lv.Dispose();
+            links.Clear();
+            foreach (var link in ItemLinks)
+            {
+                var lv = new LinkView(link, false, () => true, () => { }, toolTip);
+                lv.Control.Margin = new Padding(4, 2, 4, 0);
+                links.Add(lv);
+                (link.Item.Alignment == BarItemLinkAlignment.Right ? right : left).Controls.Add(lv.Control);
+            }
+        }
+
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing) { foreach (var lv in links) lv.Dispose(); toolTip.Dispose(); }
+            base.Dispose(disposing);
+        }
     }
 }
