@@ -11,7 +11,7 @@ Public Class Datenbank
     ' Datei
     Private Shared _DBName As String = "Kassenbuch.sdf"
     Private Shared _AppDataPath As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.CommonApplicationData)
-    Private Shared _Folder As String = String.Format("{0}\WELVALIX Cyvedor Datensysteme GmbH\Kassenbuch\", _AppDataPath)
+    Private Shared _Folder As String = String.Format("{0}\WELVALIX Cyvedor Datensysteme GmbH\Kassenbuch\", _AppDataPath).Replace("\"c, IO.Path.DirectorySeparatorChar)
     Private Shared _Path As String = String.Format("{0}{1}", _Folder, _DBName)
     'Connection-String
     Private Shared _ConnStr As String = "DataSource=" & _Path
@@ -55,7 +55,7 @@ Public Class Datenbank
                 Form1.Close()
             End If
         Catch ex1 As SqlCeException
-            frmPasswort.ShowDialog()
+            If frmPasswort.ShowDialog() <> DialogResult.OK Then Form1.Close()
         Catch ex2 As Exception
         End Try
     End Sub
