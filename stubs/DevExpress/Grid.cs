@@ -55,7 +55,7 @@ namespace DevExpress.XtraGrid
     public class GridColumnSummaryItemCollection : Collection<GridColumnSummaryItem>
     {
         internal GridColumn Column;
-        public void AddRange(GridColumnSummaryItem[] items) { foreach (var i in items) Add(i); }
+        public void AddRange(GridSummaryItem[] items) { foreach (var i in items) Add((GridColumnSummaryItem)i); }
         protected override void InsertItem(int index, GridColumnSummaryItem item) { base.InsertItem(index, item); Changed(); }
         protected override void RemoveItem(int index) { base.RemoveItem(index); Changed(); }
         protected override void ClearItems() { base.ClearItems(); Changed(); }
