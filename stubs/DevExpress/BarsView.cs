@@ -18,7 +18,9 @@ namespace DevExpress.XtraBars
         public const int RowHeight = 22;
         public readonly BarItemLink Link;
         public readonly Control Control;
-        public readonly bool Large;
+        /// <summary>The item may be shown large (RibbonStyle Large); Large is how it is shown now.</summary>
+        public readonly bool CanBeLarge;
+        public bool Large { get; private set; }
         readonly Func<bool> ownerEnabled;
         readonly Action relayout;
         readonly ToolTip tip;
@@ -29,7 +31,7 @@ namespace DevExpress.XtraBars
 
         public LinkView(BarItemLink link, bool large, Func<bool> ownerEnabled, Action relayout, ToolTip tip)
         {
-            Link = link; Large = large; this.ownerEnabled = ownerEnabled; this.relayout = relayout; this.tip = tip;
+            Link = link; CanBeLarge = Large = large; this.ownerEnabled = ownerEnabled; this.relayout = relayout; this.tip = tip;
             switch (link.Item)
             {
                 case BarEditItem be:
@@ -48,6 +50,7 @@ namespace DevExpress.XtraBars
                     break;
                 case BarCheckItem ci:
                     var cb = new CheckBox { AutoCheck = false, Appearance = large ? Appearance.Button : Appearance.Normal, TextAlign = ContentAlignment.MiddleCenter, FlatStyle = FlatStyle.Flat };
+                    cb.FlatAppearance.CheckedBackColor = Color.FromArgb(255, 214, 120);
                     cb.Click += (s, e) => ci.OnClick(Link);
                     Control = cb;
                     break;
@@ -91,6 +94,14 @@ namespace DevExpress.XtraBars
         }
 
         public bool Visible => Item.Visibility != BarItemVisibility.Never;
+
+        public void SetLarge(bool large)
+        {
+            if (Large == large) return;
+            Large = large;
+            if (Control is CheckBox cb) cb.Appearance = large ? Appearance.Button : Appearance.Normal;
+            Update();
+        }
 
         /// <summary>Shows the item's current state.</summary>
         public void Update()

@@ -183,7 +183,7 @@ namespace DevExpress.XtraEditors
     {
         protected override RepositoryItem CreateProperties() => new RepositoryItemTextEdit();
         public new RepositoryItemTextEdit Properties => (RepositoryItemTextEdit)base.Properties;
-        protected TextBox TextBox => (TextBox)inner;
+        protected TextBox TextBox => inner as TextBox;
 
         protected override Control CreateInnerControl()
         {
@@ -228,7 +228,7 @@ namespace DevExpress.XtraEditors
         protected virtual string EditText => EditValue == null || EditValue is DBNull ? "" : Convert.ToString(EditValue);
 
         public override void SelectAll() { TextBox.SelectAll(); }
-        public new string Text { get => TextBox.Text; set => EditValue = value; }
+        public new string Text { get => inner.Text; set => EditValue = value; }
     }
 
     public class MemoEdit : TextEdit
@@ -269,10 +269,13 @@ namespace DevExpress.XtraEditors
         {
             if (buttonPanel == null || !(base.Properties is RepositoryItemButtonEdit p)) return;
             buttonPanel.Controls.Clear();
-            foreach (var eb in p.Buttons)
+            for (int i = 0; i < p.Buttons.Count; i++)
             {
+                var eb = p.Buttons[i];
                 if (!ShowsButton(eb)) continue;
-                var b = new Button { Width = 20, Height = 20, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false, Text = GlyphText(eb) };
+                bool dropDown = IsDropDownButton(eb);
+                var b = new Button { Width = 20, Height = 20, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false, Text = dropDown ? "" : GlyphText(eb) };
+                if (dropDown) b.Paint += (s, e) => e.Graphics.FillPolygon(SystemBrushes.ControlText, new[] { new Point(5, 8), new Point(14, 8), new Point(9, 13) });
                 var eButton = eb;
                 b.Click += (s, e) => OnButtonPressed(eButton);
                 buttonPanel.Controls.Add(b);
@@ -282,17 +285,20 @@ namespace DevExpress.XtraEditors
         {
             switch (b.Kind)
             {
-                case ButtonPredefines.Combo: case ButtonPredefines.DropDown: case ButtonPredefines.Down: return "▾";
-                case ButtonPredefines.Ellipsis: return "…";
+                case ButtonPredefines.Combo: case ButtonPredefines.DropDown: case ButtonPredefines.Down: return "v";
+                case ButtonPredefines.Ellipsis: return "...";
                 case ButtonPredefines.Plus: return "+";
                 case ButtonPredefines.Minus: return "-";
-                case ButtonPredefines.Close: case ButtonPredefines.Delete: case ButtonPredefines.Clear: return "×";
-                case ButtonPredefines.Up: case ButtonPredefines.SpinUp: return "▴";
-                case ButtonPredefines.Left: case ButtonPredefines.SpinLeft: return "◂";
-                case ButtonPredefines.Right: case ButtonPredefines.SpinRight: return "▸";
+                case ButtonPredefines.Close: case ButtonPredefines.Delete: case ButtonPredefines.Clear: return "x";
+                case ButtonPredefines.Up: case ButtonPredefines.SpinUp: return "^";
+                case ButtonPredefines.Left: case ButtonPredefines.SpinLeft: return "<";
+                case ButtonPredefines.Right: case ButtonPredefines.SpinRight: return ">";
                 default: return b.Caption ?? "";
             }
         }
+
+        /// <summary>True for the button that opens a popup editor's drop-down: a Combo or DropDown button, or its first button.</summary>
+        protected virtual bool IsDropDownButton(EditorButton b) => false;
 
         protected virtual void OnButtonPressed(EditorButton button)
         {
@@ -361,8 +367,11 @@ namespace DevExpress.XtraEditors
         protected override void OnButtonPressed(EditorButton button)
         {
             base.OnButtonPressed(button);
-            if (button.Kind == ButtonPredefines.Combo || button.Kind == ButtonPredefines.DropDown) ShowPopup();
+            if (IsDropDownButton(button)) ShowPopup();
         }
+
+        protected override bool IsDropDownButton(EditorButton b)
+            => b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown || (Properties.Buttons.Count > 0 && Properties.Buttons[0] == b);
 
         protected override void OnKeyDown(KeyEventArgs e)
         {
@@ -416,19 +425,65 @@ namespace DevExpress.XtraEditors
         protected override Popup.PopupBaseForm CreatePopupForm()
         {
             var f = new Popup.PopupBaseForm(this);
-            var cal = new MonthCalendar { MaxSelectionCount = 1 };
-            if (EditValue is DateTime d) cal.SetDate(d);
-            cal.DateSelected += (s, e) => { EditValue = e.Start; ClosePopup(); };
+            var cal = new CalendarView { Dock = DockStyle.Fill };
+            cal.DateSelected += (s, e) => { EditValue = cal.Date; ClosePopup(); };
             f.Controls.Add(cal);
-            f.ClientSize = cal.Size;
+            f.ClientSize = cal.PreferredSize;
             return f;
         }
 
         public override void ShowPopup()
         {
-            if (PopupWindow != null && !PopupWindow.IsDisposed && EditValue is DateTime d)
-                foreach (Control c in PopupWindow.Controls) if (c is MonthCalendar cal) cal.SetDate(d);
             base.ShowPopup();
+            if (PopupWindow != null) foreach (Control c in PopupWindow.Controls) if (c is CalendarView cal) cal.Date = EditValue is DateTime d ? d : DateTime.Today;
+        }
+    }
+
+    /// <summary>A month of days to pick from; the arrows in the header change the month.</summary>
+    internal class CalendarView : Control
+    {
+        const int Cell = 26, Head = 24;
+        DateTime date = DateTime.Today, month;
+        public event EventHandler DateSelected;
+        public CalendarView() { DoubleBuffered = true; BackColor = SystemColors.Window; month = new DateTime(date.Year, date.Month, 1); }
+        public DateTime Date { get => date; set { date = value.Date; month = new DateTime(date.Year, date.Month, 1); Invalidate(); } }
+        public override Size GetPreferredSize(Size proposed) => new Size(7 * Cell + 2, Head + 7 * Cell + 2);
+        DateTime FirstShown => month.AddDays(-(((int)month.DayOfWeek + 6) % 7));
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            var g = e.Graphics;
+            var culture = CultureInfo.CurrentCulture;
+            TextRenderer.DrawText(g, month.ToString("MMMM yyyy", culture), Font, new Rectangle(0, 0, Width, Head), ForeColor);
+            TextRenderer.DrawText(g, "<", Font, new Rectangle(0, 0, Cell, Head), ForeColor);
+            TextRenderer.DrawText(g, ">", Font, new Rectangle(Width - Cell, 0, Cell, Head), ForeColor);
+            for (int i = 0; i < 7; i++)
+                TextRenderer.DrawText(g, culture.DateTimeFormat.GetShortestDayName((DayOfWeek)((i + 1) % 7)), Font, new Rectangle(i * Cell, Head, Cell, Cell), SystemColors.GrayText);
+            var d = FirstShown;
+            for (int r = 1; r <= 6; r++)
+                for (int c = 0; c < 7; c++, d = d.AddDays(1))
+                {
+                    var rect = new Rectangle(c * Cell, Head + r * Cell, Cell, Cell);
+                    if (d == date) g.FillRectangle(SystemBrushes.Highlight, rect);
+                    var color = d == date ? SystemColors.HighlightText : d.Month == month.Month ? ForeColor : SystemColors.GrayText;
+                    TextRenderer.DrawText(g, d.Day.ToString(), Font, rect, color);
+                }
+        }
+
+        protected override void OnMouseClick(MouseEventArgs e)
+        {
+            base.OnMouseClick(e);
+            if (e.Y < Head)
+            {
+                if (e.X < Cell) month = month.AddMonths(-1);
+                else if (e.X > Width - Cell) month = month.AddMonths(1);
+                Invalidate();
+                return;
+            }
+            int r = (e.Y - Head) / Cell, c = e.X / Cell;
+            if (r < 1 || r > 6 || c > 6) return;
+            date = FirstShown.AddDays((r - 1) * 7 + c);
+            DateSelected?.Invoke(this, EventArgs.Empty);
         }
     }
 
@@ -446,7 +501,7 @@ namespace DevExpress.XtraEditors
             c.TextChanged += (s, e) => { if (!UpdatingInner && c.Focused && c.DropDownStyle == ComboBoxStyle.DropDown && c.SelectedIndex < 0) { IsModified = true; SetEditValue(c.Text, true); } };
             return c;
         }
-        protected override bool ShowsButton(EditorButton b) => b.Visible && b.Kind != ButtonPredefines.Combo && b.Kind != ButtonPredefines.DropDown;
+        protected override bool ShowsButton(EditorButton b) => base.ShowsButton(b) && !IsDropDownButton(b);
 
         protected override void OnPropertiesChanged()
         {

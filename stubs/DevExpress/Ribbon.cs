@@ -261,15 +261,19 @@ namespace DevExpress.XtraBars.Ribbon
             groupArea.Controls.Clear();
             if (selectedPage != null)
                 foreach (RibbonPageGroup g in selectedPage.Groups)
-                    if (g.Visible) groupViews.Add(new GroupView(g, groupArea, RequestRelayout, toolTip));
+                    if (g.Visible) groupViews.Add(new GroupView(g, groupArea, RequestRelayout, toolTip, Manager));
             LayoutGroups();
             ResumeLayout();
         }
 
+        /// <summary>Places the groups side by side; when they do not fit, large items are shown small.</summary>
         void LayoutGroups()
         {
             int x = 2;
-            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height) + 2;
+            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height, false) + 2;
+            if (x <= groupArea.Width) return;
+            x = 2;
+            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height, true) + 2;
         }
         protected override void OnResize(EventArgs e) { base.OnResize(e); if (IsHandleCreated) LayoutGroups(); }
 
@@ -332,13 +336,14 @@ namespace DevExpress.XtraBars.Ribbon
             readonly Label caption = new Label { AutoSize = false, TextAlign = ContentAlignment.MiddleCenter, Dock = DockStyle.Bottom, Height = CaptionHeight };
             public readonly List<LinkView> Links = new List<LinkView>();
 
-            public GroupView(RibbonPageGroup group, Control parent, Action relayout, ToolTip tip)
+            public GroupView(RibbonPageGroup group, Control parent, Action relayout, ToolTip tip, BarManager manager)
             {
                 this.group = group;
                 caption.Text = group.Text;
                 panel.Controls.Add(caption);
                 foreach (var link in group.ItemLinks)
                 {
+                    if (link.Item.Manager == null) link.Item.Manager = manager;
                     bool large = (link.Item.RibbonStyle & RibbonItemStyles.Large) != 0 && !(link.Item is BarEditItem) && !(link.Item is BarStaticItem);
                     var lv = new LinkView(link, large, () => group.Enabled, relayout, tip);
                     Links.Add(lv);
@@ -347,13 +352,14 @@ namespace DevExpress.XtraBars.Ribbon
                 parent.Controls.Add(panel);
             }
 
-            /// <summary>Places the group at x and returns its right edge.</summary>
-            public int Layout(int x, int height)
+            /// <summary>Places the group at x and returns its right edge; compact shows large items small.</summary>
+            public int Layout(int x, int height, bool compact)
             {
                 int cx = 3, row = 0, colWidth = 0;
                 foreach (var lv in Links)
                 {
                     if (!lv.Visible) continue;
+                    lv.SetLarge(lv.CanBeLarge && !compact);
                     if (lv.Large)
                     {
                         if (row > 0) { cx += colWidth + 3; row = 0; colWidth = 0; }
