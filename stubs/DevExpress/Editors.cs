@@ -172,19 +172,40 @@ namespace DevExpress.XtraEditors
         public virtual void SelectAll() { }
         public virtual bool DoValidate() => true;
         public bool IsModified { get; set; }
+
+        bool ownerReadOnly;
+        /// <summary>Set by an owner (a ribbon edit item with CanOpenEdit False): the value is shown but cannot be edited.</summary>
+        public bool OwnerReadOnly { get => ownerReadOnly; set { if (ownerReadOnly == value) return; ownerReadOnly = value; PropertiesOnChanged(this, EventArgs.Empty); } }
+        protected bool IsReadOnly => ownerReadOnly || properties.ReadOnly;
     }
 
     public class TextEdit : BaseEdit
     {
         protected override RepositoryItem CreateProperties() => new RepositoryItemTextEdit();
         public new RepositoryItemTextEdit Properties => (RepositoryItemTextEdit)base.Properties;
-        protected TextBox TextBox => (TextBox)inner;
+        protected TextBox TextBox => inner as TextBox;
 
         protected override Control CreateInnerControl()
         {
             var t = new TextBox { BorderStyle = BorderStyle.FixedSingle };
-            t.TextChanged += (s, e) => { if (!UpdatingInner && t.Focused) { IsModified = true; SetEditValue(ParseText(t.Text), true); } };
+            t.TextChanged += (s, e) => { if (!UpdatingInner && t.Focused) { IsModified = true; if (CommitsWhileTyping) SetEditValue(ParseText(t.Text), true); } };
+            t.KeyDown += (s, e) => { if (e.KeyCode == Keys.Enter && !CommitsWhileTyping) CommitText(); };
             return t;
+        }
+
+        /// <summary>True: EditValue follows every keystroke; False: the text is taken on Enter or when the editor is left.</summary>
+        protected virtual bool CommitsWhileTyping => true;
+        /// <summary>Takes the typed text as the value.</summary>
+        public void CommitText()
+        {
+            if (IsModified && TextBox != null) SetEditValue(ParseText(TextBox.Text), true);
+            IsModified = false;
+            UpdateDisplay();
+        }
+        protected override void OnInnerLeave()
+        {
+            if (!CommitsWhileTyping) CommitText();
+            base.OnInnerLeave();
         }
 
         /// <summary>The value the typed text stands for; a text editor keeps the text.</summary>
@@ -196,7 +217,7 @@ namespace DevExpress.XtraEditors
             if (p == null || TextBox == null) return;
             TextBox.MaxLength = p.MaxLength > 0 ? p.MaxLength : 32767;
             TextBox.PasswordChar = p.PasswordChar;
-            TextBox.ReadOnly = p.ReadOnly || (p is RepositoryItemButtonEdit b && b.TextEditStyle != TextEditStyles.Standard);
+            TextBox.ReadOnly = IsReadOnly || (p is RepositoryItemButtonEdit b && b.TextEditStyle != TextEditStyles.Standard);
         }
 
         protected override void ShowValue()
@@ -207,7 +228,7 @@ namespace DevExpress.XtraEditors
         protected virtual string EditText => EditValue == null || EditValue is DBNull ? "" : Convert.ToString(EditValue);
 
         public override void SelectAll() { TextBox.SelectAll(); }
-        public new string Text { get => TextBox.Text; set => EditValue = value; }
+        public new string Text { get => inner.Text; set => EditValue = value; }
     }
 
     public class MemoEdit : TextEdit
@@ -242,16 +263,19 @@ namespace DevExpress.XtraEditors
         protected override void OnPropertiesChanged() { base.OnPropertiesChanged(); LoadButtons(); }
 
         /// <summary>Buttons this editor draws itself (a combo box has its own drop-down arrow).</summary>
-        protected virtual bool ShowsButton(EditorButton b) => b.Visible;
+        protected virtual bool ShowsButton(EditorButton b) => b.Visible && !IsReadOnly;
 
         void LoadButtons()
         {
             if (buttonPanel == null || !(base.Properties is RepositoryItemButtonEdit p)) return;
             buttonPanel.Controls.Clear();
-            foreach (var eb in p.Buttons)
+            for (int i = 0; i < p.Buttons.Count; i++)
             {
+                var eb = p.Buttons[i];
                 if (!ShowsButton(eb)) continue;
-                var b = new Button { Width = 20, Height = 20, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false, Text = GlyphText(eb) };
+                bool dropDown = IsDropDownButton(eb);
+                var b = new Button { Width = 20, Height = 20, Margin = Padding.Empty, FlatStyle = FlatStyle.Flat, TabStop = false, Text = dropDown ? "" : GlyphText(eb) };
+                if (dropDown) b.Paint += (s, e) => e.Graphics.FillPolygon(SystemBrushes.ControlText, new[] { new Point(5, 8), new Point(14, 8), new Point(9, 13) });
                 var eButton = eb;
                 b.Click += (s, e) => OnButtonPressed(eButton);
                 buttonPanel.Controls.Add(b);
@@ -261,17 +285,20 @@ namespace DevExpress.XtraEditors
         {
             switch (b.Kind)
             {
-                case ButtonPredefines.Combo: case ButtonPredefines.DropDown: case ButtonPredefines.Down: return "▾";
-                case ButtonPredefines.Ellipsis: return "…";
+                case ButtonPredefines.Combo: case ButtonPredefines.DropDown: case ButtonPredefines.Down: return "v";
+                case ButtonPredefines.Ellipsis: return "...";
                 case ButtonPredefines.Plus: return "+";
                 case ButtonPredefines.Minus: return "-";
-                case ButtonPredefines.Close: case ButtonPredefines.Delete: case ButtonPredefines.Clear: return "×";
-                case ButtonPredefines.Up: case ButtonPredefines.SpinUp: return "▴";
-                case ButtonPredefines.Left: case ButtonPredefines.SpinLeft: return "◂";
-                case ButtonPredefines.Right: case ButtonPredefines.SpinRight: return "▸";
+                case ButtonPredefines.Close: case ButtonPredefines.Delete: case ButtonPredefines.Clear: return "x";
+                case ButtonPredefines.Up: case ButtonPredefines.SpinUp: return "^";
+                case ButtonPredefines.Left: case ButtonPredefines.SpinLeft: return "<";
+                case ButtonPredefines.Right: case ButtonPredefines.SpinRight: return ">";
                 default: return b.Caption ?? "";
             }
         }
+
+        /// <summary>True for the button that opens a popup editor's drop-down: a Combo or DropDown button, or its first button.</summary>
+        protected virtual bool IsDropDownButton(EditorButton b) => false;
 
         protected virtual void OnButtonPressed(EditorButton button)
         {
@@ -320,7 +347,7 @@ namespace DevExpress.XtraEditors
 
         public virtual void ShowPopup()
         {
-            if (IsPopupOpen || Properties.ReadOnly) return;
+            if (IsPopupOpen || IsReadOnly) return;
             if (popupForm == null || popupForm.IsDisposed) popupForm = CreatePopupForm();
             if (popupForm == null) return;
             var p = PointToScreen(new Point(0, Height));
@@ -340,8 +367,11 @@ namespace DevExpress.XtraEditors
         protected override void OnButtonPressed(EditorButton button)
         {
             base.OnButtonPressed(button);
-            if (button.Kind == ButtonPredefines.Combo || button.Kind == ButtonPredefines.DropDown) ShowPopup();
+            if (IsDropDownButton(button)) ShowPopup();
         }
+
+        protected override bool IsDropDownButton(EditorButton b)
+            => b.Kind == ButtonPredefines.Combo || b.Kind == ButtonPredefines.DropDown || (Properties.Buttons.Count > 0 && Properties.Buttons[0] == b);
 
         protected override void OnKeyDown(KeyEventArgs e)
         {
@@ -380,11 +410,12 @@ namespace DevExpress.XtraEditors
         }
 
         protected override string EditText => EditValue is DateTime d ? d.ToShortDateString() : base.EditText;
+        protected override bool CommitsWhileTyping => false;
 
         protected override void OnKeyDown(KeyEventArgs e)
         {
             base.OnKeyDown(e);
-            if (e.Handled || e.Alt || (e.KeyCode != Keys.Up && e.KeyCode != Keys.Down)) return;
+            if (e.Handled || e.Alt || IsReadOnly || (e.KeyCode != Keys.Up && e.KeyCode != Keys.Down)) return;
             e.Handled = true;
             var se = new SpinEventArgs(e.KeyCode == Keys.Up);
             Spin?.Invoke(this, se);
@@ -394,19 +425,65 @@ namespace DevExpress.XtraEditors
         protected override Popup.PopupBaseForm CreatePopupForm()
         {
             var f = new Popup.PopupBaseForm(this);
-            var cal = new MonthCalendar { MaxSelectionCount = 1 };
-            if (EditValue is DateTime d) cal.SetDate(d);
-            cal.DateSelected += (s, e) => { EditValue = e.Start; ClosePopup(); };
+            var cal = new CalendarView { Dock = DockStyle.Fill };
+            cal.DateSelected += (s, e) => { EditValue = cal.Date; ClosePopup(); };
             f.Controls.Add(cal);
-            f.ClientSize = cal.Size;
+            f.ClientSize = cal.PreferredSize;
             return f;
         }
 
         public override void ShowPopup()
         {
-            if (PopupWindow != null && !PopupWindow.IsDisposed && EditValue is DateTime d)
-                foreach (Control c in PopupWindow.Controls) if (c is MonthCalendar cal) cal.SetDate(d);
             base.ShowPopup();
+            if (PopupWindow != null) foreach (Control c in PopupWindow.Controls) if (c is CalendarView cal) cal.Date = EditValue is DateTime d ? d : DateTime.Today;
+        }
+    }
+
+    /// <summary>A month of days to pick from; the arrows in the header change the month.</summary>
+    internal class CalendarView : Control
+    {
+        const int Cell = 26, Head = 24;
+        DateTime date = DateTime.Today, month;
+        public event EventHandler DateSelected;
+        public CalendarView() { DoubleBuffered = true; BackColor = SystemColors.Window; month = new DateTime(date.Year, date.Month, 1); }
+        public DateTime Date { get => date; set { date = value.Date; month = new DateTime(date.Year, date.Month, 1); Invalidate(); } }
+        public override Size GetPreferredSize(Size proposed) => new Size(7 * Cell + 2, Head + 7 * Cell + 2);
+        DateTime FirstShown => month.AddDays(-(((int)month.DayOfWeek + 6) % 7));
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            var g = e.Graphics;
+            var culture = CultureInfo.CurrentCulture;
+            TextRenderer.DrawText(g, month.ToString("MMMM yyyy", culture), Font, new Rectangle(0, 0, Width, Head), ForeColor);
+            TextRenderer.DrawText(g, "<", Font, new Rectangle(0, 0, Cell, Head), ForeColor);
+            TextRenderer.DrawText(g, ">", Font, new Rectangle(Width - Cell, 0, Cell, Head), ForeColor);
+            for (int i = 0; i < 7; i++)
+                TextRenderer.DrawText(g, culture.DateTimeFormat.GetShortestDayName((DayOfWeek)((i + 1) % 7)), Font, new Rectangle(i * Cell, Head, Cell, Cell), SystemColors.GrayText);
+            var d = FirstShown;
+            for (int r = 1; r <= 6; r++)
+                for (int c = 0; c < 7; c++, d = d.AddDays(1))
+                {
+                    var rect = new Rectangle(c * Cell, Head + r * Cell, Cell, Cell);
+                    if (d == date) g.FillRectangle(SystemBrushes.Highlight, rect);
+                    var color = d == date ? SystemColors.HighlightText : d.Month == month.Month ? ForeColor : SystemColors.GrayText;
+                    TextRenderer.DrawText(g, d.Day.ToString(), Font, rect, color);
+                }
+        }
+
+        protected override void OnMouseClick(MouseEventArgs e)
+        {
+            base.OnMouseClick(e);
+            if (e.Y < Head)
+            {
+                if (e.X < Cell) month = month.AddMonths(-1);
+                else if (e.X > Width - Cell) month = month.AddMonths(1);
+                Invalidate();
+                return;
+            }
+            int r = (e.Y - Head) / Cell, c = e.X / Cell;
+            if (r < 1 || r > 6 || c > 6) return;
+            date = FirstShown.AddDays((r - 1) * 7 + c);
+            DateSelected?.Invoke(this, EventArgs.Empty);
         }
     }
 
@@ -424,13 +501,14 @@ namespace DevExpress.XtraEditors
             c.TextChanged += (s, e) => { if (!UpdatingInner && c.Focused && c.DropDownStyle == ComboBoxStyle.DropDown && c.SelectedIndex < 0) { IsModified = true; SetEditValue(c.Text, true); } };
             return c;
         }
-        protected override bool ShowsButton(EditorButton b) => b.Visible && b.Kind != ButtonPredefines.Combo && b.Kind != ButtonPredefines.DropDown;
+        protected override bool ShowsButton(EditorButton b) => base.ShowsButton(b) && !IsDropDownButton(b);
 
         protected override void OnPropertiesChanged()
         {
             var p = base.Properties as RepositoryItemComboBox;
             if (p == null || Combo == null) return;
             Combo.DropDownStyle = p.TextEditStyle == TextEditStyles.Standard && !p.ReadOnly ? ComboBoxStyle.DropDown : ComboBoxStyle.DropDownList;
+            Combo.Enabled = !OwnerReadOnly;
             Combo.BeginUpdate();
             Combo.Items.Clear();
             foreach (var o in p.Items) Combo.Items.Add(o);
@@ -476,7 +554,7 @@ namespace DevExpress.XtraEditors
             Num.Maximum = limits ? p.MaxValue : decimal.MaxValue;
             Num.Increment = p.Increment;
             Num.DecimalPlaces = p.IsFloatValue ? 2 : 0;
-            Num.ReadOnly = p.ReadOnly;
+            Num.ReadOnly = IsReadOnly;
         }
         protected override void ShowValue()
         {
@@ -507,7 +585,7 @@ namespace DevExpress.XtraEditors
         {
             if (Box == null || !(base.Properties is RepositoryItemCheckEdit p)) return;
             Box.Text = p.Caption;
-            Box.Enabled = !p.ReadOnly;
+            Box.Enabled = !IsReadOnly;
         }
         protected override void ShowValue() { Box.Checked = Checked; }
         protected override void OnEditValueChanged(EventArgs e)
