@@ -26,7 +26,7 @@ Public Class ListOfDatensatz
         Dim newDatensatz As DataRow = CType(Form1.GridControl1.DataSource, DataTable).NewRow
 
         With newDatensatz
-            .copyValuesToNewRow(focRow)
+            focRow.copyValuesToNewRow(newDatensatz)
             If .isNewBuchungszeileAndNotInTempList Then
                 selectedBuchungsnummer = GetNewIndex()
                 newDatensatz.Item("Buchungsnummer") = selectedBuchungsnummer

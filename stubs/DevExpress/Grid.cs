@@ -52,11 +52,11 @@ namespace DevExpress.XtraGrid
     }
 
     /// <summary>The footer items of a column; a change repaints the footer.</summary>
-    public class GridColumnSummaryItemCollection : Collection<GridColumnSummaryItem>
+    public class GridColumnSummaryItemCollection : Collection<GridSummaryItem>
     {
         internal GridColumn Column;
-        public void AddRange(GridSummaryItem[] items) { foreach (var i in items) Add((GridColumnSummaryItem)i); }
-        protected override void InsertItem(int index, GridColumnSummaryItem item) { base.InsertItem(index, item); Changed(); }
+        public void AddRange(GridSummaryItem[] items) { foreach (var i in items) Add(i); }
+        protected override void InsertItem(int index, GridSummaryItem item) { base.InsertItem(index, item); Changed(); }
         protected override void RemoveItem(int index) { base.RemoveItem(index); Changed(); }
         protected override void ClearItems() { base.ClearItems(); Changed(); }
         void Changed() => Column?.View?.OnDataChanged();
