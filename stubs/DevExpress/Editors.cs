@@ -183,7 +183,7 @@ namespace DevExpress.XtraEditors
     {
         protected override RepositoryItem CreateProperties() => new RepositoryItemTextEdit();
         public new RepositoryItemTextEdit Properties => (RepositoryItemTextEdit)base.Properties;
-        protected TextBox TextBox => (TextBox)inner;
+        protected TextBox TextBox => inner as TextBox;
 
         protected override Control CreateInnerControl()
         {
