@@ -3,7 +3,8 @@
 // A view shows the rows of its GridControl's DataSource (a DataTable or a list of objects) through
 // its columns; a field the source lacks is unbound (computed from UnboundExpression or kept per row).
 // Row handles are positions in the shown (filtered, sorted) rows; negative handles are the special
-// rows (the auto filter row). An in-place editor is made from the column's repository item; its
+// rows: the auto filter row and the new row that AddNewRow makes, which is shown last and joins the
+// source (and RowCount) when the focus leaves it or the next new row is added. An in-place editor is made from the column's repository item; its
 // value is checked by ValidatingEditor and posted to the row, which raises CellValueChanged.
 using System;
 using System.Collections;
@@ -88,6 +89,7 @@ namespace DevExpress.XtraGrid
     public class GridControl : Control, ISupportInitialize
     {
         internal const int InvalidRowHandle = int.MinValue;
+        internal const int NewItemRowHandle = int.MinValue + 1;
         internal const int AutoFilterRowHandle = int.MinValue + 2;
 
         BaseView mainView;
@@ -320,6 +322,7 @@ namespace DevExpress.XtraGrid.Views.Base
         object dataSource;
         DataTable boundTable;
         List<object> rows = new List<object>();
+        object newRow;
         readonly Dictionary<object, Dictionary<string, object>> unboundValues = new Dictionary<object, Dictionary<string, object>>();
         readonly Dictionary<object, Dictionary<GridColumn, string>> cellErrors = new Dictionary<object, Dictionary<GridColumn, string>>();
         internal readonly Dictionary<GridColumn, string> FilterValues = new Dictionary<GridColumn, string>();
@@ -362,11 +365,12 @@ namespace DevExpress.XtraGrid.Views.Base
             get => focusedRowHandle;
             set
             {
-                if (value != GridControl.AutoFilterRowHandle && (value < 0 || value >= rows.Count))
-                    value = rows.Count == 0 ? GridControl.InvalidRowHandle : Math.Max(0, Math.Min(value, rows.Count - 1));
                 if (value == focusedRowHandle) return;
                 if (ActiveEditor != null && !CloseEditor(false)) return;
-                SetFocusedRow(value);
+                if (focusedRowHandle == GridControl.NewItemRowHandle) CommitNewRow();
+                if (value != GridControl.AutoFilterRowHandle && !(value == GridControl.NewItemRowHandle && newRow != null) && (value < 0 || value >= rows.Count))
+                    value = rows.Count == 0 ? GridControl.InvalidRowHandle : Math.Max(0, Math.Min(value, rows.Count - 1));
+                if (value != focusedRowHandle) SetFocusedRow(value);
             }
         }
 
@@ -381,7 +385,26 @@ namespace DevExpress.XtraGrid.Views.Base
         }
 
         public int RowCount => rows.Count;
-        public bool IsLastRow => rows.Count > 0 && focusedRowHandle == rows.Count - 1;
+        public bool IsLastRow => newRow != null ? focusedRowHandle == GridControl.NewItemRowHandle : rows.Count > 0 && focusedRowHandle == rows.Count - 1;
+
+        /// <summary>The shown rows in order: the source rows, then the new row.</summary>
+        internal int DisplayCount => rows.Count + (newRow != null ? 1 : 0);
+        internal int HandleAt(int position) => position < rows.Count ? position : GridControl.NewItemRowHandle;
+        internal int PositionOf(int handle) => handle == GridControl.NewItemRowHandle ? (newRow != null ? rows.Count : -1) : handle;
+
+        /// <summary>Adds the new row to the source; it keeps the focus under its new handle.</summary>
+        void CommitNewRow()
+        {
+            if (newRow == null) return;
+            var row = newRow;
+            newRow = null;
+            if (boundTable != null) boundTable.Rows.Add((DataRow)row);
+            else ((IList)dataSource).Add(row);
+            rows.Add(row);
+            if (focusedRowHandle == GridControl.NewItemRowHandle) focusedRowHandle = rows.Count - 1;
+            if (EditingRowHandle == GridControl.NewItemRowHandle) EditingRowHandle = rows.Count - 1;
+            OnDataChanged();
+        }
 
         public event CellValueChangedEventHandler CellValueChanged;
         public event EventHandler ColumnFilterChanged;
@@ -405,6 +428,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (boundTable != null) { boundTable.ColumnChanged += TableChanged; boundTable.RowChanged += TableRowChanged; }
             unboundValues.Clear();
             cellErrors.Clear();
+            newRow = null;
             if (Columns.Count == 0 && OptionsBehavior.AutoPopulateColumns) PopulateColumns();
             BuildRows();
             int prev = focusedRowHandle;
@@ -491,7 +515,7 @@ namespace DevExpress.XtraGrid.Views.Base
             }
         }
 
-        internal object RowAt(int handle) => handle >= 0 && handle < rows.Count ? rows[handle] : null;
+        internal object RowAt(int handle) => handle == GridControl.NewItemRowHandle ? newRow : handle >= 0 && handle < rows.Count ? rows[handle] : null;
         internal int HandleOf(object row) => rows.IndexOf(row);
 
         /// <summary>The value of a field of a row: from the table or the object, else unbound.</summary>
@@ -607,21 +631,11 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void AddNewRow()
         {
             if (ActiveEditor != null && !CloseEditor(false)) return;
-            object row;
-            if (boundTable != null)
-            {
-                var r = boundTable.NewRow();
-                boundTable.Rows.Add(r);
-                row = r;
-            }
-            else if (dataSource is IList list && ItemType() != null)
-            {
-                row = Activator.CreateInstance(ItemType());
-                list.Add(row);
-            }
+            CommitNewRow();
+            if (boundTable != null) newRow = boundTable.NewRow();
+            else if (dataSource is IList && ItemType() != null) newRow = Activator.CreateInstance(ItemType());
             else return;
-            rows.Add(row);
-            SetFocusedRow(rows.Count - 1);
+            SetFocusedRow(GridControl.NewItemRowHandle);
             OnDataChanged();
         }
 
@@ -629,7 +643,7 @@ namespace DevExpress.XtraGrid.Views.Base
         {
             FindText = filter ?? "";
             BuildRows();
-            FocusedRowHandle = focusedRowHandle;
+            FixFocus();
         }
 
         public virtual void ClearColumnsFilter()
@@ -637,7 +651,7 @@ namespace DevExpress.XtraGrid.Views.Base
             if (FilterValues.Count == 0) return;
             FilterValues.Clear();
             BuildRows();
-            FocusedRowHandle = focusedRowHandle;
+            FixFocus();
             RaiseColumnFilterChanged();
         }
 
@@ -666,7 +680,15 @@ namespace DevExpress.XtraGrid.Views.Base
         public virtual void RefreshData()
         {
             BuildRows();
-            if (RowAt(focusedRowHandle) == null && focusedRowHandle != GridControl.AutoFilterRowHandle) FocusedRowHandle = focusedRowHandle;
+            FixFocus();
+        }
+
+        /// <summary>Moves the focus onto a shown row when its row is gone.</summary>
+        void FixFocus()
+        {
+            if (RowAt(focusedRowHandle) != null || focusedRowHandle == GridControl.AutoFilterRowHandle) return;
+            int h = rows.Count == 0 ? GridControl.InvalidRowHandle : Math.Max(0, Math.Min(focusedRowHandle, rows.Count - 1));
+            if (h != focusedRowHandle) SetFocusedRow(h);
         }
 
         public override void LayoutChanged() { OnLayoutChanged(); RefreshData(); }

@@ -58,6 +58,7 @@ namespace DevExpress.XtraEditors
             popup.Show();
             popup.BringToFront();
             PlacePopup();
+            inner.Focus();
         }
 
         public override void ClosePopup()
@@ -163,6 +164,7 @@ namespace DevExpress.XtraEditors
 
         protected override bool ProcessCmdKey(ref Message msg, Keys keyData)
         {
+           
             if (IsPopupOpen)
             {
                 switch (keyData)
@@ -189,11 +191,24 @@ namespace DevExpress.XtraEditors
             return base.ProcessCmdKey(ref msg, keyData);
         }
 
+        /// <summary>While a text is typed the box keeps it; the list may take the focus for a moment.</summary>
+        protected override void OnInnerEnter()
+        {
+            if (!textTyped) base.OnInnerEnter();
+        }
+
+        /// <summary>Leaving the editor (not for the list) ends the typing.</summary>
         protected override void OnInnerLeave()
         {
-            DoValidate();
-            ClosePopup();
-            base.OnInnerLeave();
+            var form = FindForm();
+            if (form == null || !form.IsHandleCreated) return;
+            form.BeginInvoke((Action)(() =>
+            {
+                if (IsDisposed || inner.Focused || (popup != null && popup.ContainsFocus)) return;
+                DoValidate();
+                ClosePopup();
+                UpdateDisplay();
+            }));
         }
 
         protected override void Dispose(bool disposing)

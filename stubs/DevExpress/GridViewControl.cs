@@ -94,13 +94,13 @@ namespace DevExpress.XtraGrid.Views.Grid
         void UpdateScroll()
         {
             int visible = VisibleRowCount;
-            vScroll.Visible = view.RowCount > visible;
+            vScroll.Visible = view.DisplayCount > visible;
             if (vScroll.Visible)
             {
                 vScroll.LargeChange = visible;
-                vScroll.Maximum = view.RowCount - 1;
+                vScroll.Maximum = view.DisplayCount - 1;
             }
-            topRow = Math.Max(0, Math.Min(topRow, view.RowCount - visible));
+            topRow = Math.Max(0, Math.Min(topRow, view.DisplayCount - visible));
             if (vScroll.Visible && vScroll.Value != topRow) vScroll.Value = topRow;
         }
 
@@ -109,7 +109,7 @@ namespace DevExpress.XtraGrid.Views.Grid
         Rectangle CellBounds(int handle, GridColumn col)
         {
             var c = ColumnBounds(col);
-            int y = handle == GridControl.AutoFilterRowHandle ? FilterTop : RowsTop + (handle - topRow) * RowHeight;
+            int y = handle == GridControl.AutoFilterRowHandle ? FilterTop : RowsTop + (view.PositionOf(handle) - topRow) * RowHeight;
             return new Rectangle(c.X, y, c.Width, RowHeight);
         }
 
@@ -119,15 +119,16 @@ namespace DevExpress.XtraGrid.Views.Grid
             col = layout.Where(l => p.X >= l.Value.Left && p.X < l.Value.Right).Select(l => l.Key).FirstOrDefault();
             if (view.OptionsView.ShowAutoFilterRow && p.Y >= FilterTop && p.Y < RowsTop) return GridControl.AutoFilterRowHandle;
             if (p.Y < RowsTop || p.Y >= RowsBottom) return GridControl.InvalidRowHandle;
-            int h = topRow + (p.Y - RowsTop) / RowHeight;
-            return h < view.RowCount ? h : GridControl.InvalidRowHandle;
+            int pos = topRow + (p.Y - RowsTop) / RowHeight;
+            return pos < view.DisplayCount ? view.HandleAt(pos) : GridControl.InvalidRowHandle;
         }
 
         void EnsureVisible(int handle)
         {
-            if (handle < 0) return;
-            if (handle < topRow) topRow = handle;
-            else if (handle >= topRow + VisibleRowCount) topRow = handle - VisibleRowCount + 1;
+            int pos = view.PositionOf(handle);
+            if (pos < 0) return;
+            if (pos < topRow) topRow = pos;
+            else if (pos >= topRow + VisibleRowCount) topRow = pos - VisibleRowCount + 1;
             UpdateScroll();
         }
 
@@ -224,8 +225,8 @@ namespace DevExpress.XtraGrid.Views.Grid
                         var v = view.GetRowCellValue(GridControl.AutoFilterRowHandle, l.Key.FieldName) as string;
                         g.DrawString(string.IsNullOrEmpty(v) ? "" : v, Font, SystemBrushes.ControlText, Inset(r), fmt);
                     }
-                int last = Math.Min(view.RowCount, topRow + VisibleRowCount + 1);
-                for (int h = topRow; h < last; h++) PaintRow(g, h, grid, fmt);
+                int last = Math.Min(view.DisplayCount, topRow + VisibleRowCount + 1);
+                for (int pos = topRow; pos < last; pos++) PaintRow(g, view.HandleAt(pos), grid, fmt);
                 if (view.OptionsView.ShowFooter)
                 {
                     var fr = new Rectangle(area.X, RowsBottom, area.Width, FooterHeight);
@@ -269,7 +270,16 @@ namespace DevExpress.XtraGrid.Views.Grid
                     var font = cond != null && cond.Appearance.Options.UseFont ? cond.Appearance.Font : Font;
                     var fore = cond != null && cond.Appearance.Options.UseForeColor ? cond.Appearance.ForeColor : ForeColor;
                     fmt.Alignment = value is double || value is decimal || value is int || value is long || value is float ? StringAlignment.Far : StringAlignment.Near;
-                    using (var b = new SolidBrush(fore)) g.DrawString(view.GetDisplayText(row, col), font, b, Inset(r), fmt);
+                    string text = view.GetDisplayText(row, col);
+                    var inset = Inset(r);
+                    using (var b = new SolidBrush(fore)) g.DrawString(text, font, b, inset, fmt);
+                    if (font.Strikeout && text.Length > 0)
+                    {
+                        // libgdiplus draws no strikeout, so the line is drawn here
+                        int w = Math.Min(inset.Width, (int)g.MeasureString(text, font).Width);
+                        int x = fmt.Alignment == StringAlignment.Far ? inset.Right - w : inset.X;
+                        using (var p = new Pen(fore)) g.DrawLine(p, x, r.Y + r.Height / 2, x + w, r.Y + r.Height / 2);
+                    }
                     fmt.Alignment = StringAlignment.Near;
                 }
                 if (view.GetCellError(row, col) != null)
@@ -389,11 +399,11 @@ namespace DevExpress.XtraGrid.Views.Grid
                     return base.ProcessCmdKey(ref msg, keyData);
             }
             if (editing && !view.CloseEditor(true)) return true;
-            int rowBefore = view.FocusedRowHandle;
+            var rowBefore = view.RowAt(view.FocusedRowHandle);
             var ke = new KeyEventArgs(keyData);
             view.GridControl?.RaiseProcessGridKey(ke);
             if (ke.Handled) return true;
-            if (view.FocusedRowHandle != rowBefore && (key == Keys.Tab || key == Keys.Enter))
+            if (view.RowAt(view.FocusedRowHandle) != rowBefore && (key == Keys.Tab || key == Keys.Enter))
             {
                 view.FocusCell(view.FocusedRowHandle, view.FocusableColumns().FirstOrDefault());
                 return true;
@@ -417,9 +427,11 @@ namespace DevExpress.XtraGrid.Views.Grid
         void MoveRow(int delta)
         {
             int h = view.FocusedRowHandle;
-            if (h == GridControl.AutoFilterRowHandle) { if (delta > 0 && view.RowCount > 0) view.FocusCell(0, null); return; }
-            if (h + delta < 0 && view.OptionsView.ShowAutoFilterRow) { view.FocusCell(GridControl.AutoFilterRowHandle, null); return; }
-            view.FocusCell(Math.Max(0, Math.Min(view.RowCount - 1, h + delta)), null);
+            if (view.DisplayCount == 0) return;
+            if (h == GridControl.AutoFilterRowHandle) { if (delta > 0) view.FocusCell(view.HandleAt(0), null); return; }
+            int pos = view.PositionOf(h) + delta;
+            if (pos < 0 && view.OptionsView.ShowAutoFilterRow) { view.FocusCell(GridControl.AutoFilterRowHandle, null); return; }
+            view.FocusCell(view.HandleAt(Math.Max(0, Math.Min(view.DisplayCount - 1, pos))), null);
         }
 
         void MoveColumn(int delta, bool wrap)
@@ -430,8 +442,9 @@ namespace DevExpress.XtraGrid.Views.Grid
             int h = view.FocusedRowHandle;
             if (i >= cols.Count || i < 0)
             {
-                if (!wrap || h < 0 || h + delta < 0 || h + delta >= view.RowCount) return;
-                h += delta;
+                int pos = view.PositionOf(h) + delta;
+                if (!wrap || view.PositionOf(h) < 0 || pos < 0 || pos >= view.DisplayCount) return;
+                h = view.HandleAt(pos);
                 i = delta > 0 ? 0 : cols.Count - 1;
             }
             view.FocusCell(h, cols[i]);
