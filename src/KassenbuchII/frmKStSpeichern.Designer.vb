@@ -87,7 +87,7 @@ Partial Class frmKStSpeichern
         Me.MinimizeBox = False
         Me.Name = "frmKStSpeichern"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Kostenstelle"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -87,7 +87,7 @@ Partial Class frmMwStSatz
         Me.MinimizeBox = False
         Me.Name = "frmMwStSatz"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "MwSt-Satz aktualisieren"
         Me.ResumeLayout(False)
         Me.PerformLayout()
