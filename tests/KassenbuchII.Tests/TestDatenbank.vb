@@ -100,7 +100,7 @@ Friend Module TestDatenbank
             bereit.WaitOne()
         End If
         Dim fehler As Exception = Nothing
-        _UI.Invoke(New MethodInvoker(Sub()
+        Dim fertig = _UI.BeginInvoke(New MethodInvoker(Sub()
                                          Try
                                              körper()
                                          Catch ex As Exception
@@ -109,6 +109,8 @@ Friend Module TestDatenbank
                                              Dialoge.beenden()
                                          End Try
                                      End Sub))
+        ' Ein unbeantworteter Dialog hielte den Test sonst für immer an.
+        If Not fertig.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("Offen: " & String.Join(" | ", Dialoge.Gezeigt))
         If fehler IsNot Nothing Then Throw New Exception(fehler.Message, fehler)
     End Sub
 End Module
@@ -142,11 +144,19 @@ Friend Class Dialoge
         _Offen.Clear()
     End Sub
 
+    Private Shared Sub verborgen(sender As Object, e As EventArgs)
+        Dim f = DirectCast(sender, Form)
+        If f.Visible Then Exit Sub
+        _Offen.Remove(f)
+        RemoveHandler f.VisibleChanged, AddressOf verborgen
+    End Sub
+
     Private Shared Sub _Timer_Tick(sender As Object, e As EventArgs) Handles _Timer.Tick
-        _Offen.RemoveAll(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             If f.Modal AndAlso f.Visible AndAlso Not _Offen.Contains(f) AndAlso _Aktionen.Count > 0 Then
+                ' Ein wieder gezeigtes Fenster (die Standardinstanzen) ist wieder neu.
                 _Offen.Add(f)
+                AddHandler f.VisibleChanged, AddressOf verborgen
                 ' Eine Meldung hält ihren Text in einem Feld, ein Dialog in seinen Steuerelementen.
                 Dim texte = f.GetType.GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))
                 Gezeigt.Add(f.Text & ": " & String.Join(" ", texte.Concat(f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
