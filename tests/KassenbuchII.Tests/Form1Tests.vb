@@ -21,6 +21,16 @@ Public Class Form1Tests
         Next
     End Sub
 
+    ''' <summary>Löscht die Zeilen mit diesen Werten nacheinander, jede Rückfrage und Meldung mit OK.</summary>
+    Private Shared Sub löscheMitOK(ByVal view As DevExpress.XtraGrid.Views.Base.ColumnView, ByVal feld As String, ByVal knopf As DevExpress.XtraBars.BarButtonItem, ParamArray werte() As String)
+        Dialoge.Gezeigt.Clear()
+        For Each wert In werte
+            fokussiere(view, feld, wert)
+            Dialoge.antworte(Dialoge.mit(DialogResult.OK), Dialoge.mit(DialogResult.OK))
+            knopf.PerformClick()
+        Next
+    End Sub
+
     Private Shared Function kstNamen() As String()
         Return ListOfKostenstelle.loadFromDB.Select(Function(k) k.Name).ToArray
     End Function
@@ -86,12 +96,7 @@ Public Class Form1Tests
                   kst.Add("Lager", "30")
                   Call New ListOfKonto().Add("Miete", 0, "4210", kst(0).KStNummer)
                   Dim f = seite(hauptfenster(), Global.My.MyProject.Forms.Form1.rpKostenstelle)
-                  Dialoge.Gezeigt.Clear()
-                  For Each name In {"Filiale Nord", "Lager"}
-                      fokussiere(f.GridView4, "Name", name)
-                      Dialoge.antworte(Dialoge.mit(DialogResult.OK), Dialoge.mit(DialogResult.OK))
-                      f.btnKStLöschen.PerformClick()
-                  Next
+                  löscheMitOK(f.GridView4, "Name", f.btnKStLöschen, "Filiale Nord", "Lager")
                   fokussiere(f.GridView4, "Name", "Keine")
                   Dialoge.antworte(Dialoge.mit(DialogResult.OK))
                   f.btnKStLöschen.PerformClick()
@@ -113,12 +118,7 @@ Public Class Form1Tests
                   konten.Add("Miete", 0, "4210", 1)
                   buche(kb, #3/5/2024#, "Porto", 0, 0, 5, kontonr:=konten(0).Kontonummer)
                   Dim f = seite(hauptfenster(), Global.My.MyProject.Forms.Form1.rpBuchungskonto)
-                  Dialoge.Gezeigt.Clear()
-                  For Each bez In {"Porto", "Miete"}
-                      fokussiere(f.GridView3, "Bezeichnung", bez)
-                      Dialoge.antworte(Dialoge.mit(DialogResult.OK), Dialoge.mit(DialogResult.OK))
-                      f.btnKontolöschen.PerformClick()
-                  Next
+                  löscheMitOK(f.GridView3, "Bezeichnung", f.btnKontolöschen, "Porto", "Miete")
 
                   Assert.Equal({"Porto"}, ListOfKonto.loadFromDB.Select(Function(k) k.Bezeichnung))
                   Assert.Contains("Buchungen für das Buchungskonto existieren", Dialoge.Gezeigt(1))
