@@ -1,0 +1,330 @@
+// Stand-in for the ReportViewer control (Microsoft.Reporting.WinForms), written for this project.
+// The real control is a report renderer that lays data out by an .rdlc definition; none ships here.
+// This plain stand-in needs no .rdlc: the viewer shows the report's parameters and the rows of each
+// data source as plain tables, and LocalReport renders the same tables as pages for printing.
+using System;
+using System.Collections;
+using System.Collections.Generic;
+using System.Collections.ObjectModel;
+using System.ComponentModel;
+using System.Drawing;
+using System.Linq;
+using System.Windows.Forms;
+
+namespace Microsoft.Reporting.WinForms
+{
+    public sealed class ReportParameter
+    {
+        public ReportParameter(string name, string value)
+        {
+            Name = name;
+            Value = value;
+        }
+
+        public string Name { get; }
+        public string Value { get; }
+    }
+
+    public sealed class ReportDataSource
+    {
+        public ReportDataSource() { }
+
+        public ReportDataSource(string name, object value)
+        {
+            Name = name;
+            Value = value;
+        }
+
+        public string Name { get; set; }
+        /// <summary>A BindingSource, DataTable, DataView or other list whose rows the report shows.</summary>
+        public object Value { get; set; }
+
+        /// <summary>Column names and the rows' values of the bound list.</summary>
+        internal void Read(out PropertyDescriptor[] columns, out List<object[]> rows)
+        {
+            IList list = Value == null ? new object[0] : ListBindingHelper.GetList(Value) as IList ?? new object[0];
+            columns = ListBindingHelper.GetListItemProperties(list).Cast<PropertyDescriptor>()
+                .Where(p => !typeof(IList).IsAssignableFrom(p.PropertyType)).ToArray();
+            rows = new List<object[]>();
+            foreach (object item in list)
+            {
+                PropertyDescriptor[] cols = columns;
+                rows.Add(cols.Select(c => c.GetValue(item)).ToArray());
+            }
+        }
+    }
+
+    public sealed class ReportDataSourceCollection : Collection<ReportDataSource>
+    {
+        public ReportDataSource this[string name]
+        {
+            get { return this.FirstOrDefault(d => d.Name == name); }
+        }
+    }
+
+    public sealed class LocalReport
+    {
+        readonly List<ReportParameter> parameters = new List<ReportParameter>();
+
+        /// <summary>Name of the report definition; the stand-in only shows it as the title.</summary>
+        public string ReportEmbeddedResource { get; set; }
+
+        public ReportDataSourceCollection DataSources { get; } = new ReportDataSourceCollection();
+
+        /// <summary>Sets each parameter, replacing an earlier value of the same name.</summary>
+        public void SetParameters(IEnumerable<ReportParameter> values)
+        {
+            foreach (ReportParameter p in values)
+            {
+                parameters.RemoveAll(q => q.Name == p.Name);
+                parameters.Add(p);
+            }
+        }
+
+        internal IList<ReportParameter> Parameters { get { return parameters; } }
+
+        /// <summary>The report's name: the file name of ReportEmbeddedResource without namespace and extension.</summary>
+        public string DisplayName
+        {
+            get
+            {
+                string[] parts = (ReportEmbeddedResource ?? "").Split('.');
+                return parts.Length > 1 ? parts[parts.Length - 2] : parts[0];
+            }
+        }
+
+        /// <summary>
+        /// Lays the report out on pages of the size of bounds, draws page pageIndex (from 0) into
+        /// bounds on g and returns the number of pages.
+        /// </summary>
+        public int RenderPage(Graphics g, Rectangle bounds, int pageIndex)
+        {
+            List<List<PageLine>> pages = PageLayout.Build(this, g, bounds);
+            if (pageIndex < pages.Count)
+                PageLayout.Draw(g, bounds, pages[pageIndex], pageIndex, pages.Count);
+            PageLayout.Dispose(pages);
+            return pages.Count;
+        }
+
+        internal static string Format(object value)
+        {
+            if (value == null || value is DBNull)
+                return "";
+            if (value is DateTime)
+            {
+                DateTime d = (DateTime)value;
+                return d.TimeOfDay == TimeSpan.Zero ? d.ToString("d") : d.ToString("g");
+            }
+            if (value is double || value is decimal || value is float)
+                return Convert.ToDecimal(value).ToString("N2");
+            return value.ToString();
+        }
+
+        internal static bool IsNumber(Type t)
+        {
+            t = Nullable.GetUnderlyingType(t) ?? t;
+            return t.IsPrimitive && t != typeof(bool) && t != typeof(char) || t == typeof(decimal);
+        }
+    }
+
+    /// <summary>One printed line: a text or a table row.</summary>
+    sealed class PageLine
+    {
+        public string[] Cells;
+        public float[] Widths;
+        public bool[] Right;
+        public Font Font;
+        public bool Underline;
+    }
+
+    static class PageLayout
+    {
+        const float BaseSize = 8f;
+
+        public static List<List<PageLine>> Build(LocalReport report, Graphics g, Rectangle bounds)
+        {
+            List<PageLine> lines = new List<PageLine>();
+            Font title = new Font(FontFamily.GenericSansSerif, 12f, FontStyle.Bold);
+            Font heading = new Font(FontFamily.GenericSansSerif, 9f, FontStyle.Bold);
+            lines.Add(Text(report.DisplayName, title, bounds.Width));
+            AddTable(lines, g, bounds.Width, heading, "Parameter", new[] { "Parameter", "Wert" }, new[] { false, false },
+                report.Parameters.SelectMany(p => (p.Value ?? "").Split('\n').Select((v, i) => new[] { i == 0 ? p.Name : "", v })).ToList());
+            foreach (ReportDataSource source in report.DataSources)
+            {
+                PropertyDescriptor[] columns;
+                List<object[]> rows;
+                source.Read(out columns, out rows);
+                AddTable(lines, g, bounds.Width, heading, source.Name + " (" + rows.Count + ")",
+                    columns.Select(c => c.Name).ToArray(), columns.Select(c => LocalReport.IsNumber(c.PropertyType)).ToArray(),
+                    rows.Select(r => r.Select(LocalReport.Format).ToArray()).ToList());
+            }
+
+            // Break the lines into pages; a table row that starts a page repeats its table's header.
+            List<List<PageLine>> pages = new List<List<PageLine>> { new List<PageLine>() };
+            float footer = heading.GetHeight(g) * 1.5f, y = 0;
+            PageLine header = null;
+            foreach (PageLine line in lines)
+            {
+                if (line.Widths == null || line.Underline)
+                    header = line.Widths == null ? null : line;
+                float h = Height(line, g);
+                if (y + h > bounds.Height - footer && pages[pages.Count - 1].Count > 0)
+                {
+                    pages.Add(new List<PageLine>());
+                    y = 0;
+                    if (header != null && header != line)
+                    {
+                        pages[pages.Count - 1].Add(header);
+                        y += Height(header, g);
+                    }
+                }
+                pages[pages.Count - 1].Add(line);
+                y += h;
+            }
+            return pages;
+        }
+
+        static PageLine Text(string text, Font font, float width)
+        {
+            return new PageLine { Cells = new[] { text }, Font = font };
+        }
+
+        static void AddTable(List<PageLine> lines, Graphics g, float width, Font heading, string caption,
+            string[] columns, bool[] right, List<string[]> rows)
+        {
+            lines.Add(Text(" ", heading, width));
+            lines.Add(Text(caption, heading, width));
+            if (columns.Length == 0)
+                return;
+            // Column widths from the longest text; the font shrinks (down to half) until the table fits.
+            Font probe = new Font(FontFamily.GenericSansSerif, BaseSize);
+            float digit = g.MeasureString("0", probe).Width * 0.8f;
+            probe.Dispose();
+            float[] widths = columns.Select((c, i) => Math.Min(width / 3,
+                digit * (2 + Math.Max(c.Length, rows.Count == 0 ? 0 : rows.Max(r => r[i].Length))))).ToArray();
+            float scale = Math.Max(0.5f, Math.Min(1f, width / widths.Sum()));
+            Font font = new Font(FontFamily.GenericSansSerif, BaseSize * scale);
+            widths = widths.Select(w => w * scale).ToArray();
+            lines.Add(new PageLine { Cells = columns, Widths = widths, Right = right, Font = new Font(font, FontStyle.Bold), Underline = true });
+            foreach (string[] row in rows)
+                lines.Add(new PageLine { Cells = row, Widths = widths, Right = right, Font = font });
+        }
+
+        static float Height(PageLine line, Graphics g)
+        {
+            return line.Font.GetHeight(g) * 1.2f;
+        }
+
+        public static void Draw(Graphics g, Rectangle bounds, List<PageLine> page, int index, int count)
+        {
+            float y = bounds.Top;
+            using (StringFormat left = new StringFormat(StringFormatFlags.NoWrap) { Trimming = StringTrimming.EllipsisCharacter })
+            using (StringFormat right = new StringFormat(left) { Alignment = StringAlignment.Far })
+            {
+                foreach (PageLine line in page)
+                {
+                    float h = Height(line, g), x = bounds.Left;
+                    for (int i = 0; i < line.Cells.Length; i++)
+                    {
+                        float w = line.Widths == null ? bounds.Width : line.Widths[i];
+                        if (x >= bounds.Right)
+                            break;
+                        RectangleF cell = new RectangleF(x, y, Math.Min(w, bounds.Right - x), h);
+                        g.DrawString(line.Cells[i], line.Font, Brushes.Black, cell, line.Right != null && line.Right[i] ? right : left);
+                        x += w;
+                    }
+                    if (line.Underline)
+                        g.DrawLine(Pens.Black, bounds.Left, y + h, Math.Min(x, bounds.Right), y + h);
+                    y += h;
+                }
+                using (Font font = new Font(FontFamily.GenericSansSerif, BaseSize))
+                    g.DrawString("Seite " + (index + 1) + " von " + count, font, Brushes.Black,
+                        new RectangleF(bounds.Left, bounds.Bottom - font.GetHeight(g), bounds.Width, font.GetHeight(g)), right);
+            }
+        }
+
+        public static void Dispose(List<List<PageLine>> pages)
+        {
+            foreach (Font f in pages.SelectMany(p => p).Select(l => l.Font).Distinct())
+                f.Dispose();
+        }
+    }
+
+    /// <summary>
+    /// The viewer: the report's title, its parameters and each data source's rows as plain tables,
+    /// one under the other in a scrolling panel.
+    /// </summary>
+    public class ReportViewer : UserControl
+    {
+        readonly FlowLayoutPanel panel = new FlowLayoutPanel
+        {
+            Dock = DockStyle.Fill, AutoScroll = true, FlowDirection = FlowDirection.TopDown, WrapContents = false, BackColor = Color.White
+        };
+
+        public ReportViewer()
+        {
+            Controls.Add(panel);
+            panel.Resize += (s, e) => { foreach (Control c in panel.Controls) c.Width = Inner; };
+        }
+
+        public LocalReport LocalReport { get; } = new LocalReport();
+        public bool ShowRefreshButton { get; set; }
+        public bool ShowStopButton { get; set; }
+
+        int Inner { get { return Math.Max(100, panel.ClientSize.Width - SystemInformation.VerticalScrollBarWidth - 8); } }
+
+        /// <summary>Shows the report anew from its current data sources and parameters.</summary>
+        public void RefreshReport()
+        {
+            panel.SuspendLayout();
+            foreach (Control c in panel.Controls.Cast<Control>().ToList())
+                c.Dispose();
+            panel.Controls.Clear();
+            panel.Controls.Add(Caption(LocalReport.DisplayName, 12f));
+            DataGridView parameters = Grid();
+            parameters.Columns.Add("Parameter", "Parameter");
+            parameters.Columns.Add("Wert", "Wert");
+            parameters.Columns[1].DefaultCellStyle.WrapMode = DataGridViewTriState.True;
+            parameters.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells;
+            foreach (ReportParameter p in LocalReport.Parameters)
+                parameters.Rows.Add(p.Name, p.Value);
+            Add(parameters, LocalReport.Parameters.Count);
+            foreach (ReportDataSource source in LocalReport.DataSources)
+            {
+                PropertyDescriptor[] columns;
+                List<object[]> rows;
+                source.Read(out columns, out rows);
+                panel.Controls.Add(Caption(source.Name + " (" + rows.Count + ")", 9f));
+                DataGridView grid = Grid();
+                foreach (PropertyDescriptor c in columns)
+                    grid.Columns[grid.Columns.Add(c.Name, c.Name)].DefaultCellStyle.Alignment =
+                        LocalReport.IsNumber(c.PropertyType) ? DataGridViewContentAlignment.MiddleRight : DataGridViewContentAlignment.MiddleLeft;
+                foreach (object[] row in rows)
+                    grid.Rows.Add(row.Select(LocalReport.Format).ToArray());
+                Add(grid, rows.Count);
+            }
+            panel.ResumeLayout();
+        }
+
+        Label Caption(string text, float size)
+        {
+            return new Label { Text = text, Font = new Font(Font.FontFamily, size, FontStyle.Bold), AutoSize = false, Width = Inner, Height = (int)(size * 2.5) };
+        }
+
+        static DataGridView Grid()
+        {
+            return new DataGridView
+            {
+                ReadOnly = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false, RowHeadersVisible = false,
+                AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells, BackgroundColor = Color.White
+            };
+        }
+
+        void Add(DataGridView grid, int rows)
+        {
+            grid.Width = Inner;
+            grid.Height = Math.Min(420, grid.ColumnHeadersHeight + Math.Max(1, rows) * grid.RowTemplate.Height + SystemInformation.HorizontalScrollBarHeight + 4);
+            panel.Controls.Add(grid);
+        }
+    }
+}
