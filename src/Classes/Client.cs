@@ -309,7 +309,7 @@ namespace Classes
                     "@rev3, " +
                     "@maid, " +
                     "@quittung, " +
-                    "@unterz);";
+                    "@unter);";
                 // OLE DB binds these parameters by position, not by name, so the Add order must
                 // follow the VALUES list exactly.
                 db.cmd = new OleDbCommand(query, db.conn);

@@ -8,7 +8,7 @@ using System.Windows.Forms;
 
 using Microsoft.Reporting.WinForms;
 
-using ElveNia.Classes;
+using Classes;
 
 namespace ElveNia
 {

@@ -43,7 +43,7 @@ namespace Kassenbuch
         private Label lblHeader;
 
         public Client client = new Client(); // Client-Instanz wird erzeugt    
-        Booking booking = new Booking();
+        Classes.Booking booking = new Classes.Booking();
         Project project = new Project();
         Account account = new Account();     // Verbindung zum Kassenbuch (mit ADO.NET)
         Tax tax = new Tax();

@@ -5,7 +5,7 @@ using System.Data;
 using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
-using Kassenbuch.Classes;
+using Classes;
 using System.Data.Odbc;
 using System.Resources;
 using Kassenbuch.GUI;
@@ -25,8 +25,8 @@ namespace Kassenbuch
         public Form form = new Form();
         public Client client = new Client();
         public Person person = new Person();
-        public Booking booking = new Booking();
-        public StandardBooking std_booking = new StandardBooking();
+        public Classes.Booking booking = new Classes.Booking();
+        public Classes.StandardBooking std_booking = new Classes.StandardBooking();
         Project project = new Project();
         Donation donation = new Donation();
         Account account = new Account();
@@ -37,8 +37,8 @@ namespace Kassenbuch
         bool annulation;
         bool openBooking = false;
         bool isDonation;
-        Booking save_booking = new Booking();
-        StandardBooking save_std_booking = new StandardBooking();
+        Classes.Booking save_booking = new Classes.Booking();
+        Classes.StandardBooking save_std_booking = new Classes.StandardBooking();
         MonthCalendar calendarKalender = new MonthCalendar();        
         TextBox boxDatum;
         int selectStart;
@@ -206,7 +206,7 @@ namespace Kassenbuch
         /// </summary>
         private void CreateBooking()
         {
-            save_booking = new Booking();
+            save_booking = new Classes.Booking();
             save_booking.client = client;
             save_booking.person = person;
             save_booking.project = project;
@@ -216,7 +216,7 @@ namespace Kassenbuch
 
         private void CreateStandardBooking()
         {
-            save_std_booking = new StandardBooking();
+            save_std_booking = new Classes.StandardBooking();
             save_std_booking.client = client;
             save_std_booking.person = person;
             save_std_booking.project = project;
@@ -1414,7 +1414,7 @@ namespace Kassenbuch
 
                 if (!standard)
                 {
-                    Booking delete = new Booking();
+                    Classes.Booking delete = new Classes.Booking();
 
                     delete.Booking_id = Convert.ToInt64(dgvBuchen.CurrentCell.Value);
                     delete.DeleteSingle();
@@ -1422,7 +1422,7 @@ namespace Kassenbuch
                 }
                 else
                 {
-                    StandardBooking delete = new StandardBooking();
+                    Classes.StandardBooking delete = new Classes.StandardBooking();
 
                     delete.Booking_id = Convert.ToInt64(dgvBuchen.CurrentCell.Value);
                     delete.DeleteSingle();
@@ -1438,7 +1438,7 @@ namespace Kassenbuch
         #endregion
 
         #region save / information methods        
-        private void ShowInfo(Booking booking)
+        private void ShowInfo(Classes.Booking booking)
         {
              string info_msg = "Hinweis\r\n\r\n";
             int _count = 0;
@@ -1452,7 +1452,7 @@ namespace Kassenbuch
                 MessageBoxButtons.OK, MessageBoxIcon.Warning); 
         }
 
-        private void ShowInfo(StandardBooking booking)
+        private void ShowInfo(Classes.StandardBooking booking)
         {
              string info_msg = "Hinweis\r\n\r\n";
             int _count = 0;

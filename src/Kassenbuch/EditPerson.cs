@@ -14,6 +14,7 @@ namespace Kassenbuch
 
         public Classes.Client client = new Classes.Client();
         public Classes.Person person = new Classes.Person();
+        public string form = "";
         /// <summary>
         /// Only client and Person_id are copied from person. Every other field is filled from the
         /// controls on save.

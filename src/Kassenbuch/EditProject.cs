@@ -1,5 +1,5 @@
 using System.Collections.Generic;
-using Kassenbuch.Classes;
+using Classes;
 using System.Windows.Forms;
 
 namespace Kassenbuch

@@ -1,6 +1,6 @@
 namespace Kassenbuch
 {
-    using Kassenbuch.Classes;
+    using Classes;
     using System;
     using System.Collections.Generic;
     using System.ComponentModel;

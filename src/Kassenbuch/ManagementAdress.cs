@@ -593,7 +593,7 @@ namespace Kassenbuch
                 this.person.Person_id = Convert.ToInt64(this.dgvAdressen.CurrentCell.Value);
                 this.person.GetPerson();
 
-                OpenPerson frm = new OpenPerson();
+                EditPerson frm = new EditPerson();
                 // Hands over this.person itself. The next save replaces this.person, so the opened
                 // form keeps its own object.
                 frm.person = this.person;

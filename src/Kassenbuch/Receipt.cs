@@ -2,7 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Windows.Forms;
 
-using Kassenbuch.Classes;
+using Classes;
 using ElveNia;
 
 namespace Kassenbuch

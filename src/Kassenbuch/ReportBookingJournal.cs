@@ -11,11 +11,11 @@ namespace Kassenbuch
         /// Set this before the form is shown. Load hands it to the account and project helpers and
         /// reads the booking year from it.
         /// </summary>
-        public Classes.Client client = new Kassenbuch.Classes.Client();
+        public Classes.Client client = new Classes.Client();
 
-        Classes.Global global = new Kassenbuch.Classes.Global();
+        Classes.Global global = new Classes.Global();
 
-        Classes.Account account = new Kassenbuch.Classes.Account();
+        Classes.Account account = new Classes.Account();
         Classes.Project project = new Classes.Project();
 
         /// <summary>

@@ -1,7 +1,7 @@
 using System;
 using System.Linq;
 using System.Windows.Forms;
-using Kassenbuch.Classes;
+using Classes;
 
 namespace Kassenbuch
 {

@@ -278,8 +278,8 @@ namespace Kassenbuch {
         }
 
         #endregion
-        public Kassenbuch.Classes.Client client = new Kassenbuch.Classes.Client();
-        Kassenbuch.Classes.Account account = new Kassenbuch.Classes.Account();
+        public Classes.Client client = new Classes.Client();
+        Classes.Account account = new Classes.Account();
         System.Windows.Forms.MonthCalendar calendarKalender = new System.Windows.Forms.MonthCalendar();
         private System.Windows.Forms.Label label5;
         private System.Windows.Forms.Label label4;

@@ -1,4 +1,4 @@
-using Kassenbuch.Classes;
+using Classes;
 using System;
 using System.Linq;
 using System.Windows.Forms;

@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel;
 using System.Windows.Forms;
 using System.Linq;
-using Kassenbuch.Classes;
+using Classes;
 
 namespace Kassenbuch
 {

@@ -4,7 +4,7 @@ using System.Data;
 using System.Globalization;
 using System.Linq;
 using System.Windows.Forms;
-using Kassenbuch.Classes;
+using Classes;
 
 namespace Kassenbuch {
     public partial class StandardBooking : Form {

@@ -1,0 +1,53 @@
+using System.Configuration;
+
+namespace Kassenbuch.Properties
+{
+    // Benutzereinstellungen des Programms
+    internal sealed class Settings : ApplicationSettingsBase
+    {
+        // Pfad der BackEnd.mdb; leer heißt <Programmordner>\MDB\BackEnd.mdb
+        [UserScopedSetting, DefaultSettingValue("")]
+        public string BackEndConnect
+        {
+            get { return (string)this["BackEndConnect"]; }
+            set { this["BackEndConnect"] = value; }
+        }
+
+        // Dieser Rechner ist im Netz des Verbands
+        [UserScopedSetting, DefaultSettingValue("False")]
+        public bool InVPN
+        {
+            get { return (bool)this["InVPN"]; }
+            set { this["InVPN"] = value; }
+        }
+
+        // Seitenränder der Quittungen
+        [UserScopedSetting, DefaultSettingValue("0")]
+        public double ReceiptLeft
+        {
+            get { return (double)this["ReceiptLeft"]; }
+            set { this["ReceiptLeft"] = value; }
+        }
+
+        [UserScopedSetting, DefaultSettingValue("0")]
+        public double ReceiptRight
+        {
+            get { return (double)this["ReceiptRight"]; }
+            set { this["ReceiptRight"] = value; }
+        }
+
+        [UserScopedSetting, DefaultSettingValue("0")]
+        public double ReceiptTop
+        {
+            get { return (double)this["ReceiptTop"]; }
+            set { this["ReceiptTop"] = value; }
+        }
+
+        [UserScopedSetting, DefaultSettingValue("0")]
+        public double ReceiptBottom
+        {
+            get { return (double)this["ReceiptBottom"]; }
+            set { this["ReceiptBottom"] = value; }
+        }
+    }
+}
