@@ -9,8 +9,8 @@ namespace Classes
     public class FTP
     {
         private static string _lastFileName;          // Letzter Dateiname
-        private string _hostName = "203.0.113.10";           // Pfad des Servers
-        private string _alternateHostName = "10.0.0.137";  // local Pfad, falls der Server außerbetrieb ist
+        private string _hostName = new Kassenbuch.Properties.Settings().FtpHostName;           // Pfad des Servers
+        private string _alternateHostName = new Kassenbuch.Properties.Settings().FtpAlternateHostName;  // local Pfad, falls der Server außerbetrieb ist
         private string _userName = "ftpuser";          // username für ftp
         private string _password = "<FTP_PASSWORD>";       // Passwort für ftp
         private bool _firstTry = true;                 // Flag ob es der erste Verbindungsversuch ist für switch hostname
@@ -30,6 +30,7 @@ namespace Classes
                     Protocol = WinSCP.Protocol.Ftp,
                     FtpSecure = WinSCP.FtpSecure.ExplicitTls,
                     HostName = _hostName,
+                    PortNumber = new Kassenbuch.Properties.Settings().FtpPortNumber,
                     UserName = _userName,
                     Password = _password
 

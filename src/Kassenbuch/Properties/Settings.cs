@@ -49,5 +49,27 @@ namespace Kassenbuch.Properties
             get { return (double)this["ReceiptBottom"]; }
             set { this["ReceiptBottom"] = value; }
         }
+
+        // FTP-Server des Landesverbands für den Upload der Jahresabschlussdateien und der lokale Ausweichserver
+        [UserScopedSetting, DefaultSettingValue("203.0.113.10")]
+        public string FtpHostName
+        {
+            get { return (string)this["FtpHostName"]; }
+            set { this["FtpHostName"] = value; }
+        }
+
+        [UserScopedSetting, DefaultSettingValue("10.0.0.137")]
+        public string FtpAlternateHostName
+        {
+            get { return (string)this["FtpAlternateHostName"]; }
+            set { this["FtpAlternateHostName"] = value; }
+        }
+
+        [UserScopedSetting, DefaultSettingValue("21")]
+        public int FtpPortNumber
+        {
+            get { return (int)this["FtpPortNumber"]; }
+            set { this["FtpPortNumber"] = value; }
+        }
     }
 }
