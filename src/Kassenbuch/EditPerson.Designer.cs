@@ -31,6 +31,7 @@ namespace Kassenbuch
             this.lblHeader = new System.Windows.Forms.Label();
             this.tbxDatum = new System.Windows.Forms.TextBox();
             this.btnSave = new System.Windows.Forms.Button();
+            this.btnTakeOver = new System.Windows.Forms.Button();
             this.tabAdressen = new System.Windows.Forms.TabControl();
             this.tabAnlegen = new System.Windows.Forms.TabPage();
             this.tbxDistrict = new System.Windows.Forms.TextBox();
@@ -165,13 +166,24 @@ namespace Kassenbuch
             // 
             // flowLayoutPanel1
             // 
+            this.flowLayoutPanel1.Controls.Add(this.btnTakeOver);
             this.flowLayoutPanel1.Controls.Add(this.btnSave);
             this.flowLayoutPanel1.Controls.Add(this.btnDelete);
             this.flowLayoutPanel1.Controls.Add(this.btnClose);
             this.flowLayoutPanel1.Location = new System.Drawing.Point(9, 258);
             this.flowLayoutPanel1.Name = "flowLayoutPanel1";
-            this.flowLayoutPanel1.Size = new System.Drawing.Size(275, 44);
+            this.flowLayoutPanel1.Size = new System.Drawing.Size(366, 44);
             this.flowLayoutPanel1.TabIndex = 54;
+            // 
+            // btnTakeOver
+            // 
+            this.btnTakeOver.Name = "btnTakeOver";
+            this.btnTakeOver.Size = new System.Drawing.Size(85, 40);
+            this.btnTakeOver.TabIndex = 15;
+            this.btnTakeOver.Text = "Adresse übernehmen";
+            this.btnTakeOver.UseVisualStyleBackColor = true;
+            this.btnTakeOver.Visible = false;
+            this.btnTakeOver.Click += new System.EventHandler(this.btnTakeOver_Click);
             // 
             // btnDelete
             // 
@@ -461,6 +473,7 @@ namespace Kassenbuch
         private System.Windows.Forms.Label lblHeader;
         private System.Windows.Forms.TextBox tbxDatum;
         private System.Windows.Forms.Button btnSave;
+        private System.Windows.Forms.Button btnTakeOver;
         private System.Windows.Forms.TabControl tabAdressen;
         private System.Windows.Forms.TabPage tabAnlegen;
         private System.Windows.Forms.ComboBox cbxAnrede;

@@ -14,7 +14,16 @@ namespace Kassenbuch
 
         public Classes.Client client = new Classes.Client();
         public Classes.Person person = new Classes.Person();
+        /// <summary>
+        /// "booking", "standard" or "edit" when the address list was opened to pick an address for
+        /// that booking form; empty when it was opened to edit addresses.
+        /// </summary>
         public string form = "";
+        /// <summary>
+        /// The booking form that took over the address; it is shown instead of the address list
+        /// when this form closes.
+        /// </summary>
+        private Form target = null;
         /// <summary>
         /// Only client and Person_id are copied from person. Every other field is filled from the
         /// controls on save.
@@ -55,6 +64,23 @@ namespace Kassenbuch
             tbxStrasse.Text = person.Street;
             tbxVorname.Text = person.First_name;
             tbxDistrict.Text = person.District;
+            btnTakeOver.Visible = form != "";
+        }
+
+        /// <summary>
+        /// Hands the shown address to the booking form that asked for it, whose Activated handler
+        /// takes it over, and leaves the picking mode of the address list.
+        /// </summary>
+        private void btnTakeOver_Click(object sender, EventArgs e)
+        {
+            Main mainForm = (Main)this.MdiParent;
+            if (form == "booking") { mainForm.booking.person = person; target = mainForm.booking; }
+            if (form == "standard") { mainForm.standard.person = person; target = mainForm.standard; }
+            if (form == "edit") { mainForm.edit_booking.person = person; target = mainForm.edit_booking; }
+            mainForm.adress.form = "";
+            mainForm.adress.Hide();
+            mainForm.EnableAllChilds();
+            this.Close();
         }
 
         private void btnSave_Click(object sender, EventArgs e)
@@ -277,14 +303,14 @@ namespace Kassenbuch
 
         private void EditPerson_FormClosing(object sender, FormClosingEventArgs e)
         {
-            // Expects the form to be an MDI child of Main. The address form is reopened however
-            // this form closes.
+            // Expects the form to be an MDI child of Main. The address form is reopened unless an
+            // address was taken over, then the booking form comes back.
             Main mainForm = (Main)this.MdiParent;
             if (Convert.ToBoolean(mainForm.adress.Enabled) != true)
             {
                 mainForm.EnableAllChilds();
             }
-            mainForm.OpenForm(mainForm.adress);
+            mainForm.OpenForm(target ?? mainForm.adress);
         }
 
         /// <summary>

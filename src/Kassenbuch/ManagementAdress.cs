@@ -579,6 +579,7 @@ namespace Kassenbuch
             Main obj = (Main)parent;
             obj.EnableAllChilds();
             obj.CloseForm(this,e);
+            form = "";
         }
 
         private void dgvAdressen_CellDoubleClick(object sender, DataGridViewCellEventArgs e)
