@@ -16,12 +16,17 @@ namespace Classes
         // Tabelle "Zuwendung", Spalte "Donation", ohne den leeren Eintrag
         public DataSet GetDonationForList()
         {
+            return ListToDataSet("Zuwendung", "Donation", donations);
+        }
+
+        internal static DataSet ListToDataSet(string table, string column, List<string> entries)
+        {
             DataSet ds = new DataSet();
-            DataTable dt = ds.Tables.Add("Zuwendung");
-            dt.Columns.Add("Donation");
-            foreach (string donation in donations)
+            DataTable dt = ds.Tables.Add(table);
+            dt.Columns.Add(column);
+            foreach (string entry in entries)
             {
-                if (donation != "") dt.Rows.Add(donation);
+                if (entry != "") dt.Rows.Add(entry);
             }
             return ds;
         }

@@ -16,14 +16,7 @@ namespace Classes
         // Tabelle "Steuer", Spalte "Tax", ohne den leeren Eintrag
         public DataSet GetDonationForList()
         {
-            DataSet ds = new DataSet();
-            DataTable dt = ds.Tables.Add("Steuer");
-            dt.Columns.Add("Tax");
-            foreach (string tax in taxes)
-            {
-                if (tax != "") dt.Rows.Add(tax);
-            }
-            return ds;
+            return Donation.ListToDataSet("Steuer", "Tax", taxes);
         }
     }
 }
