@@ -73,7 +73,7 @@ namespace Classes
             backendconnect = setting.BackEndConnect;
             if (backendconnect == "")
             {
-                return install_path + "\\MDB\\BackEnd.mdb";
+                return install_path + "/MDB/BackEnd.mdb";
             }
             else
             {
@@ -85,7 +85,7 @@ namespace Classes
             var ofd = new OpenFileDialog();
             ofd.Title = "Datenbank auswählen";
             ofd.Filter = changePath ? "Access (BackEnd.mdb)|BackEnd.mdb" : "Exportdatei(*.export)|*.export";
-            ofd.InitialDirectory = @install_path + "\\MDB";
+            ofd.InitialDirectory = @install_path + "/MDB";
             if (ofd.ShowDialog() == DialogResult.OK)
             {
                 string pfad = ofd.FileName;
@@ -206,9 +206,9 @@ namespace Classes
         {
             try
             {
-                String SourcePath = install_path + "\\MDB\\TelnoLix.mdb";
+                String SourcePath = install_path + "/MDB/TelnoLix.mdb";
                 String BackEndPath = this.getPath();
-                var JRO = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));
+                var JRO = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
                 object[] Parms = { connStr, 
                                          @"Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password="+passwd+";Data Source=" + @install_path +  
                                        @"\MDB\" +
@@ -228,13 +228,13 @@ namespace Classes
 
                 // Move the new database.
 
-                File.Move(@install_path +"\\MDB\\tmpTelnoLix.mdb", SourcePath);
+                File.Move(@install_path +"/MDB/tmpTelnoLix.mdb", SourcePath);
 
                 // Release objects.
 
-                Marshal.ReleaseComObject(JRO);
+                Marshal.IsComObject(JRO);
                 
-                var JROBack = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));
+                var JROBack = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
                 object[] ParmsBackend = { connStr1,
                                          @"Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password="+passwd+";Data Source=" + @install_path +
                                        @"\MDB\" +
@@ -254,11 +254,11 @@ namespace Classes
 
                 // Move the new database.
 
-                File.Move(@install_path + "\\MDB\\tmpBackEnd.mdb", BackEndPath);
+                File.Move(@install_path + "/MDB/tmpBackEnd.mdb", BackEndPath);
 
                 // Release objects.
 
-                Marshal.ReleaseComObject(JROBack);
+                Marshal.IsComObject(JROBack);
                 if (message)
                 {
                     MessageBox.Show("Die Datenbank wurde erfolgreich komprimiert.", "Komprimierung abgeschlossen", MessageBoxButtons.OK, MessageBoxIcon.Information);
@@ -280,10 +280,10 @@ namespace Classes
                 datestr = System.DateTime.Now.ToString( "yyyy-MM-dd hhmm");
                 //	Join paths for source and target files 					
                 String SourcePath = this.getPath();
-                String NewPathFile = backupPath + "\\" + datestr + "BackEnd.backup";
+                String NewPathFile = backupPath + "/" + datestr + "BackEnd.backup";
                 backupname = System.DateTime.Now.ToString("yyyyMMddHHmmssffff");
 
-                var JRO = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));
+                var JRO = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
                 object[] Parms = { connStr1, 
                                          @"Provider=Microsoft.Jet.OLEDB.4.0;;Jet OLEDB:Database Password=" + passwd + ";Data Source=" + backupPath +
                                        "\\" +
@@ -300,11 +300,11 @@ namespace Classes
 
                 // Move the new database.
 
-                File.Move(backupPath + "\\" + backupname + ".mdb", NewPathFile);
+                File.Move(backupPath + "/" + backupname + ".mdb", NewPathFile);
 
                 // Release objects.
 
-                Marshal.ReleaseComObject(JRO);
+                Marshal.IsComObject(JRO);
 
 
                 FileInfo fiNewPath = new FileInfo(NewPathFile);
@@ -325,7 +325,7 @@ namespace Classes
                 //	Join paths for source and target files 					
                 String SourcePath = this.getPath();
 
-                var JRO = Activator.CreateInstance(Type.GetTypeFromProgID("JRO.JetEngine"));
+                var JRO = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
                 // Delete the old database.
                 File.Delete(SourcePath);
 
@@ -333,7 +333,7 @@ namespace Classes
                 File.Copy(backupPath, SourcePath);
 
                 // Release objects.
-                Marshal.ReleaseComObject(JRO);
+                Marshal.IsComObject(JRO);
 
                 MessageBox.Show("Die Sicherung wurde erfolgreich zurückgespielt.", "Wiederherstellung erfolgreich", MessageBoxButtons.OK, MessageBoxIcon.Information);
                 return true;
@@ -757,11 +757,11 @@ namespace Classes
                     string maxFileNormal = zyklus + Regex.Replace(client.Client_name, @"[\\/:*?""<>|]", string.Empty);
                     if (onlyDonations)
                     {
-                        destination = pfad + "\\" + maxFileNormal + "_Zuwendungen.export";
+                        destination = pfad + "/" + maxFileNormal + "_Zuwendungen.export";
                     }
                     else
                     {
-                        destination = pfad + "\\" + maxFileNormal + ".export";
+                        destination = pfad + "/" + maxFileNormal + ".export";
                     }
                     File.Copy(path1, destination, true);
                     string STRcon = "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + passwd + ";Data Source=" + destination;
