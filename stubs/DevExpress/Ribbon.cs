@@ -288,11 +288,12 @@ namespace DevExpress.XtraBars.Ribbon
         protected override void OnParentChanged(EventArgs e)
         {
             base.OnParentChanged(e);
-            var f = FindForm();
-            if (f == hookedForm) return;
-            if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
-            hookedForm = f;
-            if (f != null) { f.KeyPreview = true; f.KeyDown += FormKeyDown; }
+            hookedForm = FindForm();
+            if (hookedForm != null && shortcutFilter == null)
+            {
+                shortcutFilter = new ShortcutFilter(this);
+                Application.AddMessageFilter(shortcutFilter);
+            }
         }
 
         /// <summary>Every item reachable from the ribbon: its Items and the links of its pages.</summary>
@@ -303,16 +304,36 @@ namespace DevExpress.XtraBars.Ribbon
             foreach (var p in Pages) foreach (RibbonPageGroup g in p.Groups) foreach (var l in g.ItemLinks) if (seen.Add(l.Item)) yield return l.Item;
         }
 
-        void FormKeyDown(object sender, KeyEventArgs e)
+        /// <summary>Clicks the enabled item whose shortcut is keyData; True when there was one.</summary>
+        bool ProcessShortcut(Keys keyData)
         {
-            if (e.KeyData == Keys.None) return;
             foreach (var item in AllItems())
             {
-                if (!item.ItemShortcut.IsExist || item.ItemShortcut.Key != e.KeyData) continue;
+                if (!item.ItemShortcut.IsExist || item.ItemShortcut.Key != keyData) continue;
                 if (!item.Enabled || item.Visibility == BarItemVisibility.Never) continue;
-                e.Handled = true; e.SuppressKeyPress = true;
                 item.OnClick(null);
-                return;
+                return true;
+            }
+            return false;
+        }
+
+        ShortcutFilter shortcutFilter;
+
+        /// <summary>Sees the key presses of every control on the ribbon's form (a focused combo box does not pass them to the form's KeyPreview).</summary>
+        sealed class ShortcutFilter : IMessageFilter
+        {
+            const int WM_KEYDOWN = 0x100, WM_SYSKEYDOWN = 0x104;
+            readonly RibbonControl ribbon;
+            public ShortcutFilter(RibbonControl ribbon) { this.ribbon = ribbon; }
+            public bool PreFilterMessage(ref Message m)
+            {
+                if (m.Msg != WM_KEYDOWN && m.Msg != WM_SYSKEYDOWN) return false;
+                var form = ribbon.hookedForm;
+                if (form == null || !form.Enabled || ribbon.IsDisposed) return false;
+                var target = Control.FromHandle(m.HWnd);
+                if (target == null || target.FindForm() != form) return false;
+                var key = (Keys)((long)m.WParam & 0xFFFF) | Control.ModifierKeys;
+                return ribbon.ProcessShortcut(key);
             }
         }
 
@@ -321,7 +342,7 @@ namespace DevExpress.XtraBars.Ribbon
             if (disposing)
             {
                 LookAndFeel.UserLookAndFeel.Default.StyleChanged -= SkinChanged;
-                if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
+                if (shortcutFilter != null) Application.RemoveMessageFilter(shortcutFilter);
                 foreach (var gv in groupViews) gv.Dispose();
                 toolTip.Dispose();
             }
