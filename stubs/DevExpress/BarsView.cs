@@ -26,6 +26,7 @@ namespace DevExpress.XtraBars
         readonly ToolTip tip;
         readonly Label caption;
         readonly BaseEdit editor;
+        bool editorShown;
 
         BarItem Item => Link.Item;
 
@@ -41,8 +42,8 @@ namespace DevExpress.XtraBars
                     editor = be.Edit != null ? be.Edit.CreateEditor() : new TextEdit();
                     editor.SetEditValueSilently(be.EditValue);
                     editor.EditValueChanged += (s, e) => be.EditValue = editor.EditValue;
-                    editor.Enter += (s, e) => be.OnEditorShown(editor, Link);
-                    editor.Leave += (s, e) => be.OnEditorHidden(editor, Link);
+                    editor.Enter += (s, e) => { if (!editorShown) { editorShown = true; be.OnEditorShown(editor, Link); } };
+                    editor.Leave += (s, e) => { if (editorShown) { editorShown = false; be.OnEditorHidden(editor, Link); } };
                     be.EditValueShown += ShowEditValue;
                     panel.Controls.Add(caption);
                     panel.Controls.Add(editor);
@@ -142,7 +143,7 @@ namespace DevExpress.XtraBars
             if (Item is BarEditItem be)
             {
                 be.EditValueShown -= ShowEditValue;
-                if (editor.ContainsFocus) be.OnEditorHidden(editor, Link);
+                if (editorShown) be.OnEditorHidden(editor, Link);
             }
             Control.Dispose();
         }
