@@ -1,6 +1,7 @@
 // Replacement of DevExpress written for this project (KassenbuchII): the XtraReports object model
 // (report, bands, labels, tables, bindings, summaries, calculated fields, formatting rules, parameters)
-// (compile surface; the report engine is issue 6).
+// that the report designers build. CreateDocument hands the report to the plain stand-in renderer in
+// ReportsDocument.cs, which lays the bands out as text pages.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -167,7 +168,10 @@ namespace DevExpress.XtraReports.UI
         public bool Multiline { get; set; }
         public Font Font { get; set; }
         public PaddingInfo Padding { get; set; }
-        public TextAlignment TextAlignment { get; set; } = TextAlignment.TopLeft;
+        TextAlignment? textAlignment;
+        /// <summary>Unset, a control aligns its text as its parent does.</summary>
+        public TextAlignment TextAlignment { get => textAlignment ?? TextAlignment.TopLeft; set => textAlignment = value; }
+        internal bool HasTextAlignment => textAlignment.HasValue;
         public StylePriority StylePriority { get; } = new StylePriority();
         public XRControlCollection Controls { get; }
         public XRBindingCollection DataBindings { get; } = new XRBindingCollection();
@@ -244,6 +248,8 @@ namespace DevExpress.XtraReports.UI
         public Parameters.ParameterCollection Parameters { get; } = new Parameters.ParameterCollection();
         public object DataSource { get; set; }
         public string DataMember { get; set; }
+        /// <summary>A criteria expression a row must meet to be printed; parameters are written [Parameters.Name].</summary>
+        public string FilterString { get; set; } = "";
         public Margins Margins { get; set; } = new Margins(100, 100, 100, 100);
         public int PageHeight { get; set; } = 1100;
         public int PageWidth { get; set; } = 850;
@@ -252,8 +258,12 @@ namespace DevExpress.XtraReports.UI
         public ScriptLanguage ScriptLanguage { get; set; }
         public string Version { get; set; }
         public PrintingSystemBase PrintingSystem { get; } = new PrintingSystemBase();
-        public object GetCurrentColumnValue(string columnName) => null;
-        public void CreateDocument() { }
+        /// <summary>The layout running for this report, while its document or subreport is made.</summary>
+        internal ReportWriter Writer;
+        /// <summary>The value of a field or calculated field of the row being printed.</summary>
+        public object GetCurrentColumnValue(string columnName) => Writer?.Value(Writer.Row, columnName);
+        /// <summary>Lays the report out into the pages of its PrintingSystem.</summary>
+        public void CreateDocument() => ReportWriter.CreateDocument(this);
         public void BeginInit() { }
         public void EndInit() { }
     }
@@ -261,9 +271,14 @@ namespace DevExpress.XtraReports.UI
     public class ReportPrintTool : IDisposable
     {
         public ReportPrintTool(XtraReport report) : this(report, true) { }
-        public ReportPrintTool(XtraReport report, bool createDocument) { Report = report; }
+        public ReportPrintTool(XtraReport report, bool createDocument) { Report = report; if (createDocument) report.CreateDocument(); }
         public XtraReport Report { get; }
-        public void ShowRibbonPreview() { }
+        /// <summary>Shows the report in a window of its own with the preview ribbon.</summary>
+        public void ShowRibbonPreview()
+        {
+            if (!Report.PrintingSystem.IsCreated) Report.CreateDocument();
+            new XtraPrinting.Preview.PreviewForm(Report).Show();
+        }
         public void Dispose() { }
     }
 }
