@@ -49,10 +49,9 @@ Partial Public Class ReportMonatsübersicht
         End If
     End Sub
 
-    ''' <summary>
-    ''' Leere Hülle, bis das Issue "KassenbuchII: reports" die Vorschau schreibt.
-    ''' </summary>
     Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
+        dv.DocumentSource = Me
+        CreateDocument()
     End Sub
     Private Sub createKStLegende(listOfKSt As ListOfKostenstelle)
         ' With zero or one cost centre the legend is hidden and no rows are added.

@@ -604,6 +604,28 @@ Partial Public Class Form1
         e.Handled = True
     End Sub
 
+    ''' <summary>
+    ''' Another report kind or cash book sets the period by the rule of the page entry, and the new
+    ''' dates show the report. While the page is being entered (GridView6 not yet shown), the page
+    ''' entry sets the period itself.
+    ''' </summary>
+    Private Sub cmbBerichtsart_EditValueChanged(sender As Object, e As EventArgs) Handles cmbBerichtsart.EditValueChanged, cmbReportKB.EditValueChanged
+        If GridControl1.MainView IsNot GridView6 Then Exit Sub
+        If cmbBerichtsart.EditValue.ToString = "Monatsübersicht" Then
+            setReportDate(getZeitraum)
+        Else
+            setReportDate(getReportKB.Anfangsdatum, getReportKB.Enddatum)
+        End If
+    End Sub
+
+    Private Sub dteReport_EditValueChanged(sender As Object, e As EventArgs) Handles dteReportVon.EditValueChanged, dteReportBis.EditValueChanged
+        setReport()
+    End Sub
+
+    Private Sub dteReport_ShownEditor(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles dteReportVon.ShownEditor, dteReportBis.ShownEditor
+        AddHandler CType(e.Item.Manager.ActiveEditor, DateEdit).Spin, AddressOf dte_Spin
+    End Sub
+
 
     Private Sub checkToAbschließen()
         Dim reportKB As Kassenbuch = getReportKB()

@@ -54,8 +54,8 @@ Public Class ReportKStellenübersicht
     End Sub
 
     Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
-        Dim TheTool As New ReportPrintTool(Me, False)
-        TheTool.ShowRibbonPreview()
+        dv.DocumentSource = Me
+        CreateDocument()
     End Sub
 
 End Class

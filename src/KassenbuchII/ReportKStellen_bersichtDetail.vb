@@ -81,10 +81,9 @@ Public Class ReportKStellenübersichtDetail
         End If
     End Sub
 
-    ''' <summary>
-    ''' Leere Hülle, bis das Issue "KassenbuchII: reports" die Vorschau schreibt.
-    ''' </summary>
     Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
+        dv.DocumentSource = Me
+        CreateDocument()
     End Sub
 
 End Class

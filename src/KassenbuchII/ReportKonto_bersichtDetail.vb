@@ -90,9 +90,8 @@ Public Class ReportKontoübersichtDetail
     End Sub
 
     Public Sub showPrintPreview(dv As DevExpress.XtraPrinting.Preview.DocumentViewer, gDaten As Geschäftsdaten)
-        Dim rPrintTool = New DevExpress.XtraReports.UI.ReportPrintTool(Me)
-        rPrintTool.ShowRibbonPreview()
-
+        dv.DocumentSource = Me
+        CreateDocument()
     End Sub
 
     Private Sub createKStLegende(ByVal listofkst As ListOfKostenstelle)

@@ -1,13 +1,18 @@
+Imports DevExpress.XtraReports.Parameters
 Namespace KassenbuchII
 ''' <summary>
-''' Leere Hülle, bis das Issue "KassenbuchII: reports" den Bericht schreibt.
+''' The bookings of one cost centre (the parameter KStName that ReportKStellenübersichtDetail sets for
+''' each of its rows).
 ''' </summary>
 Public Class SubreportKStellenübersichtDetail
-    Inherits DevExpress.XtraReports.UI.XtraReport
+    Inherits SubreportBuchungen
 
-    Friend KStName As New DevExpress.XtraReports.Parameters.Parameter
-    Friend EinnahmeTotal As New DevExpress.XtraReports.Parameters.Parameter
-    Friend AusgabeTotal As New DevExpress.XtraReports.Parameters.Parameter
-    Friend Format As New DevExpress.XtraReports.Parameters.Parameter
+    Friend KStName As New Parameter With {.Name = "KStName", .Type = GetType(String), .Visible = False}
+
+    Public Sub New()
+        Parameters.Add(KStName)
+        FilterString = "[KStName] == [Parameters.KStName]"
+        setSpalte("Buchungskonto-Nr.", "BuchungskontoNr")
+    End Sub
 End Class
 End Namespace

@@ -1,14 +1,19 @@
+Imports DevExpress.XtraReports.Parameters
 Namespace KassenbuchII
 ''' <summary>
-''' Leere Hülle, bis das Issue "KassenbuchII: reports" den Bericht schreibt.
+''' The bookings of one Buchungskonto-Nr. and MwSt-Satz (the parameters BKontoNr and Steuersatz that
+''' ReportKontoübersichtDetail sets for each of its rows).
 ''' </summary>
 Public Class SubreportKontoübersichtDetail
-    Inherits DevExpress.XtraReports.UI.XtraReport
+    Inherits SubreportBuchungen
 
-    Friend BKontoNr As New DevExpress.XtraReports.Parameters.Parameter
-    Friend Steuersatz As New DevExpress.XtraReports.Parameters.Parameter
-    Friend EinnahmeTotal As New DevExpress.XtraReports.Parameters.Parameter
-    Friend AusgabeTotal As New DevExpress.XtraReports.Parameters.Parameter
-    Friend Format As New DevExpress.XtraReports.Parameters.Parameter
+    Friend BKontoNr As New Parameter With {.Name = "BKontoNr", .Type = GetType(String), .Visible = False}
+    Friend Steuersatz As New Parameter With {.Name = "Steuersatz", .Type = GetType(Double), .Visible = False}
+
+    Public Sub New()
+        Parameters.AddRange(New Parameter() {BKontoNr, Steuersatz})
+        FilterString = "Iif([BuchungskontoNr] == [Parameters.BKontoNr], [Steuersatz] == [Parameters.Steuersatz], False)"
+        setSpalte("KSt-Name", "KStName")
+    End Sub
 End Class
 End Namespace
