@@ -1,10 +1,9 @@
 Namespace KassenbuchII
 ''' <summary>
-''' Leere Hülle (Hilfe), bis das Issue "KassenbuchII: the missing dialogs" den Dialog schreibt.
+''' Zeigt die Kassenbuch-Hilfe (PdfViewer1). Form1 setzt Datei und Seite und zeigt das Fenster ohne
+''' Modus, so dass daneben weitergearbeitet werden kann.
 ''' </summary>
 Public Class frmHilfePDF
-    Inherits DevExpress.XtraEditors.XtraForm
 
-    Friend WithEvents PdfViewer1 As New DevExpress.XtraPdfViewer.PdfViewer
 End Class
 End Namespace
