@@ -31,6 +31,7 @@ namespace Classes
         private static string connStr1;
         private static string tempPath;
         private static string install_path;
+        internal static string InstallPath;
         private List<string> tables = new List<string>();
         private List<string> newTables = new List<string>();
         private static Kassenbuch.Properties.Settings setting;
@@ -56,7 +57,7 @@ namespace Classes
 
         public void init()
         {
-            install_path = Path.GetDirectoryName(Application.ExecutablePath);
+            install_path = InstallPath ?? Path.GetDirectoryName(Application.ExecutablePath);
             tempPath = Path.GetTempPath();
             path = "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + passwd + ";Data Source=" + install_path;
             mdb_path = "Provider=Microsoft.Jet.OLEDB.4.0;Jet OLEDB:Database Password=" + passwd + ";Data Source=" + getPath();

@@ -208,6 +208,17 @@ namespace Jet
                     : d.Contains("CHAR") || d.Contains("TEXT") || d.Contains("MEMO") ? typeof(string)
                     : null;
             }
+            // A name that more than one column has is qualified by its table, as Jet names
+            // the columns of SELECT * over a join ("Mandant.EbeneID").
+            var names = new string[n];
+            DataTable schema = r.GetSchemaTable();
+            for (int i = 0; i < n; i++)
+            {
+                names[i] = r.GetName(i);
+                for (int k = 0; k < n; k++)
+                    if (k != i && string.Equals(r.GetName(k), names[i], StringComparison.OrdinalIgnoreCase))
+                        names[i] = schema.Rows[i]["BaseTableName"] + "." + r.GetName(i);
+            }
             var rows = new List<object[]>();
             while (r.Read())
             {
@@ -229,9 +240,7 @@ namespace Jet
                                 ? (type == typeof(double) || vt == typeof(double) ? typeof(double) : typeof(long))
                                 : typeof(object);
                     }
-                string name = r.GetName(i);
-                for (int k = 1; t.Columns.Contains(name); k++) name = r.GetName(i) + k;
-                t.Columns.Add(name, type ?? typeof(string));
+                t.Columns.Add(names[i], type ?? typeof(string));
             }
             t.BeginLoadData();
             foreach (object[] v in rows) t.LoadDataRow(v, true);

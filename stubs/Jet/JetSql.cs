@@ -147,14 +147,31 @@ namespace Jet
                 int a = Next(t, i);
                 if (a < 0 || !(t[a].Is("AS") || (t[a].Kind == K.Ident && !Keywords.Contains(t[a].Text))))
                 {
-                    int f = body.FindIndex(x => x.Is("FROM"));
-                    int s = f < 0 ? -1 : Next(body, f);
-                    while (At(body, s, "(")) s = Next(body, s);
                     o.Add(new Tok(K.Ws, " "));
-                    o.Add(new Tok(K.Ident, s < 0 ? t[i].Text : body[s].Text));
+                    o.Add(new Tok(K.Ident, AliasOf(db, t[i].Name, depth)));
                 }
             }
             return o;
+        }
+
+        // The first table in the FROM clause of a saved query (through the saved queries it names)
+        static string AliasOf(JetDb db, string query, int depth)
+        {
+            List<Tok> body = Tokenize(db.Queries[query].Value);
+            int level = 0;
+            for (int i = 0; i < body.Count; i++)
+            {
+                if (body[i].Is("(")) level++;
+                else if (body[i].Is(")")) level--;
+                else if (level == 0 && body[i].Is("FROM"))
+                {
+                    int s = Next(body, i);
+                    while (At(body, s, "(")) s = Next(body, s);
+                    if (s < 0 || body[s].Kind != K.Ident) break;
+                    return db.Queries.ContainsKey(body[s].Name) && depth < 20 ? AliasOf(db, body[s].Name, depth + 1) : body[s].Text;
+                }
+            }
+            return query;
         }
 
         static string Iso(DateTime d) { return d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture); }
@@ -218,9 +235,9 @@ namespace Jet
                 }
                 for (int i = set; i >= 0 && i < t.Count; i = Next(t, ExprEnd(t, Next(t, i))))
                 {
+                    if (!At(t, i, ",") && !At(t, i, "SET")) break;
                     int c = Next(t, i);
                     if (c >= 0 && At(t, Next(t, c), ".") && t[c].Kind == K.Ident) t.RemoveRange(c, Next(t, c) - c + 1);
-                    if (!At(t, i, ",") && !At(t, i, "SET")) break;
                 }
                 if (comma > 0)
                 {
@@ -230,6 +247,7 @@ namespace Jet
                     rest.Add(new Tok(K.Ws, " "));
                     t.InsertRange(where < 0 ? t.Count : where, rest);
                     t.RemoveRange(comma, set - comma);
+                    t.Insert(comma, new Tok(K.Ws, " "));
                 }
             }
 
