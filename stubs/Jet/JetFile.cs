@@ -229,6 +229,12 @@ namespace Jet
             for (int i = 0; i < n; i++)
             {
                 Type type = types[i];
+                // Jet types CDate and date expressions as Date/Time: here ISO text
+                if (type == null && rows.Exists(v => v[i] is string) && rows.TrueForAll(v => v[i] is DBNull || JetSql.IsIsoDate(v[i])))
+                {
+                    type = typeof(DateTime);
+                    foreach (object[] v in rows) if (!(v[i] is DBNull)) v[i] = JetSql.ToDate(v[i]).Value;
+                }
                 if (type == null)
                     foreach (object[] v in rows)
                     {

@@ -199,6 +199,24 @@ namespace Jet
             return last;
         }
 
+        static readonly HashSet<string> Bounds = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
+        { ",", "&", "=", "<", ">", "<=", ">=", "<>", "AND", "OR", "NOT", "AS", "SELECT", "FROM", "WHERE", "ON", "WHEN", "THEN", "ELSE", "END", "LIKE", "IS", "BY" };
+
+        // The far end of the operand of t[op] in direction dir (1 right, -1 left)
+        static int Operand(List<Tok> t, int op, int dir)
+        {
+            int depth = 0, last = op;
+            for (int i = op + dir; i >= 0 && i < t.Count; i += dir)
+            {
+                if (t[i].Kind == K.Ws) continue;
+                if (t[i].Is(dir > 0 ? "(" : ")")) depth++;
+                else if (t[i].Is(dir > 0 ? ")" : "(")) { if (depth-- == 0) break; }
+                else if (depth == 0 && (t[i].Kind == K.Op || t[i].Kind == K.Ident) && Bounds.Contains(t[i].Text)) break;
+                last = i;
+            }
+            return last;
+        }
+
         static string Converter(JetDb db, string column)
         {
             return db.DateColumns.Contains(column) ? "CDATE" : db.NumberColumns.Contains(column) ? "CDBL" : null;
@@ -287,6 +305,15 @@ namespace Jet
                         v = Next(t, Next(t, e));
                     }
                 }
+            }
+
+            // a & b: Jet joins the operands as text in the current culture, Null as ""
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                if (!t[i].Is("&")) continue;
+                int r = Operand(t, i, 1);
+                if (!At(t, Next(t, r), "&")) Wrap(t, Next(t, i), r, "JETTEXT");
+                Wrap(t, Operand(t, i, -1), Next(t, i, -1), "JETTEXT");
             }
 
             for (int i = 0; i < t.Count; i++)
@@ -379,7 +406,7 @@ namespace Jet
 
         internal static void Register()
         {
-            foreach (Type f in new[] { typeof(CDateF), typeof(CDblF), typeof(CStrF), typeof(LenF), typeof(LeftF), typeof(FormatF), typeof(LikeF) })
+            foreach (Type f in new[] { typeof(CDateF), typeof(CDblF), typeof(CStrF), typeof(TextF), typeof(LenF), typeof(LeftF), typeof(FormatF), typeof(LikeF) })
                 SqliteFunction.RegisterFunction(f);
         }
 
@@ -396,7 +423,7 @@ namespace Jet
             return DateTime.Parse(s, CultureInfo.CurrentCulture);
         }
 
-        static bool IsIsoDate(object v)
+        internal static bool IsIsoDate(object v)
         {
             DateTime d;
             return v is string && DateTime.TryParseExact((string)v, IsoFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, out d);
@@ -434,6 +461,12 @@ namespace Jet
         class CStrF : SqliteFunction
         {
             public override object Invoke(object[] a) { return (object)Str(a[0]) ?? DBNull.Value; }
+        }
+
+        [SqliteFunction(Name = "JETTEXT", Arguments = 1, FuncType = FunctionType.Scalar)]
+        class TextF : SqliteFunction
+        {
+            public override object Invoke(object[] a) { return Str(a[0]) ?? ""; }
         }
 
         [SqliteFunction(Name = "LEN", Arguments = 1, FuncType = FunctionType.Scalar)]

@@ -198,4 +198,35 @@ public class JetDatabaseTests
         connect.UpdateLinkTables(backEnd);
         Assert.Equal(20.0, account.GetTotalPerAccount());
     }
+
+    [Fact]
+    public void SplitBookingsTakeTheirDateAndTotalAndCancellingCopiesThemNegated()
+    {
+        Client client = db.NewClient(2024);
+        StartFigure(client, "1010", 100);
+        var split = new Booking { client = client, Parent_id = 7 };
+        split.Booking_number = 1;
+        split.Booking_date = new DateTime(2024, 2, 5);
+        split.Booking_text = "Teil A";
+        split.Account1 = "1010";
+        split.Account2 = "4200";
+        split.Figure = 10.5;
+        Assert.False(split.SetBooking());
+        split.Booking_id = split.GetLastBookingId();
+        split.Booking_date = new DateTime(2024, 3, 4);
+        split.UpdateDate();
+        split.Total = 12.75;
+        split.UpdateTotal();
+        split.AnnulBooking();
+
+        var read = new Booking { client = client, Booking_id = split.Booking_id };
+        read.GetBooking();
+        Assert.Equal(new DateTime(2024, 3, 4), read.Booking_date);
+        Assert.Equal(12.75, read.Total);
+        Assert.True(read.CheckAnnulation());
+        Assert.Equal(3, read.GetAnnulationNumber());
+        DataRow storno = read.GetBookings().Tables["Buchungen"].Rows.Cast<DataRow>().Single(r => Convert.ToInt32(r["storniert"]) == 2);
+        Assert.Equal("Storno Teil A", storno["Buchungstext"]);
+        Assert.Equal(-10.5, storno["Betrag"]);
+    }
 }

@@ -12,15 +12,17 @@ CREATE TABLE Konten (KtID INTEGER PRIMARY KEY, Konto TEXT, Kontonummer TEXT, Mar
   aktiv BOOLEAN NOT NULL DEFAULT 1, deaktiviert BOOLEAN NOT NULL DEFAULT 0, liste BOOLEAN NOT NULL DEFAULT 0);
 CREATE TABLE KtGl (KtID INTEGER REFERENCES Konten, EbeneID INTEGER, PRIMARY KEY (KtID, EbeneID));
 
--- Template accounts: Marker B cash and bank (the receipts and the cash check look for 101x),
+-- Template accounts: Marker B cash and bank (the receipts and the cash check look for 101x; liste:
+-- shown in the balance list),
 -- V assets (0100 sums all assets), E income, Z donations (21xx Mandatsträger, 22xx/23xx donations,
--- 2220 collections), A expenses (4100/4110 amortisation, 2900/4900 corrections, 2700/4700 grants).
+-- 2220 collections), A expenses (4100/4110 amortisation, 2900/4900 corrections, 2700/4700 grants,
+-- whose single bookings the annual report lists: liste).
 INSERT INTO Konten (KtID, Kontonummer, Konto, Marker, Gruppierung, liste) VALUES
   (1, '0100', 'Gegenstände des Anlagevermögens', 'V', 1, 0),
   (2, '0200', 'Betriebs- und Geschäftsausstattung', 'V', 1, 0),
-  (3, '1010', 'Kasse', 'B', 2, 0),
-  (4, '1020', 'Girokonten', 'B', 2, 0),
-  (5, '1030', 'Sparkonten', 'B', 2, 0),
+  (3, '1010', 'Kasse', 'B', 2, 1),
+  (4, '1020', 'Girokonten', 'B', 2, 1),
+  (5, '1030', 'Sparkonten', 'B', 2, 1),
   (6, '2000', 'Mitgliedsbeiträge', 'E', 3, 0),
   (7, '2100', 'Mandatsträgerbeiträge', 'Z', 4, 0),
   (8, '2210', 'Spenden von natürlichen Personen', 'Z', 4, 0),
@@ -120,10 +122,9 @@ FROM vJournal WHERE NOT korrektur;
 CREATE VIEW vRBBuchungenEAKonten AS /* PARAMETERS parMaID Long, parJahr Short; */
 SELECT * FROM vBuchungen WHERE gebucht AND Kontoliste AND Marker IN ('E', 'Z', 'A');
 
--- Single posted bookings of the cash/bank accounts marked for the list (liste).
+-- Single posted transfers between cash/bank accounts.
 CREATE VIEW vRBBuchungenBKonten AS /* PARAMETERS parMaID Long, parJahr Short; */
-SELECT * FROM vBuchungen j WHERE gebucht AND EXISTS (SELECT 1 FROM KtMa k WHERE k.MaID = parMaID
-  AND k.Marker = 'B' AND k.liste AND k.Kontonummer IN (j.Konto1, j.Konto2));
+SELECT * FROM vBuchungen WHERE gebucht AND Marker = 'B';
 
 CREATE VIEW vBuchungenEAKontenEinzeln AS
 /* PARAMETERS parMaID Long, parJahr Short, parKontoVon Text, parKontoBis Text, parDatumVon DateTime, parDatumBis DateTime; */
