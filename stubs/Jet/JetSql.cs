@@ -19,7 +19,6 @@ namespace Jet
         internal Tok(K kind, string text) { Kind = kind; Text = text; }
         internal string Name { get { return Kind == K.Ident && Text.StartsWith("[") ? Text.Substring(1, Text.Length - 2) : Text; } }
         internal bool Is(string s) { return (Kind == K.Ident || Kind == K.Op) && string.Equals(Text, s, StringComparison.OrdinalIgnoreCase); }
-        public override string ToString() { return Text; }
     }
 
     internal static class JetSql
@@ -349,19 +348,19 @@ namespace Jet
 
             // Parameters: those of the saved queries first, in their declared order, then the
             // statement's own in order of appearance; each name is one parameter.
-            foreach (string d in declared) order.Add(d);
-            foreach (Tok x in t)
-                if (x.Kind == K.Param && !order.Exists(o => string.Equals(o.Split(' ')[0], x.Text.TrimStart('@'), StringComparison.OrdinalIgnoreCase) || o == x.Text))
-                    order.Add(x.Text.StartsWith("@") ? x.Text.Substring(1) : x.Text);
+            order.AddRange(declared);
             var sb = new StringBuilder();
             foreach (Tok x in t)
             {
-                if (x.Kind == K.Param)
+                if (x.Kind != K.Param)
                 {
-                    string name = x.Text.StartsWith("@") ? x.Text.Substring(1) : x.Text;
-                    sb.Append("@p" + order.FindIndex(o => string.Equals(o.Split(' ')[0], name, StringComparison.OrdinalIgnoreCase)));
+                    sb.Append(x.Text);
+                    continue;
                 }
-                else sb.Append(x.Text);
+                string name = x.Text.TrimStart('@');
+                int k = order.FindIndex(o => string.Equals(o.Split(' ')[0], name, StringComparison.OrdinalIgnoreCase));
+                if (k < 0) order.Add(name);
+                sb.Append("@p" + (k < 0 ? order.Count - 1 : k));
             }
             return sb.ToString();
         }
@@ -372,7 +371,7 @@ namespace Jet
             if (v == null) throw new InvalidOperationException("Für den Parameter " + name + " wurde kein Wert angegeben.");
             if (v is DBNull) return v;
             string type = (declaredType ?? "").ToUpperInvariant();
-            if (type.Length > 0 && v is string && (string)v == "") return DBNull.Value;
+            if (type.Length > 0 && type != "TEXT" && v is string && (string)v == "") return DBNull.Value;
             if (type == "DATETIME" || type == "DATE") return Iso(Convert.ToDateTime(v, CultureInfo.CurrentCulture));
             if (type == "LONG" || type == "SHORT" || type == "INTEGER" || type == "BYTE") return Convert.ToInt64(v, CultureInfo.CurrentCulture);
             if (type == "DOUBLE" || type == "CURRENCY" || type == "SINGLE") return Convert.ToDouble(v, CultureInfo.CurrentCulture);
@@ -487,7 +486,7 @@ namespace Jet
             }
         }
 
-        // Format(value, "0.00" | "#,##0.00" | "dd.mm.yyyy" ...) in the current culture
+        // Format(value, "#,##0.00" | "dd.mm.yyyy hh:nn") in the current culture (m month, n minute)
         [SqliteFunction(Name = "FORMAT", Arguments = 2, FuncType = FunctionType.Scalar)]
         class FormatF : SqliteFunction
         {
@@ -496,7 +495,7 @@ namespace Jet
                 if (a[0] == null || a[0] is DBNull) return DBNull.Value;
                 string f = Convert.ToString(a[1]);
                 if (IsIsoDate(a[0]))
-                    return ToDate(a[0]).Value.ToString(Regex.Replace(f, "m(?![^h]*n)", "M").Replace("n", "m"), CultureInfo.CurrentCulture);
+                    return ToDate(a[0]).Value.ToString(f.Replace("m", "M").Replace("n", "m"), CultureInfo.CurrentCulture);
                 if (a[0] is string) return a[0];
                 return Convert.ToDouble(a[0]).ToString(f, CultureInfo.CurrentCulture);
             }
