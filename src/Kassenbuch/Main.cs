@@ -71,13 +71,21 @@ namespace Kassenbuch
             menu.Items.AddRange(new ToolStripItem[] { mandant, datenbank });
             MainMenuStrip = menu;
 
-            dgvSalden.Dock = DockStyle.Right;
-            dgvSalden.Width = 300;
+            Panel pnlSalden = new Panel();
+            pnlSalden.Dock = DockStyle.Right;
+            pnlSalden.Width = 300;
+            Label lblSalden = new Label();
+            lblSalden.Dock = DockStyle.Top;
+            lblSalden.Text = "Saldenliste";
+            lblSalden.Font = new Font(Font, FontStyle.Bold);
+            dgvSalden.Dock = DockStyle.Fill;
             dgvSalden.ReadOnly = true;
             dgvSalden.AllowUserToAddRows = false;
             dgvSalden.RowHeadersVisible = false;
             dgvSalden.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill;
-            Controls.Add(dgvSalden);
+            pnlSalden.Controls.Add(dgvSalden);
+            pnlSalden.Controls.Add(lblSalden);
+            Controls.Add(pnlSalden);
             Controls.Add(menu);
 
             CloseChilds();
