@@ -123,8 +123,8 @@ namespace Kassenbuch
             dv.Sort = sort;
             dgvGebucht.DataSource = dv;
 
-            dgvGebucht.Columns["BID"].Width = 0; // Buchungsnummer-Spalte soll leer sein (aber trozdem da)
-            dgvGebucht.Columns["storniert"].Width = 0; // storniert-Spalte soll auch leer sein
+            dgvGebucht.Columns["BID"].Width = 5; // Buchungsnummer-Spalte soll leer sein (aber trozdem da)
+            dgvGebucht.Columns["storniert"].Width = 5; // storniert-Spalte soll auch leer sein
 
             dgvGebucht.Columns["Betrag"].DefaultCellStyle.Alignment = 
                 DataGridViewContentAlignment.MiddleRight; // Alignment auf Right

@@ -192,10 +192,10 @@ namespace Kassenbuch
             // every refresh.
             dv.Sort = sort;
             dgvBuchen.DataSource = dv;
-            // Width 0 hides BID and storniert but keeps their values. BID is read when a row is
+            // The smallest width hides BID and storniert but keeps their values. BID is read when a row is
             // double-clicked.
-            dgvBuchen.Columns["BID"].Width = 0;
-            dgvBuchen.Columns["storniert"].Width = 0;
+            dgvBuchen.Columns["BID"].Width = 5;
+            dgvBuchen.Columns["storniert"].Width = 5;
             dgvBuchen.Columns["Betrag"].DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight;
             dgvBuchen.Columns["Betrag"].DefaultCellStyle.Format = "##,##0.00";
             dgvBuchen.Columns["Buchungstext"].Width = 250;

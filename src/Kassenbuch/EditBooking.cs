@@ -331,7 +331,7 @@ namespace Kassenbuch
             }
             dgvBuchen.DataMember = "Buchungen";
 
-            dgvBuchen.Columns["BID"].Width = 0;
+            dgvBuchen.Columns["BID"].Width = 5;
         }
 
         /// <summary>

@@ -176,7 +176,7 @@ namespace Kassenbuch
 
             // AID stays in the grid because dgvAdressen_CellDoubleClick reads the id from this
             // column.
-            dgvAdressen.Columns["AID"].Width = 0;
+            dgvAdressen.Columns["AID"].Width = 5;
             dgvAdressen.Columns["Intern"].Width = 40;
         }
 
@@ -424,7 +424,7 @@ namespace Kassenbuch
 
                 this.dgvAdressen.DataSource = person.Filter(filter);
                 this.dgvAdressen.DataMember = "Adressen";
-                dgvAdressen.Columns["AID"].Width = 0;
+                dgvAdressen.Columns["AID"].Width = 5;
             }
             catch(Exception)
             {

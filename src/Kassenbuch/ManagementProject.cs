@@ -41,7 +41,7 @@ namespace Kassenbuch
             // Has to match the table name in what GetProjects returns.
             dgvProjekte.DataMember = "Projekt";
             // PID stays in the grid because the double-click handler reads the id from it.
-            dgvProjekte.Columns["PID"].Width = 0;
+            dgvProjekte.Columns["PID"].Width = 5;
         }
 
         private void RefreshInput()

@@ -733,8 +733,8 @@ namespace Kassenbuch {
             this.dgvStandard.Columns["Buchungstext"].Width = 250;
             // Width 0 keeps BID and parentID in the grid, where the double-click handler and the
             // merge below read them.
-            this.dgvStandard.Columns["BID"].Width = 0;
-            this.dgvStandard.Columns["parentID"].Width = 0;
+            this.dgvStandard.Columns["BID"].Width = 5;
+            this.dgvStandard.Columns["parentID"].Width = 5;
             this.dgvStandard.Columns["Gesamtbetrag"].Width = 80;
             this.dgvStandard.Columns["Betrag"].Width = 80;
             this.dgvStandard.Columns["Bestandskonto"].Width = 80;
