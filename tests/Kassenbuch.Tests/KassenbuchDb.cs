@@ -27,7 +27,7 @@ public sealed class KassenbuchDb : IDisposable
                 c.Open();
                 using (var cmd = c.CreateCommand())
                 {
-                    cmd.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "mdb", name + ".sql"));
+                    cmd.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MDB", name + ".sql"));
                     cmd.ExecuteNonQuery();
                 }
             }
