@@ -36,41 +36,44 @@ public class JetDatabaseTests
         return b;
     }
 
-    [Fact]
-    public void JournalListsTheYearsBookingsWithProjectAndAccountKind()
+    // A client of 2024 with 500 in the cash box, posted income, transfer to the bank and expense,
+    // and one unposted expense.
+    Client Ledger()
     {
         Client client = db.NewClient(2024);
         StartFigure(client, "1010", 500);
-        Book(client, 1, "05.02.2024", "1010", "2000", 120, "Beitrag @BU_MONAT@");
-        Book(client, 2, "10.03.2024", "1010", "4200", 80.5, "Porto");
-        Book(client, 3, "11.03.2024", "1010", "4500", 30, "Saalmiete", false);
+        Book(client, 1, "05.02.2024", "1010", "2000", 120.25, "Beitrag @BU_MONAT@");
+        Book(client, 2, "10.03.2024", "1010", "1020", 100, "Einzahlung");
+        Book(client, 3, "11.03.2024", "1010", "4200", 80.5, "Porto");
+        Book(client, 4, "12.03.2024", "1010", "4500", 30, "Saalmiete", false);
+        return client;
+    }
 
+    [Fact]
+    public void JournalListsTheYearsPostedBookingsWithTheKindOfTheCounterAccount()
+    {
+        Client client = Ledger();
         DataTable journal = new ElveNiaDB().SelectBuchungen(client.Client_number, 2024, 1000, 4999, "01.01.2024", "31.12.2024",
             "Datum", "", "AND gebucht = true", "").Tables["Buchungen"];
 
-        Assert.Equal(new[] { "2000", "4200" }, journal.Rows.Cast<DataRow>().Select(r => (string)r["Konto2"]));
-        Assert.Equal(new[] { "E", "A" }, journal.Rows.Cast<DataRow>().Select(r => (string)r["Marker"]));
-        Assert.Equal(new DateTime(2024, 3, 10), journal.Rows[1]["Datum"]);
-        Assert.Equal(80.5, journal.Rows[1]["Betrag"]);
+        Assert.Equal(new[] { "2000", "1020", "4200" }, journal.Rows.Cast<DataRow>().Select(r => (string)r["Konto2"]));
+        Assert.Equal(new[] { "E", "B", "A" }, journal.Rows.Cast<DataRow>().Select(r => (string)r["Marker"]));
+        Assert.Equal(new DateTime(2024, 3, 11), journal.Rows[2]["Datum"]);
+        Assert.Equal(80.5, journal.Rows[2]["Betrag"]);
         Assert.Single(new Booking { client = client }.GetBookings().Tables["Buchungen"].Rows);
     }
 
     [Fact]
     public void BalancesCarryTheOpeningFigureThroughTheYearsBookings()
     {
-        Client client = db.NewClient(2024);
-        StartFigure(client, "1010", 500);
-        Book(client, 1, "05.02.2024", "1010", "2000", 120.25, "Beitrag");
-        Book(client, 2, "10.03.2024", "1010", "1020", 100, "Einzahlung");
-        Book(client, 3, "11.03.2024", "1010", "4500", 30, "Saalmiete", false);
-
+        Client client = Ledger();
         var account = new Account { client = client, Account_number = "1010" };
-        Assert.Equal(520.25, account.GetTotalPerAccount());
-        Assert.Equal(490.25, account.GetTotalAllPerAccount());
+        Assert.Equal(439.75, account.GetTotalPerAccount());
+        Assert.Equal(409.75, account.GetTotalAllPerAccount());
 
         DataTable salden = new ElveNiaDB().SelectBuchungenSalden(client.Client_number, 2024, 1010, "01.01.2024", "31.12.2024", "", "").Tables["Buchungen"];
-        Assert.Equal(new[] { "Vorsaldo", "Beitrag", "Einzahlung", "Saalmiete" }, salden.Rows.Cast<DataRow>().Select(r => (string)r["BText"]));
-        Assert.Equal(490.25, Convert.ToDouble(salden.Rows[3]["Saldo"]));
+        Assert.Equal(new[] { "Vorsaldo", "Beitrag @BU_MONAT@", "Einzahlung", "Porto", "Saalmiete" }, salden.Rows.Cast<DataRow>().Select(r => (string)r["BText"]));
+        Assert.Equal(409.75, Convert.ToDouble(salden.Rows[4]["Saldo"]));
 
         DataTable management = account.GetAllInventoryForManagement().Tables["Bestandskonten"];
         DataRow bank = management.Rows.Cast<DataRow>().Single(r => (string)r["Kontonummer"] == "1020");
@@ -79,7 +82,7 @@ public class JetDatabaseTests
 
         client.Booking_year = 2025;
         DataTable next = new ElveNiaDB().SelectBestandAnfangSalden(client.Client_number, 2025, "1010").Tables[0];
-        Assert.Equal(490.25, next.Rows[0]["Anfangsbestand"]);
+        Assert.Equal(409.75, next.Rows[0]["Anfangsbestand"]);
     }
 
     static long NewPerson(Client client, string type, string name)
@@ -151,31 +154,27 @@ public class JetDatabaseTests
     [Fact]
     public void AnnualReportFiguresSumPostedIncomeExpensesAndAssets()
     {
-        Client client = db.NewClient(2024);
-        StartFigure(client, "1010", 5000);
-        Book(client, 1, "05.02.2024", "1010", "2000", 200, "Beiträge");
-        Book(client, 2, "06.02.2024", "1010", "2000", 100.1, "Beiträge");
-        Book(client, 3, "07.02.2024", "1010", "4200", 40, "Porto");
-        Book(client, 4, "08.02.2024", "1010", "4200", 99, "Porto", false);
-        Book(client, 5, "01.03.2024", "1010", "02001", 3600, "Kauf Beamer");
+        Client client = Ledger();
+        Book(client, 5, "01.03.2024", "1010", "02001", 72, "Kauf Beamer");
         var asset = new Asset { client = client, Asset_name = "Beamer", Asset_number = "0200" };
         asset.Asset_nr = 1;
         asset.Purchase_date = new DateTime(2024, 3, 1);
-        asset.Purchase_figure = 3600;
+        asset.Purchase_figure = 72;
         asset.Amotisation_years = 3;
         asset.SetAsset();
         asset.BookingAmortisation(2025);
 
         var report = new ElveNiaDB();
         int maid = client.Client_number;
-        Assert.Equal(300.1, Row(report.SelectEinnahme(maid, 2024), "eKontonummer", "2000")["HPKSumme"]);
-        Assert.Equal(40.0, Row(report.SelectAusgabe(maid, 2024), "aKontonummer", "4200")["Summe"]);
-        Assert.Equal(1000.0, Row(report.SelectAusgabe(maid, 2024), "aKontonummer", "4100")["Summe"]);
-        Assert.Equal(1660.1, Row(report.SelectBestand(maid, 2024), "Kontonummer", "1010")["Summe"]);
+        Assert.Equal(120.25, Row(report.SelectEinnahme(maid, 2024), "eKontonummer", "2000")["HPKSumme"]);
+        Assert.Equal(80.5, Row(report.SelectAusgabe(maid, 2024), "aKontonummer", "4200")["Summe"]);
+        Assert.Equal(0.0, Row(report.SelectAusgabe(maid, 2024), "aKontonummer", "4500")["Summe"]);
+        Assert.Equal(20.0, Row(report.SelectAusgabe(maid, 2024), "aKontonummer", "4100")["Summe"]);
+        Assert.Equal(367.75, Row(report.SelectBestand(maid, 2024), "Kontonummer", "1010")["Summe"]);
         DataRow assets = report.SelectAnlage(maid, 2024).Tables[0].Rows[0];
-        Assert.Equal(2600.0, assets["Wert"]);
-        Assert.Equal(1000.0, assets["Abschreibungen"]);
-        Assert.Equal(1000.0, asset.getAmortisationSum("02001"));
+        Assert.Equal(52.0, assets["Wert"]);
+        Assert.Equal(20.0, assets["Abschreibungen"]);
+        Assert.Equal(20.0, asset.getAmortisationSum("02001"));
         Assert.Equal("Ortsverein", report.SelectMandant(maid, 2024).Tables[0].Rows[0]["Ebene"]);
     }
 
