@@ -172,7 +172,7 @@ Public Class Kassenbuch
         End If
         ' The comparison is strictly earlier than dt, so entries dated dt are excluded. The result
         ' is the balance at the start of that date.
-        Dim SQL As String = String.Format("Select Sum(Buchung.Einnahme-Buchung.Ausgabe) From Beleg,Buchung Where Beleg.Belegnummer=Buchung.Belegnummer And Beleg.Belegdatum<'{0}' And Beleg.KBNummer={1}", dt.ToString(New Globalization.CultureInfo("en-us")), Me.KBNummer)
+        Dim SQL As String = String.Format("Select Sum(Buchung.Einnahme-Buchung.Ausgabe) From Beleg,Buchung Where Beleg.Belegnummer=Buchung.Belegnummer And Buchung.Geloescht=0 And Beleg.Belegdatum<'{0}' And Beleg.KBNummer={1}", dt.ToString(New Globalization.CultureInfo("en-us")), Me.KBNummer)
         Dim summe As Object = Datenbank.executeScalar(SQL)
         If IsDBNull(summe) Then
             Return Me.Anfangsbestand

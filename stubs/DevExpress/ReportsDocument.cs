@@ -43,8 +43,8 @@ namespace DevExpress.XtraReports.UI
     /// <summary>Lays out one report: its rows, fields, summaries and bands.</summary>
     internal sealed class ReportWriter
     {
-        /// <summary>A character cell is 7 by 17 hundredths of an inch.</summary>
-        internal const float CharWidth = 7f, LineHeight = 17f;
+        /// <summary>A character cell is 6 by 17 hundredths of an inch.</summary>
+        internal const float CharWidth = 6f, LineHeight = 17f;
 
         readonly XtraReport report;
         readonly float unit;
