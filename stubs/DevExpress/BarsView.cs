@@ -83,6 +83,17 @@ namespace DevExpress.XtraBars
         {
             var v = ((BarEditItem)Item).EditValue;
             if (!Equals(editor.EditValue, v)) editor.SetEditValueSilently(v);
+            int w = Control.Width;
+            Update();
+            if (w != Control.Width) relayout();
+        }
+
+        /// <summary>The item's Width, widened so that the shown value fits.</summary>
+        int EditorWidth(BarEditItem be)
+        {
+            int text = TextRenderer.MeasureText(editor.DisplayText, editor.Font).Width + 10;
+            if (editor is ButtonEdit && !editor.OwnerReadOnly) text += 20;
+            return Math.Max(be.Width, text);
         }
 
         void ItemChanged(object sender, EventArgs e)
@@ -115,7 +126,7 @@ namespace DevExpress.XtraBars
                 caption.Text = text;
                 editor.Enabled = enabled;
                 editor.OwnerReadOnly = !be.CanOpenEdit;
-                editor.Width = be.Width;
+                editor.Width = EditorWidth(be);
                 editor.Location = new Point(text.Trim().Length == 0 ? 0 : caption.PreferredWidth + 2, 0);
                 editor.Height = RowHeight;
                 Control.Width = editor.Right;
