@@ -26,6 +26,7 @@ namespace DevExpress.XtraBars
         readonly ToolTip tip;
         readonly Label caption;
         readonly BaseEdit editor;
+        bool editorShown;
 
         BarItem Item => Link.Item;
 
@@ -41,8 +42,8 @@ namespace DevExpress.XtraBars
                     editor = be.Edit != null ? be.Edit.CreateEditor() : new TextEdit();
                     editor.SetEditValueSilently(be.EditValue);
                     editor.EditValueChanged += (s, e) => be.EditValue = editor.EditValue;
-                    editor.Enter += (s, e) => be.OnEditorShown(editor, Link);
-                    editor.Leave += (s, e) => be.OnEditorHidden(editor, Link);
+                    editor.Enter += (s, e) => { if (!editorShown) { editorShown = true; be.OnEditorShown(editor, Link); } };
+                    editor.Leave += (s, e) => { if (editorShown) { editorShown = false; be.OnEditorHidden(editor, Link); } };
                     be.EditValueShown += ShowEditValue;
                     panel.Controls.Add(caption);
                     panel.Controls.Add(editor);
@@ -82,6 +83,17 @@ namespace DevExpress.XtraBars
         {
             var v = ((BarEditItem)Item).EditValue;
             if (!Equals(editor.EditValue, v)) editor.SetEditValueSilently(v);
+            int w = Control.Width;
+            Update();
+            if (w != Control.Width) relayout();
+        }
+
+        /// <summary>The item's Width, widened so that the shown value fits.</summary>
+        int EditorWidth(BarEditItem be)
+        {
+            int text = TextRenderer.MeasureText(editor.DisplayText, editor.Font).Width + 10;
+            if (editor is ButtonEdit && !editor.OwnerReadOnly) text += 20;
+            return Math.Max(be.Width, text);
         }
 
         void ItemChanged(object sender, EventArgs e)
@@ -114,7 +126,7 @@ namespace DevExpress.XtraBars
                 caption.Text = text;
                 editor.Enabled = enabled;
                 editor.OwnerReadOnly = !be.CanOpenEdit;
-                editor.Width = be.Width;
+                editor.Width = EditorWidth(be);
                 editor.Location = new Point(text.Trim().Length == 0 ? 0 : caption.PreferredWidth + 2, 0);
                 editor.Height = RowHeight;
                 Control.Width = editor.Right;
@@ -142,7 +154,7 @@ namespace DevExpress.XtraBars
             if (Item is BarEditItem be)
             {
                 be.EditValueShown -= ShowEditValue;
-                if (editor.ContainsFocus) be.OnEditorHidden(editor, Link);
+                if (editorShown) be.OnEditorHidden(editor, Link);
             }
             Control.Dispose();
         }
