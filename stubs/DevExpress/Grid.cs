@@ -1029,6 +1029,7 @@ namespace DevExpress.XtraGrid.Views.Grid
             var editor = OpenEditor(FocusedRowHandle, FocusedColumn);
             if (editor == null) return false;
             Control.PlaceEditor(editor);
+            if (FocusedRowHandle == GridControl.AutoFilterRowHandle) editor.EditValueChanged += (s, e) => { if (ActiveEditor == editor) PostEditorCore(false); };
             RaiseShownEditor();
             if (typed != '\0') Control.TypeInto(editor, typed);
             return true;

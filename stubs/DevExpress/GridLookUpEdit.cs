@@ -89,7 +89,10 @@ namespace DevExpress.XtraEditors
             if (!IsPopupOpen || form == null) return;
             int width = Width;
             if (Properties.BestFitMode == BestFitMode.BestFitResizePopup)
-                width = Math.Max(width, Math.Min(700, View.VisibleColumns.Sum(c => BestWidth(c)) + 24));
+            {
+                foreach (var c in View.VisibleColumns) c.Width = BestWidth(c);
+                width = Math.Max(width, Math.Min(700, View.VisibleColumns.Sum(c => c.Width) + 24));
+            }
             var info = (XtraGrid.Views.Grid.ViewInfo.GridViewInfo)View.GetViewInfo();
             popup.Size = new Size(width, info.CalcRealViewHeight(new Rectangle(0, 0, width, 300), true) + popup.CloseButton.Height + 10);
             var below = form.PointToClient(PointToScreen(new Point(0, Height)));
@@ -99,7 +102,7 @@ namespace DevExpress.XtraEditors
 
         int BestWidth(XtraGrid.Columns.GridColumn col)
         {
-            int w = TextRenderer.MeasureText(col.Caption, Font).Width;
+            int w = TextRenderer.MeasureText(col.Caption + " ▲", Font).Width;
             for (int i = 0; i < Math.Min(View.RowCount, 200); i++)
                 w = Math.Max(w, TextRenderer.MeasureText(View.GetDisplayText(View.RowAt(i), col), Font).Width);
             return w + 12;
@@ -238,6 +241,8 @@ namespace DevExpress.XtraEditors
                 var bottom = new Panel { Dock = DockStyle.Bottom, Height = CloseButton.Height + 4, BackColor = SystemColors.Control };
                 CloseButton.Text = "×";
                 CloseButton.Width = 24;
+                ((Button)CloseButton).FlatStyle = FlatStyle.Flat;
+                CloseButton.Padding = Padding.Empty;
                 CloseButton.Location = new Point(2, 2);
                 CloseButton.Click += (s, e) => OwnerEdit.ClosePopup();
                 bottom.Controls.Add(CloseButton);
