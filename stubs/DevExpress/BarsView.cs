@@ -18,18 +18,21 @@ namespace DevExpress.XtraBars
         public const int RowHeight = 22;
         public readonly BarItemLink Link;
         public readonly Control Control;
-        public readonly bool Large;
+        /// <summary>The item may be shown large (RibbonStyle Large); Large is how it is shown now.</summary>
+        public readonly bool CanBeLarge;
+        public bool Large { get; private set; }
         readonly Func<bool> ownerEnabled;
         readonly Action relayout;
         readonly ToolTip tip;
         readonly Label caption;
         readonly BaseEdit editor;
+        bool editorShown;
 
         BarItem Item => Link.Item;
 
         public LinkView(BarItemLink link, bool large, Func<bool> ownerEnabled, Action relayout, ToolTip tip)
         {
-            Link = link; Large = large; this.ownerEnabled = ownerEnabled; this.relayout = relayout; this.tip = tip;
+            Link = link; CanBeLarge = Large = large; this.ownerEnabled = ownerEnabled; this.relayout = relayout; this.tip = tip;
             switch (link.Item)
             {
                 case BarEditItem be:
@@ -39,8 +42,8 @@ namespace DevExpress.XtraBars
                     editor = be.Edit != null ? be.Edit.CreateEditor() : new TextEdit();
                     editor.SetEditValueSilently(be.EditValue);
                     editor.EditValueChanged += (s, e) => be.EditValue = editor.EditValue;
-                    editor.Enter += (s, e) => be.OnEditorShown(editor, Link);
-                    editor.Leave += (s, e) => be.OnEditorHidden(editor, Link);
+                    editor.Enter += (s, e) => { if (!editorShown) { editorShown = true; be.OnEditorShown(editor, Link); } };
+                    editor.Leave += (s, e) => { if (editorShown) { editorShown = false; be.OnEditorHidden(editor, Link); } };
                     be.EditValueShown += ShowEditValue;
                     panel.Controls.Add(caption);
                     panel.Controls.Add(editor);
@@ -48,6 +51,7 @@ namespace DevExpress.XtraBars
                     break;
                 case BarCheckItem ci:
                     var cb = new CheckBox { AutoCheck = false, Appearance = large ? Appearance.Button : Appearance.Normal, TextAlign = ContentAlignment.MiddleCenter, FlatStyle = FlatStyle.Flat };
+                    cb.FlatAppearance.CheckedBackColor = Color.FromArgb(255, 214, 120);
                     cb.Click += (s, e) => ci.OnClick(Link);
                     Control = cb;
                     break;
@@ -79,6 +83,17 @@ namespace DevExpress.XtraBars
         {
             var v = ((BarEditItem)Item).EditValue;
             if (!Equals(editor.EditValue, v)) editor.SetEditValueSilently(v);
+            int w = Control.Width;
+            Update();
+            if (w != Control.Width) relayout();
+        }
+
+        /// <summary>The item's Width, widened so that the shown value fits.</summary>
+        int EditorWidth(BarEditItem be)
+        {
+            int text = TextRenderer.MeasureText(editor.DisplayText, editor.Font).Width + 10;
+            if (editor is ButtonEdit && !editor.OwnerReadOnly) text += 20;
+            return Math.Max(be.Width, text);
         }
 
         void ItemChanged(object sender, EventArgs e)
@@ -92,6 +107,14 @@ namespace DevExpress.XtraBars
 
         public bool Visible => Item.Visibility != BarItemVisibility.Never;
 
+        public void SetLarge(bool large)
+        {
+            if (Large == large) return;
+            Large = large;
+            if (Control is CheckBox cb) cb.Appearance = large ? Appearance.Button : Appearance.Normal;
+            Update();
+        }
+
         /// <summary>Shows the item's current state.</summary>
         public void Update()
         {
@@ -103,7 +126,7 @@ namespace DevExpress.XtraBars
                 caption.Text = text;
                 editor.Enabled = enabled;
                 editor.OwnerReadOnly = !be.CanOpenEdit;
-                editor.Width = be.Width;
+                editor.Width = EditorWidth(be);
                 editor.Location = new Point(text.Trim().Length == 0 ? 0 : caption.PreferredWidth + 2, 0);
                 editor.Height = RowHeight;
                 Control.Width = editor.Right;
@@ -131,7 +154,7 @@ namespace DevExpress.XtraBars
             if (Item is BarEditItem be)
             {
                 be.EditValueShown -= ShowEditValue;
-                if (editor.ContainsFocus) be.OnEditorHidden(editor, Link);
+                if (editorShown) be.OnEditorHidden(editor, Link);
             }
             Control.Dispose();
         }

@@ -261,15 +261,19 @@ namespace DevExpress.XtraBars.Ribbon
             groupArea.Controls.Clear();
             if (selectedPage != null)
                 foreach (RibbonPageGroup g in selectedPage.Groups)
-                    if (g.Visible) groupViews.Add(new GroupView(g, groupArea, RequestRelayout, toolTip));
+                    if (g.Visible) groupViews.Add(new GroupView(g, groupArea, RequestRelayout, toolTip, Manager));
             LayoutGroups();
             ResumeLayout();
         }
 
+        /// <summary>Places the groups side by side; when they do not fit, large items are shown small.</summary>
         void LayoutGroups()
         {
             int x = 2;
-            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height) + 2;
+            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height, false) + 2;
+            if (x <= groupArea.Width) return;
+            x = 2;
+            foreach (var gv in groupViews) x = gv.Layout(x, groupArea.Height, true) + 2;
         }
         protected override void OnResize(EventArgs e) { base.OnResize(e); if (IsHandleCreated) LayoutGroups(); }
 
@@ -284,11 +288,12 @@ namespace DevExpress.XtraBars.Ribbon
         protected override void OnParentChanged(EventArgs e)
         {
             base.OnParentChanged(e);
-            var f = FindForm();
-            if (f == hookedForm) return;
-            if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
-            hookedForm = f;
-            if (f != null) { f.KeyPreview = true; f.KeyDown += FormKeyDown; }
+            hookedForm = FindForm();
+            if (hookedForm != null && shortcutFilter == null)
+            {
+                shortcutFilter = new ShortcutFilter(this);
+                Application.AddMessageFilter(shortcutFilter);
+            }
         }
 
         /// <summary>Every item reachable from the ribbon: its Items and the links of its pages.</summary>
@@ -299,16 +304,36 @@ namespace DevExpress.XtraBars.Ribbon
             foreach (var p in Pages) foreach (RibbonPageGroup g in p.Groups) foreach (var l in g.ItemLinks) if (seen.Add(l.Item)) yield return l.Item;
         }
 
-        void FormKeyDown(object sender, KeyEventArgs e)
+        /// <summary>Clicks the enabled item whose shortcut is keyData; True when there was one.</summary>
+        bool ProcessShortcut(Keys keyData)
         {
-            if (e.KeyData == Keys.None) return;
             foreach (var item in AllItems())
             {
-                if (!item.ItemShortcut.IsExist || item.ItemShortcut.Key != e.KeyData) continue;
+                if (!item.ItemShortcut.IsExist || item.ItemShortcut.Key != keyData) continue;
                 if (!item.Enabled || item.Visibility == BarItemVisibility.Never) continue;
-                e.Handled = true; e.SuppressKeyPress = true;
                 item.OnClick(null);
-                return;
+                return true;
+            }
+            return false;
+        }
+
+        ShortcutFilter shortcutFilter;
+
+        /// <summary>Sees the key presses of every control on the ribbon's form (a focused combo box does not pass them to the form's KeyPreview).</summary>
+        sealed class ShortcutFilter : IMessageFilter
+        {
+            const int WM_KEYDOWN = 0x100, WM_SYSKEYDOWN = 0x104;
+            readonly RibbonControl ribbon;
+            public ShortcutFilter(RibbonControl ribbon) { this.ribbon = ribbon; }
+            public bool PreFilterMessage(ref Message m)
+            {
+                if (m.Msg != WM_KEYDOWN && m.Msg != WM_SYSKEYDOWN) return false;
+                var form = ribbon.hookedForm;
+                if (form == null || !form.Enabled || ribbon.IsDisposed) return false;
+                var target = Control.FromHandle(m.HWnd);
+                if (target == null || target.FindForm() != form) return false;
+                var key = (Keys)((long)m.WParam & 0xFFFF) | Control.ModifierKeys;
+                return ribbon.ProcessShortcut(key);
             }
         }
 
@@ -317,7 +342,7 @@ namespace DevExpress.XtraBars.Ribbon
             if (disposing)
             {
                 LookAndFeel.UserLookAndFeel.Default.StyleChanged -= SkinChanged;
-                if (hookedForm != null) hookedForm.KeyDown -= FormKeyDown;
+                if (shortcutFilter != null) Application.RemoveMessageFilter(shortcutFilter);
                 foreach (var gv in groupViews) gv.Dispose();
                 toolTip.Dispose();
             }
@@ -332,13 +357,14 @@ namespace DevExpress.XtraBars.Ribbon
             readonly Label caption = new Label { AutoSize = false, TextAlign = ContentAlignment.MiddleCenter, Dock = DockStyle.Bottom, Height = CaptionHeight };
             public readonly List<LinkView> Links = new List<LinkView>();
 
-            public GroupView(RibbonPageGroup group, Control parent, Action relayout, ToolTip tip)
+            public GroupView(RibbonPageGroup group, Control parent, Action relayout, ToolTip tip, BarManager manager)
             {
                 this.group = group;
                 caption.Text = group.Text;
                 panel.Controls.Add(caption);
                 foreach (var link in group.ItemLinks)
                 {
+                    if (link.Item.Manager == null) link.Item.Manager = manager;
                     bool large = (link.Item.RibbonStyle & RibbonItemStyles.Large) != 0 && !(link.Item is BarEditItem) && !(link.Item is BarStaticItem);
                     var lv = new LinkView(link, large, () => group.Enabled, relayout, tip);
                     Links.Add(lv);
@@ -347,13 +373,14 @@ namespace DevExpress.XtraBars.Ribbon
                 parent.Controls.Add(panel);
             }
 
-            /// <summary>Places the group at x and returns its right edge.</summary>
-            public int Layout(int x, int height)
+            /// <summary>Places the group at x and returns its right edge; compact shows large items small.</summary>
+            public int Layout(int x, int height, bool compact)
             {
                 int cx = 3, row = 0, colWidth = 0;
                 foreach (var lv in Links)
                 {
                     if (!lv.Visible) continue;
+                    lv.SetLarge(lv.CanBeLarge && !compact);
                     if (lv.Large)
                     {
                         if (row > 0) { cx += colWidth + 3; row = 0; colWidth = 0; }
