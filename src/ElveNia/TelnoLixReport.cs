@@ -106,9 +106,9 @@ namespace ElveNia
                 // The folder lies on the desktop as <Client_ident>_RBDateien_<jahr>. rbPath stays
                 // empty when no export is requested.
                 string path = Environment.GetFolderPath(Environment.SpecialFolder.Desktop);
-                if (!Directory.Exists(path + "\\" + client.Client_ident + "_RBDateien_" + jahr))
-                    Directory.CreateDirectory(path + "\\" + client.Client_ident + "_RBDateien_" + jahr);
-                rbPath = path + "\\" + client.Client_ident + "_RBDateien_" + jahr;
+                if (!Directory.Exists(path + "/" + client.Client_ident + "_RBDateien_" + jahr))
+                    Directory.CreateDirectory(path + "/" + client.Client_ident + "_RBDateien_" + jahr);
+                rbPath = path + "/" + client.Client_ident + "_RBDateien_" + jahr;
             }
             // Report mit Daten versehen
             rpvReport.RefreshReport();
@@ -292,8 +292,8 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_account.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_account.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_account.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_account.txt");
 
                             // Opened in append mode, so without the delete above the rows of an
                             // earlier export stay in the file. The header is written only while
@@ -301,7 +301,7 @@ namespace ElveNia
                             // _account.txt name, so a second export into it adds rows under the
                             // first header. StreamWriter(string, bool) writes UTF-8 without a
                             // byte-order mark.
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_account.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_account.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Kontonummer~Anfangsbestand~Betrag~Bezeichnung");
                             foreach (DataRow anlage in ds2.Tables["Anlagen"].Rows)
@@ -384,10 +384,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_account.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_account.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_account.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_account.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_account.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_account.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Kontonummer~Anfangsbestand~Betrag~Bezeichnung");
                             foreach (DataRow einnahme in ds3.Tables["Einnahme"].Rows)
@@ -541,10 +541,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_donate.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_donate.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_donate.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_donate.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_donate.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_donate.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Typ~Mitglied~Mitgliedsnummer~Name~Nachtitel~Vorname~Titel~Betrag~Straße~PLZ~Ort~LKZ~Datum");
                             foreach (DataRow zuwendung in ds1.Tables["Spenden"].Rows)
@@ -607,10 +607,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_donate.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_donate.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_donate.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_donate.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_donate.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_donate.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Typ~Mitglied~Mitgliedsnummer~Name~Nachtitel~Vorname~Titel~Betrag~Straße~PLZ~Ort~LKZ~Datum");
                             foreach (DataRow zuwendung in ds1.Tables["Spenden"].Rows)
@@ -665,10 +665,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_donate.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_donate.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_donate.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_donate.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_donate.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_donate.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Typ~Mitglied~Mitgliedsnummer~Name~Nachtitel~Vorname~Titel~Betrag~Straße~PLZ~Ort~LKZ~Datum");
                             foreach (DataRow zuwendung in ds1.Tables["Spenden"].Rows)
@@ -723,10 +723,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_donate.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_donate.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_donate.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_donate.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_donate.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_donate.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Typ~Mitglied~Mitgliedsnummer~Name~Nachtitel~Vorname~Titel~Betrag~Straße~PLZ~Ort~LKZ~Datum");
                             foreach (DataRow zuwendung in ds1.Tables["Spenden"].Rows)
@@ -780,10 +780,10 @@ namespace ElveNia
                         if ((createFiles || uploadFiles))
                         {
                             // delete if the file exists
-                            if (File.Exists(rbPath + "\\" + preFileName + "_grant.txt") && deleteFiles)
-                                File.Delete(rbPath + "\\" + preFileName + "_grant.txt");
+                            if (File.Exists(rbPath + "/" + preFileName + "_grant.txt") && deleteFiles)
+                                File.Delete(rbPath + "/" + preFileName + "_grant.txt");
 
-                            StreamWriter sw = new StreamWriter(rbPath + "\\" + preFileName + "_grant.txt", true);
+                            StreamWriter sw = new StreamWriter(rbPath + "/" + preFileName + "_grant.txt", true);
                             if (deleteFiles)
                                 sw.WriteLine("Typ~Betrag~Buchungstext~Belegnummer2~Datum");
                             foreach (DataRow einz in ds1.Tables["Konten"].Rows)

@@ -293,7 +293,6 @@ namespace Kassenbuch
                     report4.createFiles = chkFiles.Checked;
                     report4.uploadFiles = chkUpload.Checked;
                     report4.deleteFiles = bDlt1;
-                    report4.MdiParent = this.MdiParent;
                     report4.MdiParent = (Form)null;
                     report4.Show();
                     report4.WindowState = FormWindowState.Normal;
@@ -319,7 +318,6 @@ namespace Kassenbuch
                     report5.createFiles = chkFiles.Checked;
                     report5.uploadFiles = chkUpload.Checked;
                     report5.deleteFiles = bDlt1;
-                    report5.MdiParent = this.MdiParent;
                     report5.MdiParent = (Form)null;
                     report5.Show();
                     report5.WindowState = FormWindowState.Normal;
@@ -345,7 +343,6 @@ namespace Kassenbuch
                     report6.createFiles = chkFiles.Checked;
                     report6.uploadFiles = chkUpload.Checked;
                     report6.deleteFiles = bDlt1;
-                    report6.MdiParent = this.MdiParent;
                     report6.MdiParent = (Form)null;
                     report6.Show();
                     report6.WindowState = FormWindowState.Normal;
@@ -395,7 +392,6 @@ namespace Kassenbuch
                     report8.createFiles = chkFiles.Checked;
                     report8.uploadFiles = chkUpload.Checked;
                     report8.deleteFiles = bDlt3;
-                    report8.MdiParent = this.MdiParent;
                     report8.MdiParent = (Form)null;
                     report8.Show();
                     report8.WindowState = FormWindowState.Normal;
@@ -436,7 +432,6 @@ namespace Kassenbuch
                     report10.report = "Anlagen";
                     report10.vorlaufig = vorlaufig;
                     report10.Duplikat = "abgeschlossen";
-                    report10.MdiParent = this.MdiParent;
                     report10.MdiParent = (Form)null;
                     report10.Show();
                     report10.WindowState = FormWindowState.Normal;

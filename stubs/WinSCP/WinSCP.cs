@@ -96,9 +96,10 @@ namespace WinSCP
         public TransferOperationResult PutFiles(string localPath, string remotePath, bool remove, TransferOptions options)
         {
             TransferOperationResult result = new TransferOperationResult();
-            localPath = localPath.Replace('\\', Path.DirectorySeparatorChar);
-            string dir = Path.GetDirectoryName(localPath);
-            string mask = Path.GetFileName(localPath);
+            // The mask follows the last separator; the folder is taken as given (a Windows path works under MONO_IOMAP).
+            int i = localPath.LastIndexOfAny(new[] { '\\', '/' });
+            string dir = localPath.Substring(0, i);
+            string mask = localPath.Substring(i + 1);
             client.Config.UploadDataType = options != null && options.TransferMode == TransferMode.Ascii ? FtpDataType.ASCII : FtpDataType.Binary;
             Put(dir, mask, remotePath.TrimEnd('/') + "/", remove, result);
             return result;
