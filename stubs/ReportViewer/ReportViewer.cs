@@ -120,10 +120,11 @@ namespace Microsoft.Reporting.WinForms
             return value.ToString();
         }
 
-        internal static bool IsNumber(Type t)
+        /// <summary>A column is right-aligned when all its values are numbers.</summary>
+        internal static bool IsNumber(List<object[]> rows, int column)
         {
-            t = Nullable.GetUnderlyingType(t) ?? t;
-            return t.IsPrimitive && t != typeof(bool) && t != typeof(char) || t == typeof(decimal);
+            IEnumerable<object> values = rows.Select(r => r[column]).Where(v => v != null && !(v is DBNull));
+            return values.Any() && values.All(v => v is decimal || v.GetType().IsPrimitive && !(v is bool) && !(v is char));
         }
     }
 
@@ -155,7 +156,7 @@ namespace Microsoft.Reporting.WinForms
                 List<object[]> rows;
                 source.Read(out columns, out rows);
                 AddTable(lines, g, bounds.Width, heading, source.Name + " (" + rows.Count + ")",
-                    columns.Select(c => c.Name).ToArray(), columns.Select(c => LocalReport.IsNumber(c.PropertyType)).ToArray(),
+                    columns.Select(c => c.Name).ToArray(), columns.Select((c, i) => LocalReport.IsNumber(rows, i)).ToArray(),
                     rows.Select(r => r.Select(LocalReport.Format).ToArray()).ToList());
             }
 
@@ -296,9 +297,9 @@ namespace Microsoft.Reporting.WinForms
                 source.Read(out columns, out rows);
                 panel.Controls.Add(Caption(source.Name + " (" + rows.Count + ")", 9f));
                 DataGridView grid = Grid();
-                foreach (PropertyDescriptor c in columns)
-                    grid.Columns[grid.Columns.Add(c.Name, c.Name)].DefaultCellStyle.Alignment =
-                        LocalReport.IsNumber(c.PropertyType) ? DataGridViewContentAlignment.MiddleRight : DataGridViewContentAlignment.MiddleLeft;
+                for (int i = 0; i < columns.Length; i++)
+                    grid.Columns[grid.Columns.Add(columns[i].Name, columns[i].Name)].DefaultCellStyle.Alignment =
+                        LocalReport.IsNumber(rows, i) ? DataGridViewContentAlignment.MiddleRight : DataGridViewContentAlignment.MiddleLeft;
                 foreach (object[] row in rows)
                     grid.Rows.Add(row.Select(LocalReport.Format).ToArray());
                 Add(grid, rows.Count);
@@ -313,11 +314,14 @@ namespace Microsoft.Reporting.WinForms
 
         static DataGridView Grid()
         {
-            return new DataGridView
+            DataGridView grid = new DataGridView
             {
                 ReadOnly = true, AllowUserToAddRows = false, AllowUserToDeleteRows = false, RowHeadersVisible = false,
                 AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells, BackgroundColor = Color.White
             };
+            grid.DefaultCellStyle.SelectionBackColor = Color.White;
+            grid.DefaultCellStyle.SelectionForeColor = Color.Black;
+            return grid;
         }
 
         void Add(DataGridView grid, int rows)
