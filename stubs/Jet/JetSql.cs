@@ -19,7 +19,6 @@ namespace Jet
         internal Tok(K kind, string text) { Kind = kind; Text = text; }
         internal string Name { get { return Kind == K.Ident && Text.StartsWith("[") ? Text.Substring(1, Text.Length - 2) : Text; } }
         internal bool Is(string s) { return (Kind == K.Ident || Kind == K.Op) && string.Equals(Text, s, StringComparison.OrdinalIgnoreCase); }
-        public override string ToString() { return Text; }
     }
 
     internal static class JetSql
@@ -199,6 +198,24 @@ namespace Jet
             return last;
         }
 
+        static readonly HashSet<string> Bounds = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
+        { ",", "&", "=", "<", ">", "<=", ">=", "<>", "AND", "OR", "NOT", "AS", "SELECT", "FROM", "WHERE", "ON", "WHEN", "THEN", "ELSE", "END", "LIKE", "IS", "BY" };
+
+        // The far end of the operand of t[op] in direction dir (1 right, -1 left)
+        static int Operand(List<Tok> t, int op, int dir)
+        {
+            int depth = 0, last = op;
+            for (int i = op + dir; i >= 0 && i < t.Count; i += dir)
+            {
+                if (t[i].Kind == K.Ws) continue;
+                if (t[i].Is(dir > 0 ? "(" : ")")) depth++;
+                else if (t[i].Is(dir > 0 ? ")" : "(")) { if (depth-- == 0) break; }
+                else if (depth == 0 && (t[i].Kind == K.Op || t[i].Kind == K.Ident) && Bounds.Contains(t[i].Text)) break;
+                last = i;
+            }
+            return last;
+        }
+
         static string Converter(JetDb db, string column)
         {
             return db.DateColumns.Contains(column) ? "CDATE" : db.NumberColumns.Contains(column) ? "CDBL" : null;
@@ -289,6 +306,15 @@ namespace Jet
                 }
             }
 
+            // a & b: Jet joins the operands as text in the current culture, Null as ""
+            for (int i = t.Count - 1; i >= 0; i--)
+            {
+                if (!t[i].Is("&")) continue;
+                int r = Operand(t, i, 1);
+                if (!At(t, Next(t, r), "&")) Wrap(t, Next(t, i), r, "JETTEXT");
+                Wrap(t, Operand(t, i, -1), Next(t, i, -1), "JETTEXT");
+            }
+
             for (int i = 0; i < t.Count; i++)
             {
                 Tok x = t[i];
@@ -322,19 +348,19 @@ namespace Jet
 
             // Parameters: those of the saved queries first, in their declared order, then the
             // statement's own in order of appearance; each name is one parameter.
-            foreach (string d in declared) order.Add(d);
-            foreach (Tok x in t)
-                if (x.Kind == K.Param && !order.Exists(o => string.Equals(o.Split(' ')[0], x.Text.TrimStart('@'), StringComparison.OrdinalIgnoreCase) || o == x.Text))
-                    order.Add(x.Text.StartsWith("@") ? x.Text.Substring(1) : x.Text);
+            order.AddRange(declared);
             var sb = new StringBuilder();
             foreach (Tok x in t)
             {
-                if (x.Kind == K.Param)
+                if (x.Kind != K.Param)
                 {
-                    string name = x.Text.StartsWith("@") ? x.Text.Substring(1) : x.Text;
-                    sb.Append("@p" + order.FindIndex(o => string.Equals(o.Split(' ')[0], name, StringComparison.OrdinalIgnoreCase)));
+                    sb.Append(x.Text);
+                    continue;
                 }
-                else sb.Append(x.Text);
+                string name = x.Text.TrimStart('@');
+                int k = order.FindIndex(o => string.Equals(o.Split(' ')[0], name, StringComparison.OrdinalIgnoreCase));
+                if (k < 0) order.Add(name);
+                sb.Append("@p" + (k < 0 ? order.Count - 1 : k));
             }
             return sb.ToString();
         }
@@ -345,7 +371,7 @@ namespace Jet
             if (v == null) throw new InvalidOperationException("Für den Parameter " + name + " wurde kein Wert angegeben.");
             if (v is DBNull) return v;
             string type = (declaredType ?? "").ToUpperInvariant();
-            if (type.Length > 0 && v is string && (string)v == "") return DBNull.Value;
+            if (type.Length > 0 && type != "TEXT" && v is string && (string)v == "") return DBNull.Value;
             if (type == "DATETIME" || type == "DATE") return Iso(Convert.ToDateTime(v, CultureInfo.CurrentCulture));
             if (type == "LONG" || type == "SHORT" || type == "INTEGER" || type == "BYTE") return Convert.ToInt64(v, CultureInfo.CurrentCulture);
             if (type == "DOUBLE" || type == "CURRENCY" || type == "SINGLE") return Convert.ToDouble(v, CultureInfo.CurrentCulture);
@@ -379,7 +405,7 @@ namespace Jet
 
         internal static void Register()
         {
-            foreach (Type f in new[] { typeof(CDateF), typeof(CDblF), typeof(CStrF), typeof(LenF), typeof(LeftF), typeof(FormatF), typeof(LikeF) })
+            foreach (Type f in new[] { typeof(CDateF), typeof(CDblF), typeof(CStrF), typeof(TextF), typeof(LenF), typeof(LeftF), typeof(FormatF), typeof(LikeF) })
                 SqliteFunction.RegisterFunction(f);
         }
 
@@ -396,7 +422,7 @@ namespace Jet
             return DateTime.Parse(s, CultureInfo.CurrentCulture);
         }
 
-        static bool IsIsoDate(object v)
+        internal static bool IsIsoDate(object v)
         {
             DateTime d;
             return v is string && DateTime.TryParseExact((string)v, IsoFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, out d);
@@ -436,6 +462,12 @@ namespace Jet
             public override object Invoke(object[] a) { return (object)Str(a[0]) ?? DBNull.Value; }
         }
 
+        [SqliteFunction(Name = "JETTEXT", Arguments = 1, FuncType = FunctionType.Scalar)]
+        class TextF : SqliteFunction
+        {
+            public override object Invoke(object[] a) { return Str(a[0]) ?? ""; }
+        }
+
         [SqliteFunction(Name = "LEN", Arguments = 1, FuncType = FunctionType.Scalar)]
         class LenF : SqliteFunction
         {
@@ -454,7 +486,7 @@ namespace Jet
             }
         }
 
-        // Format(value, "0.00" | "#,##0.00" | "dd.mm.yyyy" ...) in the current culture
+        // Format(value, "#,##0.00" | "dd.mm.yyyy hh:nn") in the current culture (m month, n minute)
         [SqliteFunction(Name = "FORMAT", Arguments = 2, FuncType = FunctionType.Scalar)]
         class FormatF : SqliteFunction
         {
@@ -463,7 +495,7 @@ namespace Jet
                 if (a[0] == null || a[0] is DBNull) return DBNull.Value;
                 string f = Convert.ToString(a[1]);
                 if (IsIsoDate(a[0]))
-                    return ToDate(a[0]).Value.ToString(Regex.Replace(f, "m(?![^h]*n)", "M").Replace("n", "m"), CultureInfo.CurrentCulture);
+                    return ToDate(a[0]).Value.ToString(f.Replace("m", "M").Replace("n", "m"), CultureInfo.CurrentCulture);
                 if (a[0] is string) return a[0];
                 return Convert.ToDouble(a[0]).ToString(f, CultureInfo.CurrentCulture);
             }
