@@ -15,7 +15,7 @@ namespace Classes
         public Color lckColor = Color.Gray;                        // deaktivierte Konten
         // Eintrag 0 ist die Überschrift der Auswahlliste, die übrigen die Platzhalter im Buchungstext
         public List<string> liWildcards = new List<string> { "<Platzhalter>", "@BU_MONAT@", "@BU_VORMONAT@", "@BU_JAHR@" };
-        public string version = Application.ProductVersion;
+        public string version = typeof(Global).Assembly.GetName().Version.ToString();
         // Seitenränder der Quittungen
         public double left, right, top, bottom;
 

@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.Drawing;
+using System.Reflection;
 using System.Windows.Forms;
 using Classes;
 using Kassenbuch.GUI;
@@ -91,6 +92,19 @@ namespace Kassenbuch
             CloseChilds();
             CreateChilds();
             Shown += Main_Shown;
+            MdiChildActivate += Main_MdiChildActivate;
+        }
+
+        // Ein neu gezeigtes Fenster kommt rechts neben die Navigation
+        private void Main_MdiChildActivate(object sender, EventArgs e)
+        {
+            Form form = ActiveMdiChild;
+            if (form != null && navigation != null && form != navigation && form.Tag == null)
+            {
+                form.Tag = "placed";
+                if (form.Left < navigation.Right)
+                    form.Left = navigation.Right;
+            }
         }
 
         // Start: Datenbank verbinden, anmelden, Mandant öffnen oder anlegen
@@ -305,12 +319,22 @@ namespace Kassenbuch
 
         public void OpenForm(Form form)
         {
-            form.MdiParent = this;
+            Form before = ActiveMdiChild;
+            bool activated = false;
+            EventHandler seen = (s, e) => activated = true;
+            if (form.MdiParent != this)
+                form.MdiParent = this;
             form.Enabled = true;
+            form.Activated += seen;
             form.Show();
             if (form.WindowState == FormWindowState.Minimized)
                 form.WindowState = FormWindowState.Normal;
             form.Activate();
+            form.Activated -= seen;
+            // Mono leaves Activated out when the form already holds the focus; the forms take
+            // over a chosen address in their Activated handler, as on Windows.
+            if (!activated && before != form && ActiveMdiChild == form)
+                typeof(Form).GetMethod("OnActivated", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(form, new object[] { EventArgs.Empty });
         }
 
         // Wiederverwendete Fenster werden beim Schließen nur ausgeblendet
