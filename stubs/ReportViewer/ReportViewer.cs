@@ -135,7 +135,7 @@ namespace Microsoft.Reporting.WinForms
         public float[] Widths;
         public bool[] Right;
         public Font Font;
-        public bool Underline;
+        public bool Header;
     }
 
     static class PageLayout
@@ -155,9 +155,14 @@ namespace Microsoft.Reporting.WinForms
                 PropertyDescriptor[] columns;
                 List<object[]> rows;
                 source.Read(out columns, out rows);
-                AddTable(lines, g, bounds.Width, heading, source.Name + " (" + rows.Count + ")",
-                    columns.Select(c => c.Name).ToArray(), columns.Select((c, i) => LocalReport.IsNumber(rows, i)).ToArray(),
-                    rows.Select(r => r.Select(LocalReport.Format).ToArray()).ToList());
+                // a single row (a receipt, the client) is laid out as one field a line
+                if (rows.Count == 1)
+                    AddTable(lines, g, bounds.Width, heading, source.Name + " (1)", new[] { "Feld", "Wert" }, new[] { false, false },
+                        columns.Select((c, i) => new[] { c.Name, LocalReport.Format(rows[0][i]) }).ToList());
+                else
+                    AddTable(lines, g, bounds.Width, heading, source.Name + " (" + rows.Count + ")",
+                        columns.Select(c => c.Name).ToArray(), columns.Select((c, i) => LocalReport.IsNumber(rows, i)).ToArray(),
+                        rows.Select(r => r.Select(LocalReport.Format).ToArray()).ToList());
             }
 
             // Break the lines into pages; a table row that starts a page repeats its table's header.
@@ -166,7 +171,7 @@ namespace Microsoft.Reporting.WinForms
             PageLine header = null;
             foreach (PageLine line in lines)
             {
-                if (line.Widths == null || line.Underline)
+                if (line.Widths == null || line.Header)
                     header = line.Widths == null ? null : line;
                 float h = Height(line, g);
                 if (y + h > bounds.Height - footer && pages[pages.Count - 1].Count > 0)
@@ -197,16 +202,16 @@ namespace Microsoft.Reporting.WinForms
             lines.Add(Text(caption, heading, width));
             if (columns.Length == 0)
                 return;
-            // Column widths from the longest text; the font shrinks (down to half) until the table fits.
+            // Column widths from the longest text; the font shrinks (down to 30 %) until the table fits.
             Font probe = new Font(FontFamily.GenericSansSerif, BaseSize);
-            float digit = g.MeasureString("0", probe).Width * 0.8f;
+            float digit = g.MeasureString("0", probe).Width;
             probe.Dispose();
             float[] widths = columns.Select((c, i) => Math.Min(width / 3,
                 digit * (2 + Math.Max(c.Length, rows.Count == 0 ? 0 : rows.Max(r => r[i].Length))))).ToArray();
-            float scale = Math.Max(0.5f, Math.Min(1f, width / widths.Sum()));
+            float scale = Math.Max(0.3f, Math.Min(1f, width / widths.Sum()));
             Font font = new Font(FontFamily.GenericSansSerif, BaseSize * scale);
             widths = widths.Select(w => w * scale).ToArray();
-            lines.Add(new PageLine { Cells = columns, Widths = widths, Right = right, Font = new Font(font, FontStyle.Bold), Underline = true });
+            lines.Add(new PageLine { Cells = columns, Widths = widths, Right = right, Font = new Font(font, FontStyle.Bold), Header = true });
             foreach (string[] row in rows)
                 lines.Add(new PageLine { Cells = row, Widths = widths, Right = right, Font = font });
         }
@@ -219,29 +224,32 @@ namespace Microsoft.Reporting.WinForms
         public static void Draw(Graphics g, Rectangle bounds, List<PageLine> page, int index, int count)
         {
             float y = bounds.Top;
-            using (StringFormat left = new StringFormat(StringFormatFlags.NoWrap) { Trimming = StringTrimming.EllipsisCharacter })
-            using (StringFormat right = new StringFormat(left) { Alignment = StringAlignment.Far })
+            foreach (PageLine line in page)
             {
-                foreach (PageLine line in page)
+                float h = Height(line, g), x = bounds.Left;
+                for (int i = 0; i < line.Cells.Length && x < bounds.Right; i++)
                 {
-                    float h = Height(line, g), x = bounds.Left;
-                    for (int i = 0; i < line.Cells.Length; i++)
-                    {
-                        float w = line.Widths == null ? bounds.Width : line.Widths[i];
-                        if (x >= bounds.Right)
-                            break;
-                        RectangleF cell = new RectangleF(x, y, Math.Min(w, bounds.Right - x), h);
-                        g.DrawString(line.Cells[i], line.Font, Brushes.Black, cell, line.Right != null && line.Right[i] ? right : left);
-                        x += w;
-                    }
-                    if (line.Underline)
-                        g.DrawLine(Pens.Black, bounds.Left, y + h, Math.Min(x, bounds.Right), y + h);
-                    y += h;
+                    float w = Math.Min(line.Widths == null ? bounds.Width : line.Widths[i], bounds.Right - x);
+                    Text(g, line.Cells[i], line.Font, x, y, w - 2, line.Right != null && line.Right[i]);
+                    x += w;
                 }
-                using (Font font = new Font(FontFamily.GenericSansSerif, BaseSize))
-                    g.DrawString("Seite " + (index + 1) + " von " + count, font, Brushes.Black,
-                        new RectangleF(bounds.Left, bounds.Bottom - font.GetHeight(g), bounds.Width, font.GetHeight(g)), right);
+                y += h;
             }
+            using (Font font = new Font(FontFamily.GenericSansSerif, BaseSize))
+                Text(g, "Seite " + (index + 1) + " von " + count, font, bounds.Left, bounds.Bottom - font.GetHeight(g), bounds.Width, true);
+        }
+
+        // Draws text from a point, shortened to the width; a layout rectangle or clip would be
+        // misplaced on a printer's Graphics under libgdiplus.
+        static void Text(Graphics g, string text, Font font, float x, float y, float width, bool right)
+        {
+            float w = g.MeasureString(text, font).Width;
+            while (w > width && text.Length > 1)
+            {
+                text = text.Substring(0, Math.Max(1, Math.Min(text.Length - 2, (int)(text.Length * width / w)))) + "…";
+                w = g.MeasureString(text, font).Width;
+            }
+            g.DrawString(text, font, Brushes.Black, right ? x + width - w : x, y);
         }
 
         public static void Dispose(List<List<PageLine>> pages)

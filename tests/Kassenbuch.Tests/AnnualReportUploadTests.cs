@@ -10,7 +10,8 @@ using Xunit;
 
 // The upload of the annual report's export files (Classes.FTP on the WinSCP replacement) to a
 // local FTP server with explicit TLS that the test starts: Debian's python3-pyftpdlib with a
-// self-signed certificate made by python3-openssl. The program's FTP settings point at it.
+// self-signed certificate made by python3-openssl. The program's FTP settings (saved in the test
+// host's own user.config) point at it and stay on this machine afterwards.
 [Collection("Kassenbuch database")]
 public class AnnualReportUploadTests
 {
@@ -62,7 +63,6 @@ server.serve_forever()
 
         public void Dispose()
         {
-            new Kassenbuch.Properties.Settings().Reset();
             process.Kill();
             process.WaitForExit();
             Directory.Delete(Folder, true);
