@@ -543,6 +543,8 @@ namespace DevExpress.XtraEditors
         {
             var n = new NumericUpDown { BorderStyle = BorderStyle.FixedSingle, Minimum = decimal.MinValue, Maximum = decimal.MaxValue };
             n.ValueChanged += (s, e) => { if (!UpdatingInner) { IsModified = true; SetEditValue(n.Value, true); } };
+            // Typed digits reach Value only when the box validates its text: take them as they are typed.
+            n.TextChanged += (s, e) => { if (!UpdatingInner && n.ContainsFocus && decimal.TryParse(n.Text, out var v) && v >= n.Minimum && v <= n.Maximum) { IsModified = true; SetEditValue(v, true); } };
             return n;
         }
         protected override void OnPropertiesChanged()
