@@ -70,7 +70,7 @@ Partial Class frmKBLöschen
         Me.MinimizeBox = False
         Me.Name = "frmKBLöschen"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Kassenbuch löschen"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -173,7 +173,7 @@ Partial Class frmKBSpeichern
         Me.MinimizeBox = False
         Me.Name = "frmKBSpeichern"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Kassenbuch"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -31,6 +31,7 @@ Public Class frmKBSpeichern
             If kb.Belegformat <> String.Empty Then cmbBelegformat.EditValue = kb.Belegformat
         End If
         setBelegformatSample()
+        Me.ActiveControl = txtName
     End Sub
 
     Private Sub setBelegformatSample() Handles cmbBelegformat.EditValueChanged, txtErsteBelegnummer.EditValueChanged

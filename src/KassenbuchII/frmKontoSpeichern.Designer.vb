@@ -140,7 +140,7 @@ Partial Class frmKontoSpeichern
         Me.MinimizeBox = False
         Me.Name = "frmKontoSpeichern"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Buchungskonto"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -30,6 +30,7 @@ Public Class frmKontoSpeichern
             txtBuchungskontoNr.Text = k.BuchungskontoNr
             glkKStName.EditValue = kstList.getNameFromKStNr(k.KStNummer)
         End If
+        Me.ActiveControl = txtBezeichnung
     End Sub
 
     ' Name und Nummer der Kostenstelle zeigen stets dieselbe Kostenstelle.

@@ -102,7 +102,7 @@ Partial Class frmWzrdLizenz
         Me.MinimizeBox = False
         Me.Name = "frmWzrdLizenz"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Assistent zur Lizenzierung"
         Me.ResumeLayout(False)
         Me.PerformLayout()

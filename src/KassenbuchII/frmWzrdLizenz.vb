@@ -60,6 +60,7 @@ Public Class frmWzrdLizenz
         txtName.Text = gd.Name
         txtLizenz.Text = ""
         lblStatus.Text = If(gd.isTestversion, "Sie verwenden die Testversion.", String.Format("Lizenziert für: {0}", gd.Name))
+        Me.ActiveControl = txtName
     End Sub
 
     Private Sub btnPrüfen_Click(sender As Object, e As EventArgs) Handles btnPrüfen.Click

@@ -67,7 +67,7 @@ Partial Class frmWzrdMonatsabschluss
         Me.MinimizeBox = False
         Me.Name = "frmWzrdMonatsabschluss"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Assistent für den Monatsabschluss"
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -51,7 +51,7 @@ Partial Class frmÜberKB
         'btnOK
         '
         Me.btnOK.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.btnOK.Location = New System.Drawing.Point(233, 125)
+        Me.btnOK.Location = New System.Drawing.Point(333, 125)
         Me.btnOK.Name = "btnOK"
         Me.btnOK.Size = New System.Drawing.Size(75, 25)
         Me.btnOK.TabIndex = 0
@@ -63,7 +63,7 @@ Partial Class frmÜberKB
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnOK
-        Me.ClientSize = New System.Drawing.Size(320, 162)
+        Me.ClientSize = New System.Drawing.Size(420, 162)
         Me.Controls.Add(Me.btnOK)
         Me.Controls.Add(Me.lblFirma)
         Me.Controls.Add(Me.lblLizenz)
@@ -74,7 +74,7 @@ Partial Class frmÜberKB
         Me.MinimizeBox = False
         Me.Name = "frmÜberKB"
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Über WELVALIX-Kassenbuch©"
         Me.ResumeLayout(False)
         Me.PerformLayout()
