@@ -66,8 +66,12 @@ Public Class frmKBSpeichern
         Else
             Dim i As Integer = kbList.getIndexOf(_Row)
             kbList.updateAt(i, kbName, von, bis, bestand, stNr, format, Kassenbuch.getLengthOfNumStr(ersteNr), _Row, success)
-            ' updateAt ersetzt das Kassenbuch in der Liste; ist es das aktuelle, zeigt Form1 das neue.
-            If success AndAlso Form1._CurrKB IsNot Nothing AndAlso kbList(i).isEqualTo(Form1._CurrKB) Then Form1._CurrKB = kbList(i)
+            ' updateAt ersetzt das Kassenbuch in der Liste; ist es das aktuelle, zeigt Form1 das neue
+            ' mit seinen (vielleicht neu nummerierten) Belegen.
+            If success AndAlso Form1._CurrKB IsNot Nothing AndAlso kbList(i).isEqualTo(Form1._CurrKB) Then
+                Form1._CurrKB = kbList(i)
+                Form1._CurrListOfBelege = ListOfBeleg.loadFromDB(Form1._CurrKB.KBNummer)
+            End If
         End If
         If success Then
             Form1.loadKBCombo(kbList)

@@ -12,10 +12,6 @@ Imports Xunit
 ''' </summary>
 Public Class DialogTests
 
-    Private Shared Function zeile(ByVal sql As String) As DataRow
-        Return Datenbank.retrieveDT(sql).Rows(0)
-    End Function
-
     Private Shared Function gezeigt(ByVal text As String) As Boolean
         Return Dialoge.Gezeigt.Any(Function(t) t.Contains(text))
     End Function
@@ -124,7 +120,7 @@ Public Class DialogTests
                   f.btnKontoanlegen.PerformClick()
                   f._CurrListOfKontos.Add("Wareneinkauf", 19, "3400", 1)
 
-                  Assert.Equal({"Wareneinkauf", "7", "3300", "2"}, zeile("Select * From Konto Where Kontonummer=1").ItemArray.Skip(1).Select(Function(o) o.ToString))
+                  Assert.Equal({"Wareneinkauf", "7", "3300", "2"}, Datenbank.retrieveDT("Select * From Konto Where Kontonummer=1").Rows(0).ItemArray.Skip(1).Select(Function(o) o.ToString))
                   Assert.Contains(CType(f.repGridLookupBez.DataSource, ListOfKonto), Function(k) k.BuchungskontoNr = "3300")
 
                   f.GridView3.FocusedRowHandle = 0
@@ -148,7 +144,7 @@ Public Class DialogTests
                   Assert.Equal("Laden", kstName)
                   Assert.True(gezeigt("Zahl ab 0"))
                   Assert.True(gezeigt("existiert bereits"))
-                  Assert.Equal({"Wareneinkauf", "16,5", "3400", "2"}, zeile("Select * From Konto Where Kontonummer=1").ItemArray.Skip(1).Select(Function(o) o.ToString))
+                  Assert.Equal({"Wareneinkauf", "16,5", "3400", "2"}, Datenbank.retrieveDT("Select * From Konto Where Kontonummer=1").Rows(0).ItemArray.Skip(1).Select(Function(o) o.ToString))
               End Sub)
     End Sub
 
