@@ -43,7 +43,7 @@ namespace Kassenbuch
         private Label lblHeader;
 
         public Client client = new Client(); // Client-Instanz wird erzeugt    
-        Booking booking = new Booking();
+        Classes.Booking booking = new Classes.Booking();
         Project project = new Project();
         Account account = new Account();     // Verbindung zum Kassenbuch (mit ADO.NET)
         Tax tax = new Tax();
@@ -123,8 +123,8 @@ namespace Kassenbuch
             dv.Sort = sort;
             dgvGebucht.DataSource = dv;
 
-            dgvGebucht.Columns["BID"].Width = 0; // Buchungsnummer-Spalte soll leer sein (aber trozdem da)
-            dgvGebucht.Columns["storniert"].Width = 0; // storniert-Spalte soll auch leer sein
+            dgvGebucht.Columns["BID"].Width = 5; // Buchungsnummer-Spalte soll leer sein (aber trozdem da)
+            dgvGebucht.Columns["storniert"].Width = 5; // storniert-Spalte soll auch leer sein
 
             dgvGebucht.Columns["Betrag"].DefaultCellStyle.Alignment = 
                 DataGridViewContentAlignment.MiddleRight; // Alignment auf Right

@@ -176,7 +176,7 @@ namespace Kassenbuch
 
             // AID stays in the grid because dgvAdressen_CellDoubleClick reads the id from this
             // column.
-            dgvAdressen.Columns["AID"].Width = 0;
+            dgvAdressen.Columns["AID"].Width = 5;
             dgvAdressen.Columns["Intern"].Width = 40;
         }
 
@@ -424,7 +424,7 @@ namespace Kassenbuch
 
                 this.dgvAdressen.DataSource = person.Filter(filter);
                 this.dgvAdressen.DataMember = "Adressen";
-                dgvAdressen.Columns["AID"].Width = 0;
+                dgvAdressen.Columns["AID"].Width = 5;
             }
             catch(Exception)
             {
@@ -579,6 +579,7 @@ namespace Kassenbuch
             Main obj = (Main)parent;
             obj.EnableAllChilds();
             obj.CloseForm(this,e);
+            form = "";
         }
 
         private void dgvAdressen_CellDoubleClick(object sender, DataGridViewCellEventArgs e)
@@ -593,7 +594,7 @@ namespace Kassenbuch
                 this.person.Person_id = Convert.ToInt64(this.dgvAdressen.CurrentCell.Value);
                 this.person.GetPerson();
 
-                OpenPerson frm = new OpenPerson();
+                EditPerson frm = new EditPerson();
                 // Hands over this.person itself. The next save replaces this.person, so the opened
                 // form keeps its own object.
                 frm.person = this.person;
