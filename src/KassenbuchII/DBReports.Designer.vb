@@ -530,7 +530,7 @@ Partial Class ReportMonatsübersicht
         Me.XrTableCell20.Name = "XrTableCell20"
         XrSummary1.FormatString = "{0:n}"
         XrSummary1.IgnoreNullValues = True
-        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary1.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell20.Summary = XrSummary1
         Me.XrTableCell20.Weight = 0.2964843030465818R
         '
@@ -542,7 +542,7 @@ Partial Class ReportMonatsübersicht
         Me.XrTableCell21.Name = "XrTableCell21"
         XrSummary2.FormatString = "{0:n}"
         XrSummary2.IgnoreNullValues = True
-        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell21.Summary = XrSummary2
         Me.XrTableCell21.Weight = 0.25780191379913453R
         '
@@ -554,7 +554,7 @@ Partial Class ReportMonatsübersicht
         Me.XrTableCell22.Name = "XrTableCell22"
         XrSummary3.FormatString = "{0:n}"
         XrSummary3.IgnoreNullValues = True
-        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary3.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell22.Summary = XrSummary3
         Me.XrTableCell22.Text = "XrTableCell22"
         Me.XrTableCell22.Weight = 0.25571680571856753R
@@ -567,7 +567,7 @@ Partial Class ReportMonatsübersicht
         Me.XrTableCell23.Name = "XrTableCell23"
         XrSummary4.FormatString = "{0:n}"
         XrSummary4.IgnoreNullValues = True
-        XrSummary4.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary4.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell23.Summary = XrSummary4
         Me.XrTableCell23.Text = "XrTableCell23"
         Me.XrTableCell23.Weight = 0.24571970241843555R

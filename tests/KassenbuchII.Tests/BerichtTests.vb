@@ -82,6 +82,24 @@ Public Class BerichtTests
               End Sub)
     End Sub
 
+    ''' <summary>Über zwei Seiten gehen die Summen der Monatsübersicht über den ganzen Monat.</summary>
+    <Fact>
+    Public Sub Monatsübersicht_über_zwei_Seiten()
+        aufUI(Sub()
+                  hauptfensterMitBuchungen()
+                  Dim belege = ListOfBeleg.loadFromDB(1), buchungen As New ListOfBuchung
+                  For i = 1 To 60
+                      buchen(buchungen, belege, #3/1/2024#.AddDays(i Mod 28), 4 + i, "Kleinverkauf", "8400", 19, 10, 0, 1)
+                  Next
+                  Dim f = hauptfenster()
+                  Dialoge.antworte(Dialoge.mit(DialogResult.No))
+                  f.RibbonControl1.SelectedPage = f.rpBerichte
+                  Dim z = bericht(f)
+                  zeigt(z, "---- Seite 2 von 2")
+                  zeigt(z, "Summen in €:", "772,50", "59,50", "118,50", "9,50")
+              End Sub)
+    End Sub
+
     ''' <summary>
     ''' Eine Zeile je Buchungskonto und MwSt-Satz über den Zeitraum des Kassenbuchs; ein späteres
     ''' "von" lässt die Februarbuchung weg.
