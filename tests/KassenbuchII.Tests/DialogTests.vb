@@ -125,8 +125,6 @@ Public Class DialogTests
 
                   f.GridView3.FocusedRowHandle = 0
                   Dim kstName As String = Nothing
-                  ' Derselbe Dialog (Standardinstanz) erscheint ein zweites Mal.
-                  Dialoge.beenden()
                   Dialoge.Gezeigt.Clear()
                   Dialoge.antworte(Sub(d)
                                        Dim w = DirectCast(d, frmKontoSpeichern)
