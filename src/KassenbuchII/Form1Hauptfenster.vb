@@ -231,8 +231,8 @@ Partial Public Class Form1
         Dim appDir = My.Application.Info.DirectoryPath
         Dim nHelp = "Kassenbuch-Hilfe.pdf"
 
-        If IO.File.Exists(String.Format("{0}\{1}", appDir, nHelp)) Then
-            My.Forms.frmHilfePDF.PdfViewer1.DocumentFilePath = String.Format("{0}\{1}", appDir, nHelp)
+        If IO.File.Exists(IO.Path.Combine(appDir, nHelp)) Then
+            My.Forms.frmHilfePDF.PdfViewer1.DocumentFilePath = IO.Path.Combine(appDir, nHelp)
 
             Select Case RibbonControl1.SelectedPage.Name
                 Case "rpBuchung"
@@ -263,8 +263,8 @@ Partial Public Class Form1
         Dim appDir = My.Application.Info.DirectoryPath
         Dim nHelp = "Fernwartung.exe"
 
-        If IO.File.Exists(String.Format("{0}\{1}", appDir, nHelp)) Then
-            Process.Start(String.Format("{0}\{1}", appDir, nHelp))
+        If IO.File.Exists(IO.Path.Combine(appDir, nHelp)) Then
+            Process.Start(IO.Path.Combine(appDir, nHelp))
         End If
     End Sub
 

@@ -263,7 +263,7 @@ Public Class DialogTests
     ''' <summary>
     ''' Der Programmordner ist unter xunit die Schattenkopie der Assembly; die Hilfe liegt dort wie neben der exe.
     ''' </summary>
-    <Fact(Skip:="Form1Hauptfenster.btnKBHilfe_ItemClick baut den Pfad mit '\'; ohne MONO_IOMAP findet Mono die Hilfe nicht")>
+    <Fact>
     Public Sub Hilfe_öffnet_die_Seite_der_gewählten_Registerkarte()
         aufUI(Sub()
                   neueDatenbank()
