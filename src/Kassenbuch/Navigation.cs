@@ -45,10 +45,10 @@ namespace Kassenbuch
                 tvNavi.Nodes.Remove(tvNavi.Nodes[4]);   // Kontenverwaltung
                 // These indices follow the order of Nodes.AddRange in the designer. Reordering the
                 // top-level nodes there changes what gets removed here.
-                tvNavi.Nodes.Remove(tvNavi.Nodes[0].LastNode); // Standardbuchungen
+                tvNavi.Nodes[0].Nodes.Remove(tvNavi.Nodes[0].LastNode); // Standardbuchungen
                 // After both removals only "Gebucht" stays under Kassenbuchfunktionen. Berichte,
                 // Jahresabschluss and Quittungen stay in the tree.
-                tvNavi.Nodes.Remove(tvNavi.Nodes[0].FirstNode);   // Buchung erfassen
+                tvNavi.Nodes[0].Nodes.Remove(tvNavi.Nodes[0].FirstNode);   // Buchung erfassen
             }
         }
 
