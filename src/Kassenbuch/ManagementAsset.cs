@@ -245,6 +245,8 @@ namespace Kassenbuch
             }
             if (price > 0)
             {
+                // asset.booking holds the purchase booking until a sale booking of this year is found
+                asset.booking.Booking_id = null;
                 asset.getCurrentSaleBooking();
                 if (asset.booking.Booking_id != null)
                 {
