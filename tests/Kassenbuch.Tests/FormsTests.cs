@@ -1,0 +1,227 @@
+using System;
+using System.Data;
+using System.Linq;
+using System.Windows.Forms;
+using Classes;
+using Kassenbuch;
+using Kassenbuch.Tests;
+using Xunit;
+
+// The forms that were missing, driven in the running main window: the address picked into a
+// booking, receipt printing, income/expense accounts, assets and projects.
+[Collection("Kassenbuch database")]
+public class FormsTests
+{
+    readonly KassenbuchDb db;
+
+    public FormsTests(KassenbuchDb db) { this.db = db; }
+
+    static T Get<T>(object owner, string field) { return Dialogs.Get<T>(owner, field); }
+
+    // Reads the back end directly, as SQLite
+    DataTable Query(Client client, string sql)
+    {
+        using (var c = new Mono.Data.Sqlite.SqliteConnection("Data Source=" + System.IO.Path.Combine(db.Folder, "MDB", "BackEnd.mdb")))
+        {
+            var da = new Mono.Data.Sqlite.SqliteDataAdapter(sql, c);
+            da.SelectCommand.Parameters.AddWithValue("@maid", client.Client_number);
+            var t = new DataTable();
+            da.Fill(t);
+            return t;
+        }
+    }
+
+    long NewPerson(Client client, string location)
+    {
+        var person = new Person { client = client, Type = "natürliche Person", Title = "Frau", First_name = "Erika", Family_name = "Musterfrau" };
+        person.Member = "Kein Mitglied";
+        person.Street = "Lindenweg 5";
+        person.Post_code = "54321";
+        person.Location = location;
+        person.Country_code = "D";
+        Assert.False(person.SetPerson());
+        return Convert.ToInt64(Query(client, "SELECT max(AID) as id FROM Adressen WHERE MaID = @maid").Rows[0]["id"]);
+    }
+
+    static EditPerson OpenAddress(Main main, long aid)
+    {
+        DataGridView grid = Get<DataGridView>(main.adress, "dgvAdressen");
+        int row = grid.Rows.Cast<DataGridViewRow>().First(r => Convert.ToInt64(r.Cells["AID"].Value) == aid).Index;
+        grid.CurrentCell = grid.Rows[row].Cells["AID"];
+        Dialogs.Call(main.adress, "dgvAdressen_CellDoubleClick", grid, new DataGridViewCellEventArgs(1, row));
+        return main.MdiChildren.OfType<EditPerson>().Single();
+    }
+
+    [Fact]
+    public void AddressPickedForABookingIsTakenOverByTheBookingForm()
+    {
+        Client client = db.NewClient(2024);
+        long aid = NewPerson(client, "Beispielstadt");
+        Main main = MainTests.Start(client);
+        main.booking.client = client;
+        main.OpenForm(main.booking);
+        using (new Dialogs(Dialogs.Click("OK")))
+            Dialogs.Call(main.booking, "OpenAdressManagement");
+        Assert.False(main.booking.Enabled);
+        EditPerson edit = OpenAddress(main, aid);
+        Button takeOver = Get<Button>(edit, "btnTakeOver");
+        Assert.True(takeOver.Visible);
+        takeOver.PerformClick();
+        MainTests.Pump(() => edit.IsDisposed);
+
+        Assert.Equal(aid, main.booking.person.Person_id);
+        Assert.True(main.booking.Enabled && main.booking.Visible && !main.adress.Visible);
+        Assert.EndsWith("Erika Musterfrau", Get<TextBox>(main.booking, "tbxText").Text);
+        Assert.Equal("", main.adress.form);
+        main.Close();
+    }
+
+    [Fact]
+    public void AddressOpenedFromTheListIsEdited()
+    {
+        Client client = db.NewClient(2024);
+        long aid = NewPerson(client, "Beispielstadt");
+        Main main = MainTests.Start(client);
+        main.adress.client = client;
+        main.OpenForm(main.adress);
+        EditPerson edit = OpenAddress(main, aid);
+        Assert.False(Get<Button>(edit, "btnTakeOver").Visible);
+        Get<TextBox>(edit, "tbxOrt").Text = "Neustadt";
+        Get<Button>(edit, "btnSave").PerformClick();
+        Assert.Equal("Neustadt", Query(client, "SELECT Ort FROM Adressen WHERE MaID = @maid").Rows[0]["Ort"]);
+        Assert.True(main.adress.Visible);
+        main.Close();
+    }
+
+    [Fact]
+    public void ReceiptPrintingIsSwitchedOnForTheClient()
+    {
+        Client client = db.NewClient(2024);
+        Main main = MainTests.Start(client);
+        var form = new ManagementReceipt { client = main.client };
+        main.OpenForm(form);
+        using (var d = new Dialogs(Dialogs.Click("Yes")))
+            Get<Button>(form, "btnAktivieren").PerformClick();
+        Assert.False(Get<Button>(form, "btnAktivieren").Enabled);
+        Assert.Equal(true, Query(client, "SELECT Quittungsdruck FROM Mandant WHERE MaID = @maid").Rows[0]["Quittungsdruck"]);
+        main.receipt.client = main.client;
+        using (var d = new Dialogs())
+        {
+            main.OpenForm(main.receipt);
+            MainTests.Pump(() => false);
+            Assert.Empty(d.Seen);   // no "keine Berechtigung zum Quittungsdruck"
+        }
+        main.Close();
+    }
+
+    [Fact]
+    public void IncomeSubAccountIsMadeRenamedAndDeleted()
+    {
+        Client client = db.NewClient(2024);
+        Main main = MainTests.Start(client);
+        main.income.client = client;
+        main.OpenForm(main.income);
+        ComboBox mains = Get<ComboBox>(main.income, "cbxHaupt");
+        TextBox number = Get<TextBox>(main.income, "tbxNr"), name = Get<TextBox>(main.income, "tbxBezeichnung");
+        Button save = Get<Button>(main.income, "btnSpeichern");
+        Func<DataTable> account = () => Query(client, "SELECT Konto, Marker FROM KtMa WHERE MaID = @maid AND Kontonummer = '20001'");
+
+        mains.SelectedIndex = mains.FindString("2000 ");
+        number.Text = "1";
+        name.Text = "Beiträge Nord";
+        save.PerformClick();
+        Assert.Equal("E", account().Rows[0]["Marker"]);
+
+        mains.SelectedIndex = mains.FindString("2000 ");
+        number.Text = "1";
+        name.Text = "Doppelt";
+        using (var d = new Dialogs(Dialogs.Click("OK")))
+        {
+            save.PerformClick();
+            Assert.Contains("Die Kontonummer existiert bereits.", d.Seen.Single());
+        }
+        Assert.Single(account().Rows);
+
+        DataGridView grid = Get<DataGridView>(main.income, "dgvKonten");
+        int row = grid.Rows.Cast<DataGridViewRow>().First(r => (string)r.Cells["Kontonummer"].Value == "20001").Index;
+        Dialogs.Call(main.income, "dgvKonten_CellDoubleClick", grid, new DataGridViewCellEventArgs(0, row));
+        name.Text = "Beiträge Ortsteil Nord";
+        save.PerformClick();
+        Assert.Equal("Beiträge Ortsteil Nord", account().Rows[0]["Konto"]);
+
+        row = grid.Rows.Cast<DataGridViewRow>().First(r => (string)r.Cells["Kontonummer"].Value == "20001").Index;
+        Dialogs.Call(main.income, "dgvKonten_CellDoubleClick", grid, new DataGridViewCellEventArgs(0, row));
+        using (new Dialogs(Dialogs.Click("Yes"), Dialogs.Click("OK")))
+            Get<Button>(main.income, "btnLöschen").PerformClick();
+        Assert.Empty(account().Rows);
+        main.Close();
+    }
+
+    [Fact]
+    public void AssetIsBoughtAndWrittenOffWithItsBookings()
+    {
+        Client client = db.NewClient(2024);
+        Main main = MainTests.Start(client);
+        main.asset.client = client;
+        main.OpenForm(main.asset);
+        Form form = main.asset;
+        ComboBox mains = Get<ComboBox>(form, "cbxHaupt");
+        mains.SelectedIndex = mains.FindString("0200 ");
+        Assert.Equal("1", Get<TextBox>(form, "tbxNr").Text);
+        Get<TextBox>(form, "tbxBezeichnung").Text = "Laptop";
+        Get<TextBox>(form, "tbxDatum").Text = "15.03.2024";
+        Get<TextBox>(form, "tbxWert").Text = "1200";
+        Get<TextBox>(form, "tbxJahre").Text = "3";
+        ComboBox paid = Get<ComboBox>(form, "cbxBestand");
+        paid.SelectedIndex = paid.FindString("1020 ");
+        Get<Button>(form, "btnSpeichern").PerformClick();
+
+        Func<DataTable> bookings = () => Query(client, "SELECT BText, Betrag, Konto1, Konto2 FROM Buchungen WHERE MaID = @maid ORDER BY BID");
+        DataRow bought = bookings().Rows.Cast<DataRow>().Single();
+        Assert.Equal(new object[] { "Kauf Laptop", 1200.0, "1020", "02001" }, bought.ItemArray);
+
+        DataGridView grid = Get<DataGridView>(form, "dgvAnlagen");
+        Dialogs.Call(form, "dgvAnlagen_CellDoubleClick", grid, new DataGridViewCellEventArgs(0, 0));
+        Get<TextBox>(form, "tbxAbDatum").Text = "15.12.2024";
+        Get<TextBox>(form, "tbxErlös").Text = "200";
+        ComboBox to = Get<ComboBox>(form, "cbxErlösKonto");
+        to.SelectedIndex = to.FindString("1010 ");
+        using (new Dialogs(Dialogs.Click("Yes")))
+            Get<Button>(form, "btnAbschreiben").PerformClick();
+
+        DataRow[] rows = bookings().Rows.Cast<DataRow>().ToArray();
+        // Book value at the start of the year (1200) less the sale price: written off as amortisation.
+        Assert.Equal(new object[] { "Abschreibung Laptop", 1000.0, "02001", "4100" }, rows[1].ItemArray);
+        Assert.Equal(new object[] { "Verkauf Laptop", 200.0, "02001", "1010" }, rows[2].ItemArray);
+        Assert.Equal(true, Query(client, "SELECT abgeschrieben FROM Anlagen WHERE MaID = @maid").Rows[0]["abgeschrieben"]);
+        main.Close();
+    }
+
+    [Fact]
+    public void ProjectsAreOfferedForBookingOnlyWhileActive()
+    {
+        Client client = db.NewClient(2024);
+        var project = new Project { client = client, Project_name = "Sommerfest", Description = "Juli", Active = true };
+        project.SetProject();
+        DataRow row = project.GetProjects().Tables["Projekt"].Rows.Cast<DataRow>().Single();
+        var listed = new Project { client = client };
+        listed.FillProjekt();
+        listed.FillProjektId();
+        Assert.Equal(new[] { "Sommerfest" }, listed.liProject);
+        Assert.Equal(new int?[] { Convert.ToInt32(row["PID"]) }, listed.liProject_id);
+        Assert.Equal("Sommerfest #" + row["PID"], project.GetProjectsForList().Tables["Projekt"].Rows[0]["Project"]);
+
+        var edit = new Project { client = client, Project_id = Convert.ToInt32(row["PID"]) };
+        edit.GetProject();
+        Assert.Equal("Juli", edit.Description);
+        edit.Active = false;
+        edit.UpdateProject();
+        var none = new Project { client = client };
+        none.FillProjekt();
+        Assert.Empty(none.liProject);
+        Assert.Single(project.GetProjectsForList().Tables["Projekt"].Rows);
+        edit.DeleteProject();
+        Assert.Empty(project.GetProjects().Tables["Projekt"].Rows);
+        Assert.True(new Project { Project_name = "" }.error);
+    }
+}
