@@ -58,8 +58,7 @@ public class FormsTests
         Client client = db.NewClient(2024);
         long aid = NewPerson(client, "Beispielstadt");
         Main main = MainTests.Start(client);
-        main.booking.client = client;
-        main.OpenForm(main.booking);
+        MainTests.Entry(main, "Buchung erfassen");
         using (new Dialogs(Dialogs.Click("OK")))
             Dialogs.Call(main.booking, "OpenAdressManagement");
         Assert.False(main.booking.Enabled);
@@ -82,8 +81,7 @@ public class FormsTests
         Client client = db.NewClient(2024);
         long aid = NewPerson(client, "Beispielstadt");
         Main main = MainTests.Start(client);
-        main.adress.client = client;
-        main.OpenForm(main.adress);
+        MainTests.Entry(main, "Adressen");
         EditPerson edit = OpenAddress(main, aid);
         Assert.False(Get<Button>(edit, "btnTakeOver").Visible);
         Get<TextBox>(edit, "tbxOrt").Text = "Neustadt";
@@ -98,16 +96,15 @@ public class FormsTests
     {
         Client client = db.NewClient(2024);
         Main main = MainTests.Start(client);
-        var form = new ManagementReceipt { client = main.client };
-        main.OpenForm(form);
+        MainTests.Entry(main, "Quittungsdruck aktivieren");
+        Form form = main.act_receipt;
         using (var d = new Dialogs(Dialogs.Click("Yes")))
             Get<Button>(form, "btnAktivieren").PerformClick();
         Assert.False(Get<Button>(form, "btnAktivieren").Enabled);
         Assert.Equal(true, Query(client, "SELECT Quittungsdruck FROM Mandant WHERE MaID = @maid").Rows[0]["Quittungsdruck"]);
-        main.receipt.client = main.client;
         using (var d = new Dialogs())
         {
-            main.OpenForm(main.receipt);
+            MainTests.Entry(main, "Quittungsdruck");
             MainTests.Pump(() => false);
             Assert.Empty(d.Seen);   // no "keine Berechtigung zum Quittungsdruck"
         }
@@ -119,8 +116,7 @@ public class FormsTests
     {
         Client client = db.NewClient(2024);
         Main main = MainTests.Start(client);
-        main.income.client = client;
-        main.OpenForm(main.income);
+        MainTests.Entry(main, "Einnahme-/Ausgabekonten");
         ComboBox mains = Get<ComboBox>(main.income, "cbxHaupt");
         TextBox number = Get<TextBox>(main.income, "tbxNr"), name = Get<TextBox>(main.income, "tbxBezeichnung");
         Button save = Get<Button>(main.income, "btnSpeichern");
@@ -162,8 +158,7 @@ public class FormsTests
     {
         Client client = db.NewClient(2024);
         Main main = MainTests.Start(client);
-        main.asset.client = client;
-        main.OpenForm(main.asset);
+        MainTests.Entry(main, "Vermögensgegenstände");
         Form form = main.asset;
         ComboBox mains = Get<ComboBox>(form, "cbxHaupt");
         mains.SelectedIndex = mains.FindString("0200 ");

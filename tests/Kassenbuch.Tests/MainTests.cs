@@ -49,6 +49,14 @@ public class MainTests
         return main;
     }
 
+    // Double-clicks the navigation entry, as the user does
+    internal static void Entry(Main main, string name)
+    {
+        TreeView tree = Dialogs.Get<TreeView>(main.navigation, "tvNavi");
+        tree.SelectedNode = tree.Nodes.Find(name, true).Single();
+        Dialogs.Call(main.navigation, "tvNavi_DoubleClick", tree, EventArgs.Empty);
+    }
+
     static void Pick(SelectClient dialog, Client client)
     {
         Dialogs.Get<CheckBox>(dialog, "chkAbgeschlossen").Checked = true;
@@ -141,7 +149,6 @@ public class MainTests
     {
         Client client = db.NewClient(2024);
         Main main = Start(client);
-        TreeView tree = Dialogs.Get<TreeView>(main.navigation, "tvNavi");
         string[] entries = { "Buchung erfassen", "Adressen", "Standardbuchungen", "Gebucht", "Bestandskonten", "Einnahme-/Ausgabekonten",
             "Import", "Quittungsdruck", "Quittungsdruck aktivieren", "Projekte", "Vermögensgegenstände", "Buchungsjournal",
             "Projektjournal", "Zuwendungen", "Steuerliste", "Einnahme-/Ausgabekonten Einzeldaten", "Bestandskonten mit Salden", "Jahresabschlussbericht" };
@@ -151,8 +158,7 @@ public class MainTests
         using (new Dialogs(Dialogs.Click("OK")))   // Quittungsdruck: no permission yet
             for (int i = 0; i < entries.Length; i++)
             {
-                tree.SelectedNode = tree.Nodes.Find(entries[i], true).Single();
-                Dialogs.Call(main.navigation, "tvNavi_DoubleClick", tree, EventArgs.Empty);
+                Entry(main, entries[i]);
                 Pump(() => forms[i]().Visible);
                 Assert.True(forms[i]().Visible && forms[i]().MdiParent == main, entries[i]);
             }
