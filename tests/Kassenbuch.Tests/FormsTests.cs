@@ -18,6 +18,15 @@ public class FormsTests
 
     static T Get<T>(object owner, string field) { return Dialogs.Get<T>(owner, field); }
 
+    // A new client opened in the main window, with the form of a navigation entry
+    Main Open(string entry, out Client client)
+    {
+        client = db.NewClient(2024);
+        Main main = MainTests.Start(client);
+        MainTests.Entry(main, entry);
+        return main;
+    }
+
     // Reads the back end directly, as SQLite
     DataTable Query(Client client, string sql)
     {
@@ -94,9 +103,8 @@ public class FormsTests
     [Fact]
     public void ReceiptPrintingIsSwitchedOnForTheClient()
     {
-        Client client = db.NewClient(2024);
-        Main main = MainTests.Start(client);
-        MainTests.Entry(main, "Quittungsdruck aktivieren");
+        Client client;
+        Main main = Open("Quittungsdruck aktivieren", out client);
         Form form = main.act_receipt;
         using (var d = new Dialogs(Dialogs.Click("Yes")))
             Get<Button>(form, "btnAktivieren").PerformClick();
@@ -114,9 +122,8 @@ public class FormsTests
     [Fact]
     public void IncomeSubAccountIsMadeRenamedAndDeleted()
     {
-        Client client = db.NewClient(2024);
-        Main main = MainTests.Start(client);
-        MainTests.Entry(main, "Einnahme-/Ausgabekonten");
+        Client client;
+        Main main = Open("Einnahme-/Ausgabekonten", out client);
         ComboBox mains = Get<ComboBox>(main.income, "cbxHaupt");
         TextBox number = Get<TextBox>(main.income, "tbxNr"), name = Get<TextBox>(main.income, "tbxBezeichnung");
         Button save = Get<Button>(main.income, "btnSpeichern");
@@ -156,9 +163,8 @@ public class FormsTests
     [Fact]
     public void AssetIsBoughtAndWrittenOffWithItsBookings()
     {
-        Client client = db.NewClient(2024);
-        Main main = MainTests.Start(client);
-        MainTests.Entry(main, "Vermögensgegenstände");
+        Client client;
+        Main main = Open("Vermögensgegenstände", out client);
         Form form = main.asset;
         ComboBox mains = Get<ComboBox>(form, "cbxHaupt");
         mains.SelectedIndex = mains.FindString("0200 ");
