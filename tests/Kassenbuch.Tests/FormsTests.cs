@@ -199,6 +199,28 @@ public class FormsTests
     }
 
     [Fact]
+    public void CancellingAPostedBookingOffersACorrectionBooking()
+    {
+        Client client = db.NewClient(2024);
+        var booking = new Classes.Booking { client = client, Booking_number = 1, Booking_date = new DateTime(2024, 5, 1), Booking_text = "Porto", Booked = true };
+        booking.Account1 = "1020";
+        booking.Account2 = "4200";
+        booking.Figure = 8;
+        Assert.False(booking.SetBooking());
+        Main main = MainTests.Start(client);
+        MainTests.Entry(main, "Gebucht");
+        DataGridView grid = Get<DataGridView>(main.booked, "dgvGebucht");
+        grid.CurrentCell = grid.Rows[0].Cells["BID"];
+        Dialogs.Call(main.booked, "dgvGebucht_CellMouseDoubleClick", grid, new DataGridViewCellMouseEventArgs(0, 0, 0, 0, new MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)));
+        EditBooking edit = main.edit_booking;
+        using (var d = new Dialogs(Dialogs.Click("Yes"), Dialogs.On<Kassenbuch.GUI.OrInformationDialog>(f => f.btnOr2.PerformClick())))
+            Get<Button>(edit, "btnDelete").PerformClick();
+        Assert.True(edit.IsDisposed);
+        Assert.Equal(new object[] { "1", "2" }, Query(client, "SELECT storniert FROM Buchungen WHERE MaID = @maid ORDER BY BID").Rows.Cast<DataRow>().Select(r => (object)Convert.ToString(r[0])));
+        main.Close();
+    }
+
+    [Fact]
     public void ProjectsAreOfferedForBookingOnlyWhileActive()
     {
         Client client = db.NewClient(2024);
