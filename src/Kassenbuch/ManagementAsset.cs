@@ -245,6 +245,8 @@ namespace Kassenbuch
             }
             if (price > 0)
             {
+                // asset.booking holds the purchase booking until a sale booking of this year is found
+                asset.booking.Booking_id = null;
                 asset.getCurrentSaleBooking();
                 if (asset.booking.Booking_id != null)
                 {
@@ -305,8 +307,8 @@ namespace Kassenbuch
             Label label = new Label();
             label.Text = text;
             label.Location = new Point(x, y + 3);
-            label.Size = new Size(110, 16);
-            control.Location = new Point(x + 112, y);
+            label.Size = new Size(118, 16);
+            control.Location = new Point(x + 120, y);
             control.Width = width;
             if (control is ComboBox) ((ComboBox)control).DropDownStyle = ComboBoxStyle.DropDownList;
             box.Controls.Add(label);
@@ -340,13 +342,13 @@ namespace Kassenbuch
             this.lblAnlage.Location = new Point(7, 18);
             this.lblAnlage.Size = new Size(400, 16);
             this.grpAnlage.Controls.Add(this.lblAnlage);
-            AddField(this.grpAnlage, "Hauptkonto:*", this.cbxHaupt, 7, 38, 190);
-            AddField(this.grpAnlage, "Nummer:*", this.tbxNr, 320, 38, 60);
+            AddField(this.grpAnlage, "Hauptkonto:*", this.cbxHaupt, 7, 38, 170);
+            AddField(this.grpAnlage, "Nummer:*", this.tbxNr, 300, 38, 60);
             AddField(this.grpAnlage, "Bezeichnung:*", this.tbxBezeichnung, 7, 64, 498);
-            AddField(this.grpAnlage, "Anschaffung am:*", this.tbxDatum, 7, 90, 190);
-            AddField(this.grpAnlage, "Anschaffungswert:*", this.tbxWert, 320, 90, 100);
+            AddField(this.grpAnlage, "Anschaffung am:*", this.tbxDatum, 7, 90, 100);
+            AddField(this.grpAnlage, "Anschaffungswert:*", this.tbxWert, 300, 90, 100);
             AddField(this.grpAnlage, "Abschreibungsjahre:*", this.tbxJahre, 7, 116, 60);
-            AddField(this.grpAnlage, "Bezahlt von:*", this.cbxBestand, 320, 116, 200);
+            AddField(this.grpAnlage, "Bezahlt von:*", this.cbxBestand, 300, 116, 200);
             this.cbxHaupt.SelectedIndexChanged += new EventHandler(this.cbxHaupt_SelectedIndexChanged);
             this.btnNeu.Size = this.btnSpeichern.Size = this.btnLöschen.Size = this.btnAbschreiben.Size = new Size(85, 24);
             this.btnNeu.Location = new Point(7, 142);
@@ -364,8 +366,8 @@ namespace Kassenbuch
             this.grpAbschreiben.Size = new Size(640, 74);
             this.grpAbschreiben.Text = "Abschreiben / Verkaufen";
             AddField(this.grpAbschreiben, "Datum:*", this.tbxAbDatum, 7, 18, 100);
-            AddField(this.grpAbschreiben, "Verkaufserlös:", this.tbxErlös, 320, 18, 100);
-            AddField(this.grpAbschreiben, "Erlös auf Konto:", this.cbxErlösKonto, 320, 44, 200);
+            AddField(this.grpAbschreiben, "Verkaufserlös:", this.tbxErlös, 300, 18, 100);
+            AddField(this.grpAbschreiben, "Erlös auf Konto:", this.cbxErlösKonto, 300, 44, 200);
             this.btnAbschreiben.Location = new Point(7, 44);
             this.btnAbschreiben.Text = "Abschreiben";
             this.btnAbschreiben.Click += new EventHandler(this.btnAbschreiben_Click);
