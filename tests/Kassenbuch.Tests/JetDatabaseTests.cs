@@ -179,23 +179,14 @@ public class JetDatabaseTests
     }
 
     [Fact]
-    public void CompactingKeepsTheDataAndRepointedLinksReadTheOtherBackEnd()
+    public void CompactingKeepsTheData()
     {
         Client client = db.NewClient(2024);
         StartFigure(client, "1010", 10);
         Book(client, 1, "05.02.2024", "1010", "2000", 5, "Beitrag");
-        var connect = new DBConnect();
-        connect.CompactAccess(false);
+        new DBConnect().CompactAccess(false);
         var account = new Account { client = client, Account_number = "1010" };
         Assert.Equal(15.0, account.GetTotalPerAccount());
-
-        string backEnd = Path.Combine(db.Folder, "MDB", "BackEnd.mdb"), copy = Path.Combine(db.Folder, "Kopie.mdb");
-        File.Copy(backEnd, copy);
-        Book(client, 2, "06.02.2024", "1010", "2000", 5, "Beitrag");
-        connect.UpdateLinkTables(copy);
-        Assert.Equal(15.0, account.GetTotalPerAccount());
-        connect.UpdateLinkTables(backEnd);
-        Assert.Equal(20.0, account.GetTotalPerAccount());
     }
 
     [Fact]

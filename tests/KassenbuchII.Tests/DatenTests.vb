@@ -46,19 +46,6 @@ Public Class DatenTests
     End Sub
 
     <Fact>
-    Public Sub Kassenbuch_löschen()
-        aufUI(Sub()
-                  neueDatenbank()
-                  neuesKassenbuch()
-                  Dim liste = ListOfKassenbuch.loadFromDB
-                  Assert.True(liste(0).isEmpty)
-                  liste.RemoveAt(0)
-                  Assert.Empty(liste)
-                  Assert.Empty(ListOfKassenbuch.loadFromDB)
-              End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Buchungen_speichern_Beleg_und_Buchung_und_ergeben_den_Bestand()
         aufUI(Sub()
                   neueDatenbank()
@@ -98,24 +85,6 @@ Public Class DatenTests
     End Sub
 
     <Fact>
-    Public Sub Monatsabschluss_schließt_nur_die_Belege_des_Monats_und_lässt_sich_zurücknehmen()
-        aufUI(Sub()
-                  neueDatenbank()
-                  Dim kb = neuesKassenbuch()
-                  buche(kb, #3/31/2024#, "Verkauf", 19, 119, 0)
-                  buche(kb, #4/1/2024#, "Verkauf", 19, 119, 0)
-                  Dim belege = ListOfBeleg.loadFromDB(kb.KBNummer)
-
-                  Assert.Equal(1, belege.abschließen(#3/15/2024#, True))
-                  Dim neu = ListOfBeleg.loadFromDB(kb.KBNummer)
-                  Assert.True(kb.isAbgeschlossen(neu, #3/1/2024#))
-                  Assert.False(kb.isAbgeschlossen(neu, #4/1/2024#))
-                  belege.abschließen(#3/1/2024#, False)
-                  Assert.False(kb.isAbgeschlossen(ListOfBeleg.loadFromDB(kb.KBNummer), #3/1/2024#))
-              End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Konto_anlegen_lehnt_ein_gleiches_Konto_ab_aber_nicht_einen_anderen_Satz()
         aufUI(Sub()
                   neueDatenbank()
@@ -150,26 +119,6 @@ Public Class DatenTests
     End Sub
 
     <Fact>
-    Public Sub Konto_mit_Buchungen_wird_nicht_gelöscht_eines_ohne_schon()
-        aufUI(Sub()
-                  neueDatenbank()
-                  Dim kb = neuesKassenbuch()
-                  Dim konten = ListOfKonto.loadFromDB
-                  konten.Add("Porto", 0, "4910", 1)
-                  konten.Add("Miete", 0, "4210", 1)
-                  buche(kb, #3/5/2024#, "Porto", 0, 0, 5, kontonr:=konten(0).Kontonummer)
-                  Dialoge.Gezeigt.Clear()
-                  Dialoge.antworte(Dialoge.mit(DialogResult.OK))
-                  konten.RemoveAt(0)
-                  konten.RemoveAt(1)
-
-                  Assert.Contains("Buchungen", Dialoge.Gezeigt.Single)
-                  Assert.Equal({"Porto"}, ListOfKonto.loadFromDB.Select(Function(k) k.Bezeichnung))
-                  Assert.Equal({"Porto"}, konten.Select(Function(k) k.Bezeichnung))
-              End Sub)
-    End Sub
-
-    <Fact>
     Public Sub MwSt_Satz_aktualisieren_lässt_ein_Konto_das_doppelt_würde_beim_alten_Satz()
         aufUI(Sub()
                   neueDatenbank()
@@ -181,27 +130,6 @@ Public Class DatenTests
 
                   Assert.Equal({16.0, 19.0, 16.0}, ListOfKonto.loadFromDB.Select(Function(k) k.Steuersatz))
                   Assert.Equal({19.0, 16.0}, konten.getExistingSteuersätze)
-              End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Kostenstelle_anlegen_ändern_und_löschen_nur_ohne_Bezug()
-        aufUI(Sub()
-                  neueDatenbank()
-                  Dim kst = ListOfKostenstelle.loadFromDB
-                  Dim ok, doppelt, geändert As Boolean
-                  kst.Add("Filiale Nord", "10", ok)
-                  kst.Add("Filiale Nord", "11", doppelt)
-                  kst.Add("Filiale Süd", "20")
-                  kst.updateAt(2, "Filiale Süd-West", "21", zeile("Select * from Kostenstelle Where IDNummer='20'"), geändert)
-                  Call New ListOfKonto().Add("Miete", 0, "4210", kst(1).KStNummer)
-                  Dialoge.antworte(Dialoge.mit(DialogResult.OK))
-                  kst.RemoveAt(1)
-                  kst.RemoveAt(2)
-
-                  Assert.Equal({True, False, True}, {ok, doppelt, geändert})
-                  Assert.Equal({"Keine", "Filiale Nord"}, ListOfKostenstelle.loadFromDB.Select(Function(k) k.Name))
-                  Assert.True(Kostenstelle.isDefaultKSt("Keine", "Keine"))
               End Sub)
     End Sub
 

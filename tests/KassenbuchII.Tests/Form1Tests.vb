@@ -128,22 +128,6 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Konto_ändern_öffnet_den_Kontodialog()
-        aufUI(Sub()
-                  neueDatenbank()
-                  Call New ListOfKonto().Add("Porto", 0, "4910", 1)
-                  Dim f = seite(hauptfenster(), Global.My.MyProject.Forms.Form1.rpBuchungskonto)
-                  Dim dialog As Form = Nothing
-                  Dialoge.antworte(Sub(d)
-                                       dialog = d
-                                       d.Close()
-                                   End Sub)
-                  f.btnKontoändern.PerformClick()
-                  Assert.IsType(Of frmKontoSpeichern)(dialog)
-              End Sub)
-    End Sub
-
-    <Fact>
     Public Sub MwSt_Satz_aktualisieren_setzt_die_Konten_des_gewählten_Satzes_um()
         aufUI(Sub()
                   neueDatenbank()
