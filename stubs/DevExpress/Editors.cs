@@ -199,8 +199,12 @@ namespace DevExpress.XtraEditors
         public void CommitText()
         {
             if (IsModified && TextBox != null) SetEditValue(ParseText(TextBox.Text), true);
-            IsModified = false;
             UpdateDisplay();
+        }
+        public override bool DoValidate()
+        {
+            if (!CommitsWhileTyping) CommitText();
+            return true;
         }
         protected override void OnInnerLeave()
         {
@@ -426,7 +430,7 @@ namespace DevExpress.XtraEditors
         {
             var f = new Popup.PopupBaseForm(this);
             var cal = new CalendarView { Dock = DockStyle.Fill };
-            cal.DateSelected += (s, e) => { EditValue = cal.Date; ClosePopup(); };
+            cal.DateSelected += (s, e) => { IsModified = true; EditValue = cal.Date; ClosePopup(); };
             f.Controls.Add(cal);
             f.ClientSize = cal.PreferredSize;
             return f;

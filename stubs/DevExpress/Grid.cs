@@ -4,7 +4,7 @@
 // its columns; a field the source lacks is unbound (computed from UnboundExpression or kept per row).
 // Row handles are positions in the shown (filtered, sorted) rows; negative handles are the special
 // rows: the auto filter row and the new row that AddNewRow makes, which is shown last and joins the
-// source (and RowCount) when the focus leaves it or the next new row is added. An in-place editor is made from the column's repository item; its
+// source when the focus leaves it or the next new row is added; RowCount counts it while it is edited. An in-place editor is made from the column's repository item; its
 // value is checked by ValidatingEditor and posted to the row, which raises CellValueChanged.
 using System;
 using System.Collections;
@@ -384,7 +384,7 @@ namespace DevExpress.XtraGrid.Views.Base
             OnFocusChanged();
         }
 
-        public int RowCount => rows.Count;
+        public int RowCount => DisplayCount;
         public bool IsLastRow => newRow != null ? focusedRowHandle == GridControl.NewItemRowHandle : rows.Count > 0 && focusedRowHandle == rows.Count - 1;
 
         /// <summary>The shown rows in order: the source rows, then the new row.</summary>

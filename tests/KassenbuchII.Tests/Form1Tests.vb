@@ -255,6 +255,38 @@ Public Class Form1Tests
               End Sub)
     End Sub
 
+    ''' <summary>Tippt den Text in die Zelle der Spalte, wie ein Benutzer, und verlässt sie mit Tab.</summary>
+    Private Shared Sub tippeInZelle(ByVal f As Form1, ByVal feld As String, ByVal text As String)
+        f.GridView1.FocusedColumn = f.GridView1.Columns(feld)
+        GetType(DevExpress.XtraGrid.Views.Grid.GridView).GetMethod("ShowEditor", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.GridView1, {ChrW(0)})
+        Dim editor = f.GridView1.ActiveEditor
+        editor.IsModified = True
+        editor.Controls.OfType(Of TextBox).Single.Text = text
+        Dim grid = f.GridControl1.Controls.Cast(Of Control).Single(Function(c) c.GetType.Name = "GridViewControl")
+        grid.GetType.GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New Message, Keys.Tab})
+    End Sub
+
+    <Fact>
+    Public Sub Buchungszeile_übernimmt_getippte_Daten_und_verweigert_eine_zweite_unvollständige_Zeile()
+        aufUI(Sub()
+                  neueDatenbank()
+                  neuesKassenbuch()
+                  Dim f = hauptfenster()
+                  f.dteBelegzeitraum.EditValue = #3/1/2024#
+                  f.setGrid()
+                  Dialoge.Gezeigt.Clear()
+                  Dialoge.antworte(Dialoge.mit(DialogResult.OK))
+                  f.btnNeueBZ.PerformClick()
+                  Assert.Contains("erst erzeugt werden", Dialoge.Gezeigt.Single)
+                  Assert.Equal(1, f.GridView1.RowCount)
+
+                  tippeInZelle(f, "Belegdatum", "17.03.2024")
+                  tippeInZelle(f, "Buchungsdatum", "20.03.2024")
+                  Dim row = f.GridView1.GetFocusedDataRow
+                  Assert.Equal({#3/17/2024#, #3/20/2024#}, {row("Belegdatum"), row("Buchungsdatum")})
+              End Sub)
+    End Sub
+
     <Fact>
     Public Sub Autospeichern_speichert_die_offene_Buchungszeile_wenn_der_Countdown_null_erreicht()
         aufUI(Sub()
