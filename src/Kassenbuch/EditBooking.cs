@@ -365,8 +365,8 @@ namespace Kassenbuch
             cboColumn_EA.DisplayIndex = ea_index;
             cboColumn_EA.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_EA);
             cboColumn_EA.DataPropertyName = "EAalt";
+            dgvBuchen.Columns.Add(cboColumn_EA);
             #endregion
 
             #region donation list
@@ -393,8 +393,8 @@ namespace Kassenbuch
             cboColumn_donation.DisplayIndex = donation_index;
             cboColumn_donation.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_donation);
             cboColumn_donation.DataPropertyName = "Zuwendungalt";
+            dgvBuchen.Columns.Add(cboColumn_donation);
             #endregion
 
             #region send data
@@ -420,8 +420,8 @@ namespace Kassenbuch
             cboColumn_person.DisplayIndex = sender_index;
             cboColumn_person.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_person);
             cboColumn_person.DataPropertyName = "Adressealt";
+            dgvBuchen.Columns.Add(cboColumn_person);
             #endregion
 
             #region project list
@@ -447,8 +447,8 @@ namespace Kassenbuch
             cboColumn_project.DisplayIndex = project_index;
             cboColumn_project.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_project);
             cboColumn_project.DataPropertyName = "Projektalt";
+            dgvBuchen.Columns.Add(cboColumn_project);
             #endregion
 
             #region tax list
@@ -475,8 +475,8 @@ namespace Kassenbuch
             cboColumn_tax.DisplayIndex = tax_index;
             cboColumn_tax.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_tax);
             cboColumn_tax.DataPropertyName = "Steueralt";
+            dgvBuchen.Columns.Add(cboColumn_tax);
             #endregion
 
             dgvBuchen.Columns.Remove(dgvBuchen.Columns["EAalt"]);
@@ -516,8 +516,8 @@ namespace Kassenbuch
             cboColumn_person.DisplayIndex = sender_index;
             cboColumn_person.DropDownWidth = 250;
 
-            dgvBuchen.Columns.Add(cboColumn_person);
             cboColumn_person.DataPropertyName = "Adressealt";
+            dgvBuchen.Columns.Add(cboColumn_person);
 
             dgvBuchen.Columns.Remove(dgvBuchen.Columns["Adressealt"]);
             #endregion

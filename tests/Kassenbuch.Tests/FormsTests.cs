@@ -221,6 +221,31 @@ public class FormsTests
     }
 
     [Fact]
+    public void SplitBookingOpensForEditingWithItsParts()
+    {
+        Client client = db.NewClient(2024);
+        var part = new Classes.Booking { client = client };
+        long parent = part.GetNewParentId();
+        foreach (double figure in new[] { 70.0, 30.0 })
+        {
+            part = new Classes.Booking { client = client, Parent_id = parent, Booking_number = 1, Booking_date = new DateTime(2024, 5, 1), Booking_text = "Teil" };
+            part.Account1 = "1010";
+            part.Account2 = "2000";
+            part.Figure = figure;
+            part.Total = 100;
+            Assert.False(part.SetBooking(), string.Join(" ", part.error_msg));
+        }
+        Main main = MainTests.Start(client);
+        MainTests.Entry(main, "Buchung erfassen");
+        DataGridView list = Get<DataGridView>(main.booking, "dgvBuchen");
+        list.CurrentCell = list.Rows[0].Cells["BID"];
+        Dialogs.Call(main.booking, "dgvBuchen_CellMouseDoubleClick", list, new DataGridViewCellMouseEventArgs(0, 0, 0, 0, new MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)));
+        DataGridView parts = Get<DataGridView>(main.edit_booking, "dgvBuchen");
+        Assert.Equal(new[] { "2000", "2000" }, parts.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells["EA"].Value).Substring(0, 4)));
+        main.Close();
+    }
+
+    [Fact]
     public void ProjectsAreOfferedForBookingOnlyWhileActive()
     {
         Client client = db.NewClient(2024);
