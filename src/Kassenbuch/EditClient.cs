@@ -128,14 +128,14 @@ namespace Kassenbuch
     {
       string str_display = "Angaben unvollständig!\r\n\r\n";
       int i = 0;
-      foreach (var msg in client.error_msg)
+      foreach (var msg in save_client.error_msg)
       {
         i++;
         str_display += "[" + i +"] " + msg + "\r\n";
       }
       MessageBox.Show(str_display, "Unvollständig", MessageBoxButtons.OK, MessageBoxIcon.Error);
-      client.error = false;
-      client.error_msg = new List<string>();
+      save_client.error = false;
+      save_client.error_msg = new List<string>();
     }
 
     private void btnAbbrechen_Click(object sender, EventArgs e)

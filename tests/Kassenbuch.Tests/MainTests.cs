@@ -172,12 +172,25 @@ public class MainTests
     }
 
     [Fact]
-    public void EditClientSavesTheChangeAndReloadsTheClient()
+    public void EditClientListsWhatIsMissingThenSavesTheCorrectedChange()
     {
         Client client = db.NewClient(2024);
         Main main = Start(client);
-        using (new Dialogs(Dialogs.On<EditClient>(f => { Text(f, "tbxOrt", "Neustadt"); Click(f, "btnAnlegen"); })))
+        // An incomplete save lists its reason; the corrected one goes through in the same dialog.
+        using (var d = new Dialogs(Dialogs.On<EditClient>(f =>
+        {
+            Text(f, "tbxOrt", "Neustadt");
+            Text(f, "tbxPLZ", "1234");
+            Click(f, "btnAnlegen");
+            Text(f, "tbxPLZ", "12347");
+            Click(f, "btnAnlegen");
+            if (f.Visible) f.Close();
+        }), Dialogs.Click("OK")))
+        {
             Dialogs.Call(main, "EditClient");
+            Assert.Contains("Es wurde keine korrekte PLZ angegeben.", d.Seen[1]);
+        }
+        Assert.Equal("12347", main.client.Post_code);
         Assert.Equal("Neustadt", main.client.Location);
         Assert.Equal("Neustadt", main.navigation.client.Location);
         main.Close();
