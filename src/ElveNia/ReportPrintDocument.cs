@@ -1,3 +1,4 @@
+using System;
 using System.Drawing.Printing;
 
 using Microsoft.Reporting.WinForms;
@@ -27,6 +28,10 @@ namespace PrintReport
         protected override void OnPrintPage(PrintPageEventArgs e)
         {
             base.OnPrintPage(e);
+            // Mono's printer Graphics draws in points, whatever its PageUnit says; the page is laid
+            // out in hundredths of an inch, as on .NET.
+            if (Type.GetType("Mono.Runtime") != null)
+                e.Graphics.ScaleTransform(0.72f, 0.72f);
             int pages = report.RenderPage(e.Graphics, e.MarginBounds, page++);
             e.HasMorePages = page < pages;
         }

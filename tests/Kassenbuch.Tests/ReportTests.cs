@@ -246,6 +246,21 @@ public class ReportTests
             TelnoLixQuittungen enclosure = Application.OpenForms.OfType<TelnoLixQuittungen>().Single();
             ReportDataSource data = enclosure.Controls.OfType<ReportViewer>().Single().LocalReport.DataSources["TelnoLixDataSet_Quittungen"];
             Assert.Equal(new[] { 20.0, 30.0 }, Figures(((BindingSource)data.Value).List.Cast<DataRowView>(), "Betrag"));
+
+            // Printed (to a PostScript file of the default printer), the page keeps its margins:
+            // what is drawn, the footer at the bottom right included, lies inside them.
+            var print = new PrintReport.ReportPrintDocument(enclosure.Controls.OfType<ReportViewer>().Single().LocalReport);
+            print.PrinterSettings.PrintToFile = true;
+            print.PrinterSettings.PrintFileName = System.IO.Path.Combine(db.Folder, "Anlage.ps");
+            print.Print();
+            float[] box = System.IO.File.ReadLines(print.PrinterSettings.PrintFileName).First(l => l.StartsWith("%%BoundingBox:"))
+                .Split(' ').Skip(1).Select(float.Parse).ToArray();
+            System.Drawing.Printing.PageSettings page = print.DefaultPageSettings;
+            float points = 0.72f;
+            Assert.InRange(box[0], page.Margins.Left * points - 1, page.Margins.Left * points + 10);
+            Assert.InRange(box[1], page.Margins.Bottom * points - 1, page.Margins.Bottom * points + 10);
+            Assert.InRange(box[2], (page.PaperSize.Width - page.Margins.Right) * points - 10, (page.PaperSize.Width - page.Margins.Right) * points + 1);
+            Assert.True(box[3] <= (page.PaperSize.Height - page.Margins.Top) * points + 1);
             enclosure.Dispose();
         }
     }
