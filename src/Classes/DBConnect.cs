@@ -233,7 +233,7 @@ namespace Classes
 
                 // Release objects.
 
-                Marshal.IsComObject(JRO);
+                if (Marshal.IsComObject(JRO)) Marshal.ReleaseComObject(JRO);
                 
                 var JROBack = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
                 object[] ParmsBackend = { connStr1,
@@ -259,7 +259,7 @@ namespace Classes
 
                 // Release objects.
 
-                Marshal.IsComObject(JROBack);
+                if (Marshal.IsComObject(JROBack)) Marshal.ReleaseComObject(JROBack);
                 if (message)
                 {
                     MessageBox.Show("Die Datenbank wurde erfolgreich komprimiert.", "Komprimierung abgeschlossen", MessageBoxButtons.OK, MessageBoxIcon.Information);
@@ -305,7 +305,7 @@ namespace Classes
 
                 // Release objects.
 
-                Marshal.IsComObject(JRO);
+                if (Marshal.IsComObject(JRO)) Marshal.ReleaseComObject(JRO);
 
 
                 FileInfo fiNewPath = new FileInfo(NewPathFile);
@@ -334,7 +334,7 @@ namespace Classes
                 File.Copy(backupPath, SourcePath);
 
                 // Release objects.
-                Marshal.IsComObject(JRO);
+                if (Marshal.IsComObject(JRO)) Marshal.ReleaseComObject(JRO);
 
                 MessageBox.Show("Die Sicherung wurde erfolgreich zurückgespielt.", "Wiederherstellung erfolgreich", MessageBoxButtons.OK, MessageBoxIcon.Information);
                 return true;

@@ -58,7 +58,6 @@ namespace DevExpress.XtraBars
         public Image LargeGlyph { get; set; }
         public RibbonItemStyles RibbonStyle { get; set; }
         public SuperToolTip SuperTip { get; set; }
-        public string Hint { get; set; }
         public BarItemLinkAlignment Alignment { get; set; }
         public Guid CategoryGuid { get; set; }
         public BarManager Manager { get; internal set; }

@@ -2,7 +2,7 @@
 // control that shows the pages of a printing system one below the other at a zoom, with the page at
 // the top of the view as the selected page; its ribbon controller adds a page "Druckvorschau" whose
 // groups (named Print, Export, Navigation, Zoom, Background, Document, Close) print, export as text,
-// page and zoom; and the window that ReportPrintTool.ShowRibbonPreview opens.
+// page and zoom.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -220,11 +220,10 @@ namespace DevExpress.XtraPrinting.Preview
                 if (dlg.ShowDialog() == DialogResult.OK) ps.ExportToText(dlg.FileName);
         }
 
-        /// <summary>Closes the preview window; in a viewer placed on a form of the program it empties the viewer.</summary>
+        /// <summary>Closes the preview: empties the viewer.</summary>
         void Close()
         {
-            if (viewer.FindForm() is PreviewForm form) form.Close();
-            else viewer.DocumentSource = null;
+            viewer.DocumentSource = null;
         }
 
         void ShowCommands(object sender, EventArgs e)
@@ -235,26 +234,5 @@ namespace DevExpress.XtraPrinting.Preview
 
         public void BeginInit() { }
         public void EndInit() { }
-    }
-
-    /// <summary>The window of ReportPrintTool.ShowRibbonPreview: ribbon with the preview page, viewer, status bar.</summary>
-    internal sealed class PreviewForm : Form
-    {
-        internal PreviewForm(XtraReport report)
-        {
-            Text = "Druckvorschau";
-            Size = new Size(1000, 800);
-            var ribbon = new RibbonControl();
-            var statusBar = new RibbonStatusBar { Ribbon = ribbon };
-            var viewer = new DocumentViewer { Dock = DockStyle.Fill };
-            var controller = new DocumentViewerRibbonController();
-            controller.Initialize(ribbon, statusBar);
-            controller.DocumentViewer = viewer;
-            ribbon.SelectedPage = ribbon.Pages["Druckvorschau"];
-            Controls.Add(viewer);
-            Controls.Add(ribbon);
-            Controls.Add(statusBar);
-            viewer.DocumentSource = report;
-        }
     }
 }

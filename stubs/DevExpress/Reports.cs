@@ -76,7 +76,6 @@ namespace DevExpress.XtraReports.UI
         public bool UseBackColor { get; set; } = true;
         public bool UseBorderColor { get; set; } = true;
         public bool UseForeColor { get; set; } = true;
-        public bool UsePadding { get; set; } = true;
     }
 
     public class Formatting
@@ -266,19 +265,5 @@ namespace DevExpress.XtraReports.UI
         public void CreateDocument() => ReportWriter.CreateDocument(this);
         public void BeginInit() { }
         public void EndInit() { }
-    }
-
-    public class ReportPrintTool : IDisposable
-    {
-        public ReportPrintTool(XtraReport report) : this(report, true) { }
-        public ReportPrintTool(XtraReport report, bool createDocument) { Report = report; if (createDocument) report.CreateDocument(); }
-        public XtraReport Report { get; }
-        /// <summary>Shows the report in a window of its own with the preview ribbon.</summary>
-        public void ShowRibbonPreview()
-        {
-            if (!Report.PrintingSystem.IsCreated) Report.CreateDocument();
-            new XtraPrinting.Preview.PreviewForm(Report).Show();
-        }
-        public void Dispose() { }
     }
 }

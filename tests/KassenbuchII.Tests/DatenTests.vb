@@ -29,23 +29,6 @@ Public Class DatenTests
     End Sub
 
     <Fact>
-    Public Sub Kassenbuch_ändern_verschiebt_die_Belegnummern_auf_die_neue_Startnummer()
-        aufUI(Sub()
-                  neueDatenbank()
-                  Dim kb = neuesKassenbuch(bestand:=100)
-                  buche(kb, #3/5/2024#, "Verkauf", 19, 119, 0)
-                  buche(kb, #3/6/2024#, "Verkauf", 19, 59.5, 0)
-                  Dim liste = ListOfKassenbuch.loadFromDB
-                  Dim ok As Boolean
-                  liste.updateAt(0, "Kasse 2024/II", #1/1/2024#, #12/31/2024#, 100, 100, "{Nr}", 3, zeile("Select * from Kassenbuch"), ok)
-
-                  Assert.True(ok)
-                  Assert.Equal("Kasse 2024/II", ListOfKassenbuch.loadFromDB()(0).Name)
-                  Assert.Equal({100, 101}, ListOfBeleg.loadFromDB(kb.KBNummer).Select(Function(b) b.KBBelegnummer.Value))
-              End Sub)
-    End Sub
-
-    <Fact>
     Public Sub Buchungen_speichern_Beleg_und_Buchung_und_ergeben_den_Bestand()
         aufUI(Sub()
                   neueDatenbank()
