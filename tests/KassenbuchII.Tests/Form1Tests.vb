@@ -255,6 +255,16 @@ Public Class Form1Tests
               End Sub)
     End Sub
 
+    ''' <summary>Das geladene Hauptfenster mit dem Buchungsgrid eines neuen Kassenbuchs im März 2024.</summary>
+    Private Shared Function buchungenImMärz() As Form1
+        neueDatenbank()
+        neuesKassenbuch()
+        Dim f = hauptfenster()
+        f.dteBelegzeitraum.EditValue = #3/1/2024#
+        f.setGrid()
+        Return f
+    End Function
+
     ''' <summary>Tippt den Text in die Zelle der Spalte, wie ein Benutzer, und verlässt sie mit Tab.</summary>
     Private Shared Sub tippeInZelle(ByVal f As Form1, ByVal feld As String, ByVal text As String)
         f.GridView1.FocusedColumn = f.GridView1.Columns(feld)
@@ -269,11 +279,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub Buchungszeile_übernimmt_getippte_Daten_und_verweigert_eine_zweite_unvollständige_Zeile()
         aufUI(Sub()
-                  neueDatenbank()
-                  neuesKassenbuch()
-                  Dim f = hauptfenster()
-                  f.dteBelegzeitraum.EditValue = #3/1/2024#
-                  f.setGrid()
+                  Dim f = buchungenImMärz()
                   Dialoge.Gezeigt.Clear()
                   Dialoge.antworte(Dialoge.mit(DialogResult.OK))
                   f.btnNeueBZ.PerformClick()
@@ -290,11 +296,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub Autospeichern_speichert_die_offene_Buchungszeile_wenn_der_Countdown_null_erreicht()
         aufUI(Sub()
-                  neueDatenbank()
-                  neuesKassenbuch()
-                  Dim f = hauptfenster()
-                  f.dteBelegzeitraum.EditValue = #3/1/2024#
-                  f.setGrid()
+                  Dim f = buchungenImMärz()
                   Dim h = f.GridView1.FocusedRowHandle
                   For Each wert In {"Bezeichnung=Verkauf", "Steuersatz=19", "Einnahme=119", "Belegdatum=05.03.2024", "Buchungsdatum=05.03.2024"}
                       f.GridView1.SetRowCellValue(h, wert.Split("="c)(0), wert.Split("="c)(1))
