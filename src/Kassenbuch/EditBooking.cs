@@ -1071,9 +1071,9 @@ namespace Kassenbuch
 
         #region button events
         /// <summary>
-        /// Inserts the entry-field row into the database at once, then selects the last grid row
-        /// and records its BID in bid. This relies on the new row being the last row after
-        /// FillTable.
+        /// Inserts the entry-field row into the database at once; when a row was inserted, selects
+        /// the last grid row and records its BID in bid. This relies on the new row being the last
+        /// row after FillTable (ordered by BID).
         /// </summary>
         private void btnHinzufügen_Click(object sender, EventArgs e)
         {
@@ -1087,10 +1087,15 @@ namespace Kassenbuch
                 }
                 else
                 {
+                    int rows = dgvBuchen.Rows.Count;
                     this.AddMultipleBooking();
+                    if (dgvBuchen.Rows.Count == rows)
+                    {
+                        return;
+                    }
 
                     dgvBuchen.Rows[dgvBuchen.Rows.Count - 1].Selected = true;
-                    int index = dgvBuchen.CurrentCell.RowIndex;
+                    int index = dgvBuchen.Rows.Count - 1;
                     dgvBuchen.CurrentCell = dgvBuchen["BID", index];
 
                     bid.Add(Convert.ToInt64(dgvBuchen.CurrentCell.Value));
@@ -1098,10 +1103,15 @@ namespace Kassenbuch
             }
             if (standard)
             {
+                int rows = dgvBuchen.Rows.Count;
                 this.AddStandardMultipleBooking();
+                if (dgvBuchen.Rows.Count == rows)
+                {
+                    return;
+                }
 
                 dgvBuchen.Rows[dgvBuchen.Rows.Count - 1].Selected = true;
-                int index = dgvBuchen.CurrentCell.RowIndex;
+                int index = dgvBuchen.Rows.Count - 1;
                 dgvBuchen.CurrentCell = dgvBuchen["BID", index];
 
                 bid.Add(Convert.ToInt64(dgvBuchen.CurrentCell.Value));

@@ -213,6 +213,8 @@ public class FormsTests
         grid.CurrentCell = grid.Rows[0].Cells["BID"];
         Dialogs.Call(main.booked, "dgvGebucht_CellMouseDoubleClick", grid, new DataGridViewCellMouseEventArgs(0, 0, 0, 0, new MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)));
         EditBooking edit = main.edit_booking;
+        ComboBox account = Get<ComboBox>(edit, "cbxEASplitt");
+        account.SelectedIndex = account.FindStringExact("2000");
         using (var d = new Dialogs(Dialogs.Click("Yes"), Dialogs.On<Kassenbuch.GUI.OrInformationDialog>(f => f.btnOr2.PerformClick())))
             Get<Button>(edit, "btnDelete").PerformClick();
         Assert.True(edit.IsDisposed);
@@ -242,6 +244,25 @@ public class FormsTests
         Dialogs.Call(main.booking, "dgvBuchen_CellMouseDoubleClick", list, new DataGridViewCellMouseEventArgs(0, 0, 0, 0, new MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)));
         DataGridView parts = Get<DataGridView>(main.edit_booking, "dgvBuchen");
         Assert.Equal(new[] { "2000", "2000" }, parts.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells["EA"].Value).Substring(0, 4)));
+
+        // "Hinzufügen" without an amount adds nothing; a part added and then closed unsaved ("No")
+        // is removed again, and the parts saved before stay.
+        EditBooking edit = main.edit_booking;
+        ComboBox account = Get<ComboBox>(edit, "cbxEASplitt");
+        account.SelectedIndex = account.FindStringExact("2000");
+        using (var d = new Dialogs(Dialogs.Click("OK")))
+        {
+            Dialogs.Call(edit, "btnHinzufügen_Click", null, EventArgs.Empty);
+            Assert.Contains("unvollständig", d.Seen.Single());
+        }
+        Get<TextBox>(edit, "tbxTextSplitt").Text = "Teil";
+        Get<TextBox>(edit, "tbxBetragSplitt").Text = "10";
+        using (new Dialogs(Dialogs.Click("OK")))   // the total is exceeded
+            Dialogs.Call(edit, "btnHinzufügen_Click", null, EventArgs.Empty);
+        Assert.Equal(3, parts.Rows.Count);
+        using (new Dialogs(Dialogs.Click("No")))
+            Dialogs.Call(edit, "btnAbbrechen_Click", null, EventArgs.Empty);
+        Assert.Equal(new object[] { 70.0, 30.0 }, Query(client, "SELECT Betrag FROM Buchungen WHERE MaID = @maid ORDER BY BID").Rows.Cast<DataRow>().Select(r => r[0]));
         main.Close();
     }
 
