@@ -4,7 +4,9 @@
 // its columns; a field the source lacks is unbound (computed from UnboundExpression or kept per row).
 // Row handles are positions in the shown (filtered, sorted) rows; negative handles are the special
 // rows: the auto filter row and the new row that AddNewRow makes, which is shown last and joins the
-// source when the focus leaves it or the next new row is added; RowCount counts it while it is edited. An in-place editor is made from the column's repository item; its
+// source when the focus leaves it or the next new row is added; RowCount counts it while it is edited,
+// and GetRowCellValue reads it also at the position after the source rows (a cell it has no value for
+// yet as null), where a loop over 0..RowCount-1 meets it. An in-place editor is made from the column's repository item; its
 // value is checked by ValidatingEditor and posted to the row, which raises CellValueChanged.
 using System;
 using System.Collections;
@@ -668,6 +670,11 @@ namespace DevExpress.XtraGrid.Views.Base
             {
                 var c = Columns[fieldName];
                 return c != null && FilterValues.TryGetValue(c, out var f) ? f : null;
+            }
+            if (rowHandle == rows.Count && newRow != null)
+            {
+                var value = GetRowValue(newRow, fieldName);
+                return value is DBNull ? null : value;
             }
             var row = RowAt(rowHandle);
             return row == null ? null : GetRowValue(row, fieldName);

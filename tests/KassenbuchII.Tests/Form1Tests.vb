@@ -294,6 +294,26 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Tab_in_Ausgabe_einer_vollständigen_Zeile_gibt_die_nächste_mit_dem_letzten_Belegdatum()
+        aufUI(Sub()
+                  Dim f = buchungenImMärz()
+                  buche(f._CurrKB, #3/10/2024#, "Verkauf", 19, 119, 0)
+                  f.setGrid()
+                  f.btnNeueBZ.PerformClick()
+                  For Each wert In {"Bezeichnung=Verkauf", "Steuersatz=19", "Ausgabe=12", "Belegdatum=12.03.2024", "Buchungsdatum=12.03.2024"}
+                      f.GridView1.SetRowCellValue(f.GridView1.FocusedRowHandle, wert.Split("="c)(0), wert.Split("="c)(1))
+                  Next
+                  Dialoge.Gezeigt.Clear()
+                  Dialoge.antworte(Dialoge.mit(DialogResult.OK))
+                  tippeInZelle(f, "Ausgabe", "12")
+
+                  Assert.Empty(Dialoge.Gezeigt)
+                  Assert.Equal(3, f.GridView1.RowCount)
+                  Assert.Equal(#3/12/2024#, f.GridView1.GetFocusedDataRow()("Belegdatum"))
+              End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Autospeichern_speichert_die_offene_Buchungszeile_wenn_der_Countdown_null_erreicht()
         aufUI(Sub()
                   Dim f = buchungenImMärz()
