@@ -202,12 +202,14 @@ namespace Microsoft.Reporting.WinForms
             lines.Add(Text(caption, heading, width));
             if (columns.Length == 0)
                 return;
-            // Column widths from the longest text; the font shrinks (down to 30 %) until the table fits.
-            Font probe = new Font(FontFamily.GenericSansSerif, BaseSize);
+            // Column widths from the widest text in the font it is drawn in (bold for the header); the
+            // font shrinks (down to 30 %) until the table fits.
+            Font probe = new Font(FontFamily.GenericSansSerif, BaseSize), bold = new Font(probe, FontStyle.Bold);
             float digit = g.MeasureString("0", probe).Width;
+            float[] widths = columns.Select((c, i) => digit * 2 + Math.Max(g.MeasureString(c, bold).Width,
+                rows.Count == 0 ? 0 : rows.Max(r => g.MeasureString(r[i], probe).Width))).ToArray();
             probe.Dispose();
-            float[] widths = columns.Select((c, i) => Math.Min(width / 3,
-                digit * (2 + Math.Max(c.Length, rows.Count == 0 ? 0 : rows.Max(r => r[i].Length))))).ToArray();
+            bold.Dispose();
             float scale = Math.Max(0.3f, Math.Min(1f, width / widths.Sum()));
             Font font = new Font(FontFamily.GenericSansSerif, BaseSize * scale);
             widths = widths.Select(w => w * scale).ToArray();
