@@ -728,6 +728,7 @@ namespace Classes
                 district = Convert.ToString(dr["Bezirk"]);
                 if(dr["Geburtsdatum"] != System.DBNull.Value)
                 birthday = Convert.ToDateTime(dr["Geburtsdatum"]);
+                else birthday = null;
                 mavis = Convert.ToBoolean(dr["Mavis"]);
             }
         }
@@ -760,6 +761,7 @@ namespace Classes
                 district = Convert.ToString(dr["Bezirk"]);
                 if (dr["Geburtsdatum"] != System.DBNull.Value)
                     birthday = Convert.ToDateTime(dr["Geburtsdatum"]);
+                else birthday = null;
                 mavis = Convert.ToBoolean(dr["Mavis"]);
             }
         }

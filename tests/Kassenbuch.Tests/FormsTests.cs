@@ -40,9 +40,9 @@ public class FormsTests
         }
     }
 
-    long NewPerson(Client client, string location)
+    long NewPerson(Client client, string location, DateTime? birthday = null)
     {
-        var person = new Person { client = client, Type = "natürliche Person", Title = "Frau", First_name = "Erika", Family_name = "Musterfrau" };
+        var person = new Person { client = client, Type = "natürliche Person", Title = "Frau", First_name = "Erika", Family_name = "Musterfrau", Birthday = birthday };
         person.Member = "Kein Mitglied";
         person.Street = "Lindenweg 5";
         person.Post_code = "54321";
@@ -88,14 +88,22 @@ public class FormsTests
     public void AddressOpenedFromTheListIsEdited()
     {
         Client client = db.NewClient(2024);
+        long born = NewPerson(client, "Altstadt", new DateTime(1965, 4, 3));
         long aid = NewPerson(client, "Beispielstadt");
         Main main = MainTests.Start(client);
         MainTests.Entry(main, "Adressen");
+        EditPerson first = OpenAddress(main, born);
+        Assert.Equal("03.04.1965", Get<TextBox>(first, "tbxDatum").Text);
+        first.Close();
+        // The list's one Person object read before must not lend its birthday to the next address
         EditPerson edit = OpenAddress(main, aid);
+        Assert.Equal("", Get<TextBox>(edit, "tbxDatum").Text);
         Assert.False(Get<Button>(edit, "btnTakeOver").Visible);
         Get<TextBox>(edit, "tbxOrt").Text = "Neustadt";
         Get<Button>(edit, "btnSave").PerformClick();
-        Assert.Equal("Neustadt", Query(client, "SELECT Ort FROM Adressen WHERE MaID = @maid").Rows[0]["Ort"]);
+        DataRow saved = Query(client, "SELECT AID, Ort, Geburtsdatum FROM Adressen WHERE MaID = @maid").Select("AID = " + aid)[0];
+        Assert.Equal("Neustadt", saved["Ort"]);
+        Assert.Equal(DBNull.Value, saved["Geburtsdatum"]);
         Assert.True(main.adress.Visible);
         main.Close();
     }
