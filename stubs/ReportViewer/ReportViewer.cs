@@ -93,17 +93,30 @@ namespace Microsoft.Reporting.WinForms
             }
         }
 
+        // The pages of the print under way: laid out at its first page, kept until its last.
+        List<List<PageLine>> layout;
+
         /// <summary>
-        /// Lays the report out on pages of the size of bounds, draws page pageIndex (from 0) into
-        /// bounds on g and returns the number of pages.
+        /// Lays the report out on pages of the size of bounds (anew at page 0), draws page pageIndex
+        /// (from 0) into bounds on g and returns the number of pages.
         /// </summary>
         public int RenderPage(Graphics g, Rectangle bounds, int pageIndex)
         {
-            List<List<PageLine>> pages = PageLayout.Build(this, g, bounds);
-            if (pageIndex < pages.Count)
-                PageLayout.Draw(g, bounds, pages[pageIndex], pageIndex, pages.Count);
-            PageLayout.Dispose(pages);
-            return pages.Count;
+            if (pageIndex == 0 || layout == null)
+            {
+                if (layout != null)
+                    PageLayout.Dispose(layout);
+                layout = PageLayout.Build(this, g, bounds);
+            }
+            int count = layout.Count;
+            if (pageIndex < count)
+                PageLayout.Draw(g, bounds, layout[pageIndex], pageIndex, count);
+            if (pageIndex >= count - 1)
+            {
+                PageLayout.Dispose(layout);
+                layout = null;
+            }
+            return count;
         }
 
         internal static string Format(object value)
