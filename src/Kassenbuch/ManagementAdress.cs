@@ -591,12 +591,12 @@ namespace Kassenbuch
                 // was clicked.
                 this.dgvAdressen.CurrentCell = this.dgvAdressen["AID", zeile];
 
+                // Loads into a new Person, so every opened form keeps the address it shows.
+                this.CreatePerson();
                 this.person.Person_id = Convert.ToInt64(this.dgvAdressen.CurrentCell.Value);
                 this.person.GetPerson();
 
                 EditPerson frm = new EditPerson();
-                // Hands over this.person itself. The next save replaces this.person, so the opened
-                // form keeps its own object.
                 frm.person = this.person;
                 frm.client = this.client;
                 frm.MdiParent = this.MdiParent;

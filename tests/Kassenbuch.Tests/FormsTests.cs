@@ -57,8 +57,9 @@ public class FormsTests
         DataGridView grid = Get<DataGridView>(main.adress, "dgvAdressen");
         int row = grid.Rows.Cast<DataGridViewRow>().First(r => Convert.ToInt64(r.Cells["AID"].Value) == aid).Index;
         grid.CurrentCell = grid.Rows[row].Cells["AID"];
+        var open = main.MdiChildren.OfType<EditPerson>().ToList();
         Dialogs.Call(main.adress, "dgvAdressen_CellDoubleClick", grid, new DataGridViewCellEventArgs(1, row));
-        return main.MdiChildren.OfType<EditPerson>().Single();
+        return main.MdiChildren.OfType<EditPerson>().Except(open).Single();
     }
 
     [Fact]
@@ -66,12 +67,16 @@ public class FormsTests
     {
         Client client = db.NewClient(2024);
         long aid = NewPerson(client, "Beispielstadt");
+        long other = NewPerson(client, "Altstadt");
         Main main = MainTests.Start(client);
         MainTests.Entry(main, "Buchung erfassen");
         using (new Dialogs(Dialogs.Click("OK")))
             Dialogs.Call(main.booking, "OpenAdressManagement");
         Assert.False(main.booking.Enabled);
         EditPerson edit = OpenAddress(main, aid);
+        // A second address opened over the first must not become the one the first hands on
+        OpenAddress(main, other).Close();
+        Assert.Equal("Beispielstadt", Get<TextBox>(edit, "tbxOrt").Text);
         Button takeOver = Get<Button>(edit, "btnTakeOver");
         Assert.True(takeOver.Visible);
         takeOver.PerformClick();
