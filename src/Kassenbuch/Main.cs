@@ -327,6 +327,9 @@ namespace Kassenbuch
             form.Enabled = true;
             form.Activated += seen;
             form.Show();
+            // Mono shows a hidden child again at its old place under the others and puts it first
+            // in the child order, so Activate would not raise it; sent back, Activate raises it.
+            form.SendToBack();
             if (form.WindowState == FormWindowState.Minimized)
                 form.WindowState = FormWindowState.Normal;
             form.Activate();
