@@ -159,8 +159,8 @@ namespace Kassenbuch
         }
 
         /// <summary>
-        /// A new Person per save keeps values from an earlier save or opened entry from carrying
-        /// over. A Person already handed to OpenPerson keeps its own object.
+        /// A new Person per save and per opened entry keeps values from an earlier save or opened
+        /// entry from carrying over. A Person already handed to EditPerson keeps its own object.
         /// </summary>
         private void CreatePerson()
         {
