@@ -860,6 +860,7 @@ namespace Classes
         public void ClearAccounts()
         {
             accounts = new List<string>();
+            accountnumbers = new List<string>();
         }
 
     }
