@@ -113,7 +113,7 @@ namespace Classes
                 {
                     // The cash check only runs for counter accounts starting with "4", "1" or "0";
                     // other counter accounts skip it.
-                    if (account2.Substring(0, 1) == "4" || account2.Substring(0, 1) == "1" || account2.Substring(0, 1) == "0")
+                    if (account2 != "" && (account2.Substring(0, 1) == "4" || account2.Substring(0, 1) == "1" || account2.Substring(0, 1) == "0"))
                     {
                         if (CheckCashBoxNegative() == true)
                         {
