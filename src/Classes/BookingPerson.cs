@@ -194,8 +194,7 @@ namespace Classes
                 " AND b.Jahr = " + client.Booking_year + " AND b.gebucht = true " +
                 " AND b.Zuwendungsart = '" + EscapeSql(donation_type) + "' AND a.Adressart like '%" + type + "%' AND (b.storniert is null) "+
                 " AND b.Betrag < 5000 "+
-                " GROUP BY  Vorname,  Nachname, Strasse, PLZ, Bezirk, Ort, Adressart, Mitgliedsnummer, gedruckt, QuittungsNr, Zuwendungsart, AdrID " +
-                " ORDER BY Nachname, Vorname, AdrID";
+                " GROUP BY  Vorname,  Nachname, Strasse, PLZ, Bezirk, Ort, Adressart, Mitgliedsnummer, gedruckt, QuittungsNr, Zuwendungsart, AdrID ";
 
             // UNION drops rows that are identical in all columns, but the differing druckbar value
             // keeps the two parts apart.

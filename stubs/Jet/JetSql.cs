@@ -268,24 +268,6 @@ namespace Jet
                 }
             }
 
-            // ORDER BY of a SELECT before UNION: only the last one sorts the union
-            for (int u = t.FindIndex(x => x.Is("UNION")); u >= 0; u = t.FindIndex(u + 1, x => x.Is("UNION")))
-            {
-                int depth = 0;
-                for (int i = u - 1; i >= 0; i--)
-                {
-                    if (t[i].Is(")")) depth++;
-                    if (t[i].Is("(")) { if (depth-- == 0) break; }
-                    if (depth == 0 && (t[i].Is("UNION") || t[i].Is("SELECT"))) break;
-                    if (depth == 0 && t[i].Is("ORDER") && At(t, Next(t, i), "BY"))
-                    {
-                        t.RemoveRange(i, u - i);
-                        u = i;
-                        break;
-                    }
-                }
-            }
-
             // INSERT INTO t (c1, ...) VALUES (v1, ...): Jet converts a value for a date or number column
             if (At(t, first, "INSERT"))
             {
