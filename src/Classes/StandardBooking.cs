@@ -395,7 +395,7 @@ namespace Classes
         }
         public void UpdateBookingNumber2()
         { //update booking number 2
-            string upd = "UPDATE Buchungen Set Belegnummer2 = @beleg2 WHERE parentID = " + parent_id;
+            string upd = "UPDATE StandardBuchungen Set Belegnummer2 = @beleg2 WHERE parentID = " + parent_id;
             db.cmd = new OleDbCommand(upd, db.conn);
             db.cmd.Parameters.Add(new OleDbParameter("@beleg2", booking_number2));
             db.ExecQ();

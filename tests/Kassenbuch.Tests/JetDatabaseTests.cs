@@ -218,5 +218,18 @@ public class JetDatabaseTests
         DataRow storno = read.GetBookings().Tables["Buchungen"].Rows.Cast<DataRow>().Single(r => Convert.ToInt32(r["storniert"]) == 2);
         Assert.Equal("Storno Teil A", storno["Buchungstext"]);
         Assert.Equal(-10.5, storno["Betrag"]);
+
+        // The second voucher number of a standard split goes to its parts, not to the bookings
+        // that have the same parent id
+        var template = new StandardBooking { client = client, Parent_id = 7, Booking_text = "Vorlage" };
+        template.Account1 = "1010";
+        template.Account2 = "4200";
+        template.Figure = 5;
+        Assert.False(template.SetBooking());
+        template.Booking_number2 = "K-7";
+        template.UpdateBookingNumber2();
+        Assert.Equal("K-7", template.Filter("").Tables["Buchungen"].Rows[0]["Belegnummer2"]);
+        read.GetBooking();
+        Assert.Equal("", read.Booking_number2);
     }
 }
