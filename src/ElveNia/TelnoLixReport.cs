@@ -679,7 +679,7 @@ namespace ElveNia
                                 // Collection rows carry only the type, the Nachname text, the
                                 // amount and the date. The other nine fields are empty, 13 fields
                                 // in all.
-                                string wr = "S~~~~" + zuwendung["Nachname"].ToString() + "~~~" + Regex.Replace(zuwendung["Betrag"].ToString(), ",", ".") + "~~~~~" + datum;
+                                string wr = "S~~~" + zuwendung["Nachname"].ToString() + "~~~~" + Regex.Replace(zuwendung["Betrag"].ToString(), ",", ".") + "~~~~~" + datum;
 
                                 sw.WriteLine(wr);
                             }
