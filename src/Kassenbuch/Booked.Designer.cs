@@ -273,7 +273,7 @@ namespace Kassenbuch
             account.accounts.Add("");
             account.GetAktiveIncomeNumber();
             account.GetAktiveExpenseNumber();
-            account.GetAktiveInventory();
+            account.GetAktiveInventoryNumber();
 
             for (int i = 0; i < account.accounts.Count; i++)
             {
