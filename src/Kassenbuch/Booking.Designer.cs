@@ -619,7 +619,7 @@ namespace Kassenbuch
             this.cbxZuwendungSplitt.DropDownWidth = 250;
             this.cbxZuwendungSplitt.FormattingEnabled = true;
             this.cbxZuwendungSplitt.Items.AddRange(new object[] {
-            "Mandatsbeitrag"});
+            "Mandatsträgerbeitrag"});
             this.cbxZuwendungSplitt.Location = new System.Drawing.Point(138, 119);
             this.cbxZuwendungSplitt.Name = "cbxZuwendungSplitt";
             this.cbxZuwendungSplitt.Size = new System.Drawing.Size(100, 21);

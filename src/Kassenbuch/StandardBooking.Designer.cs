@@ -288,7 +288,7 @@ namespace Kassenbuch {
             this.cbxZuwendungSplitt.Enabled = false;
             this.cbxZuwendungSplitt.FormattingEnabled = true;
             this.cbxZuwendungSplitt.Items.AddRange(new object[] {
-            "Mandatsbeitrag"});
+            "Mandatsträgerbeitrag"});
             this.cbxZuwendungSplitt.Location = new System.Drawing.Point(138, 136);
             this.cbxZuwendungSplitt.Name = "cbxZuwendungSplitt";
             this.cbxZuwendungSplitt.Size = new System.Drawing.Size(100, 21);
