@@ -63,16 +63,15 @@ namespace Kassenbuch
             cbxBestandFilter.SelectedIndex = 0;
             cbxEAFilter.SelectedIndex = 0;
             CreateProject();
-            cbxProjekt.DataSource = project.liProject;
-            cbxProjektSplitt.DataSource = project.liProject;
-            cbxProjektFilter.DataSource = project.liProject;
+            cbxProjekt.DataSource = new List<string>(project.liProject);
+            cbxProjektSplitt.DataSource = new List<string>(project.liProject);
+            cbxProjektFilter.DataSource = new List<string>(project.liProject);
             // The default date is today's day and month, placed in the client's booking year.
             tbxDatum.Text = DateTime.Now.ToString("dd.MM.") + client.Booking_year;
             tbxDatumSplitt.Text = DateTime.Now.ToString("dd.MM.") + client.Booking_year;
 
-            string d = DateTime.Now.ToString("dd.MM.") + client.Booking_year;
-
-            DateTime date = Convert.ToDateTime(d);
+            // AddYears turns 29 February into the 28th when the booking year has no leap day.
+            DateTime date = DateTime.Today.AddYears(client.Booking_year - DateTime.Today.Year);
             clDatum.SetDate(date);
             clDatumSplitt.SetDate(date);
             clDatumFilter.SetDate(date);
@@ -102,9 +101,9 @@ namespace Kassenbuch
             CreateAccount();
             FillTable();
             CreateProject();
-            cbxProjekt.DataSource = project.liProject;
-            cbxProjektSplitt.DataSource = project.liProject;
-            cbxProjektFilter.DataSource = project.liProject;
+            cbxProjekt.DataSource = new List<string>(project.liProject);
+            cbxProjektSplitt.DataSource = new List<string>(project.liProject);
+            cbxProjektFilter.DataSource = new List<string>(project.liProject);
             // The voucher number is renewed only when no split is open and no address has been
             // chosen. Otherwise the values already entered are kept.
             if (parent_id == null && person.Person_id == null) RefreshBookingNumber();
@@ -1064,7 +1063,7 @@ namespace Kassenbuch
             ((ComboBox)sender).SelectedIndex = index;
             // With a split open, changing the inventory account moves every part of the group to
             // the new account at once.
-            if (parent_id != null)
+            if (parent_id != null && cbxBestandSplitt.SelectedIndex > 0)
             {
                 var standardSplittBooking = new Classes.Booking();
                 // The current inventory account is copied before it is overwritten, so the check
