@@ -230,7 +230,7 @@ namespace Kassenbuch
         /// Accounts starting with 16 or 17 use the opposite counter account. For example, 2100/15
         /// lowered from 100 to 80 posts 20 against 4900; raised from 80 to 100, it posts 20 against
         /// 2900. If either balance is null, neither branch runs: account2 stays empty and figure
-        /// stays 0.
+        /// stays 0, so no entry is posted.
         /// </summary>
         private void RevisionBooking()
         {
@@ -261,6 +261,11 @@ namespace Kassenbuch
                     account2 = "2900";
                 }
                 figure = Convert.ToDouble(save_account.Start_figure) - Convert.ToDouble(account.Start_figure);
+            }
+
+            if (account2 == "")
+            {
+                return;
             }
 
             Classes.Booking booking = new Classes.Booking();
