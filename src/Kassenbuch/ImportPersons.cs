@@ -720,22 +720,23 @@ namespace Kassenbuch
             {
                 // Encoding.Default is the system's ANSI code page, so the file is read in that
                 // code page.
-                StreamReader sr = new StreamReader(this.tbxPfad.Text, Encoding.Default);
-
-                string zeile = "";
-                int intZaehler = 0;
-                this.count = 0;
-                while ((zeile = sr.ReadLine()) != null)
+                using (StreamReader sr = new StreamReader(this.tbxPfad.Text, Encoding.Default))
                 {
-                    // The first line both defines the columns and is added as a row.
-                    if (intZaehler++ == 0)
+                    string zeile = "";
+                    int intZaehler = 0;
+                    this.count = 0;
+                    while ((zeile = sr.ReadLine()) != null)
                     {
-                        // Create new DataTable.
-                        dt = CreateDataTableForCSVData(zeile);
-                    }
+                        // The first line both defines the columns and is added as a row.
+                        if (intZaehler++ == 0)
+                        {
+                            // Create new DataTable.
+                            dt = CreateDataTableForCSVData(zeile);
+                        }
 
-                    AddDataRowToTable(zeile, dt);
-                    this.count++;
+                        AddDataRowToTable(zeile, dt);
+                        this.count++;
+                    }
                 }
             }
             catch (Exception njer)
@@ -825,10 +826,10 @@ namespace Kassenbuch
                 SortedDictionary<int, DataGridViewColumn> sortedDict = new SortedDictionary<int, DataGridViewColumn>();
                 foreach (DataGridViewColumn col in this.dgvImport.Columns)
                 {
-                    // Displayed is true only for columns currently on screen. DisplayIndex follows
-                    // the user's drag order, so the sorted dictionary yields the columns left to
-                    // right.
-                    if (col.Displayed)
+                    // Visible is true for every column that is not hidden, on screen or scrolled
+                    // out of view. DisplayIndex follows the user's drag order, so the sorted
+                    // dictionary yields the columns left to right.
+                    if (col.Visible)
                     {
                         sortedDict.Add(col.DisplayIndex, col);
                     }
@@ -836,9 +837,8 @@ namespace Kassenbuch
                 // Position in display order decides the field: 0 member number, 1 member status, 2
                 // address type, 3 title, 4 and 5 joined into the first name, 6 family name, 7 and
                 // 8 joined into the street, 9 country code, 10 post code, 11 location, 12
-                // district, 13 birthday. More than 14 displayed columns would run past the end of
-                // this array.
-                string[] sequence = new string[14];
+                // district, 13 birthday. Columns after the 14th are not used.
+                string[] sequence = new string[Math.Max(14, sortedDict.Count)];
                 int z = 0;
                 foreach (DataGridViewColumn dgvc in sortedDict.Values)
                 {
@@ -1027,10 +1027,10 @@ namespace Kassenbuch
                         person.Country_code = daten[7];
                         person.Post_code = Convert.ToString(daten[8]);
                         person.Location = daten[9];
-                        // A non-numeric id or a birthday that is not a date throws out of this
-                        // method.
+                        // A non-numeric id throws out of this method. A birthday that is not a
+                        // date is stored as null.
                         person.Mavis_id = Convert.ToInt64(daten[11]);
-                        person.Birthday = Convert.ToDateTime(daten[10]);
+                        person.Birthday = global.IsDate(daten[10]) ? Convert.ToDateTime(daten[10]) : (DateTime?)null;
                         mavis_ids.Add(Convert.ToInt64(daten[11]));
                         person.District = daten[12];
                         person.Mavis = true;
@@ -1074,12 +1074,12 @@ namespace Kassenbuch
             SortedDictionary<int, DataGridViewColumn> sortedDict = new SortedDictionary<int, DataGridViewColumn>();
             foreach (DataGridViewColumn col in this.dgvImport.Columns)
             {
-                if (col.Displayed)
+                if (col.Visible)
                 {
                     sortedDict.Add(col.DisplayIndex, col);
                 }
             }
-            string[] sequence = new string[14];
+            string[] sequence = new string[Math.Max(14, sortedDict.Count)];
             int z = 0;
             foreach (DataGridViewColumn dgvc in sortedDict.Values)
             {
