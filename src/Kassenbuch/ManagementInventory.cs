@@ -91,7 +91,8 @@ namespace Kassenbuch
         //Bestandskonto bearbeiten
         private void dgvBestand_CellDoubleClick(object sender, DataGridViewCellEventArgs e)
         {
-            int currentrow = dgvBestand.CurrentCell.RowIndex;
+            if (e.RowIndex < 0) return;
+            int currentrow = e.RowIndex;
             // Moves the current cell onto the column to read within the clicked row.
             dgvBestand.CurrentCell = dgvBestand["Kontonummer", currentrow];
 
