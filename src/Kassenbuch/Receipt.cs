@@ -870,10 +870,9 @@ namespace Kassenbuch
                             if (person.Printed == false)
                             {
                                 dgvAdressen.CurrentCell = dgvAdressen["Mitgliedsnummer", row_index];
-                                // The prompt depends on row index 0, not on the first row actually
-                                // printed. If row 0 is skipped as already printed or not allowed,
-                                // no paper prompt appears in this run.
-                                Print(true, false, row_index > 0 ? false : true); // Nur Quittung
+                                // The prompt appears before the first row actually printed in
+                                // this run.
+                                Print(true, false, aid.Count == 0); // Nur Quittung
                                 dgvAdressen.CurrentCell = dgvAdressen["AID", row_index];
                                 aid.Add(Convert.ToInt64(dgvAdressen.CurrentCell.Value));
                             }
