@@ -72,10 +72,14 @@ namespace Kassenbuch
         {
             #region Projekte
             // Rebuilt on every activation so that projects added while this form was in the
-            // background are listed.
+            // background are listed. The current selection is kept.
+            object selected = cbxProjekt.SelectedItem;
+
             CreateProject();
 
             cbxProjekt.DataSource = project.liProject;
+
+            cbxProjekt.SelectedItem = selected;
             #endregion
         }
 
