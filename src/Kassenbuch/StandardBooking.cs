@@ -675,6 +675,7 @@ namespace Kassenbuch {
                 if (tbx.Text.Length < selectStart) {
                     selectStart = 0;
                 }
+                selectLength = Math.Min(selectLength, tbx.Text.Length - selectStart);
                 tbx.Focus();
                 tbx.Text = tbx.Text.Remove(selectStart, selectLength);
                 // SelectedValue is used because the list is bound to global.liWildcards.
