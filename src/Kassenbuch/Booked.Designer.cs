@@ -85,8 +85,10 @@ namespace Kassenbuch
         {
                 FillTable();                            // Tabelle links
                 CreateAccount();                        // Instanzierung Kassenbuch-Zugriff
+                object projekt = cbxProjekt.SelectedItem; // die Projektauswahl bleibt erhalten
                 CreateProject();                        // Instanzierung Projekt-Liste & Füllung
                 cbxProjekt.DataSource = project.liProject;
+                cbxProjekt.SelectedItem = projekt;
                 tbxDatum.Focus();                       // Fokus für Tastatureingabe auf Steuerelement 1 setzen
         }
 

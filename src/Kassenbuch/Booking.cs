@@ -100,10 +100,15 @@ namespace Kassenbuch
         {
             CreateAccount();
             FillTable();
+            // The chosen projects are kept, so a project picked before the address list stays.
+            object projekt = cbxProjekt.SelectedItem, projektSplitt = cbxProjektSplitt.SelectedItem, projektFilter = cbxProjektFilter.SelectedItem;
             CreateProject();
             cbxProjekt.DataSource = new List<string>(project.liProject);
             cbxProjektSplitt.DataSource = new List<string>(project.liProject);
             cbxProjektFilter.DataSource = new List<string>(project.liProject);
+            cbxProjekt.SelectedItem = projekt;
+            cbxProjektSplitt.SelectedItem = projektSplitt;
+            cbxProjektFilter.SelectedItem = projektFilter;
             // The voucher number is renewed only when no split is open and no address has been
             // chosen. Otherwise the values already entered are kept.
             if (parent_id == null && person.Person_id == null) RefreshBookingNumber();

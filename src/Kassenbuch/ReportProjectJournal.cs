@@ -354,8 +354,11 @@ namespace Kassenbuch
         }
         private void ReportBookingJournal_Activated(object sender, EventArgs e)
         {
+            // The chosen project is kept.
+            object selected = cbxProjekt.SelectedItem;
             CreateProject();
             cbxProjekt.DataSource = project.liProject;
+            cbxProjekt.SelectedItem = selected;
         }
 
         private void CreateProject()

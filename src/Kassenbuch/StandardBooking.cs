@@ -55,9 +55,9 @@ namespace Kassenbuch {
             DataSource_EANr(this.cbxEAFilter, e);
 
             booking.project = this.project;
-            this.cbxProjekt.DataSource = project.liProject;
-            this.cbxProjektSplitt.DataSource = project.liProject;
-            this.cbxProjektFilter.DataSource = project.liProject;
+            this.cbxProjekt.DataSource = new List<string>(project.liProject);
+            this.cbxProjektSplitt.DataSource = new List<string>(project.liProject);
+            this.cbxProjektFilter.DataSource = new List<string>(project.liProject);
 
             this.cbxSteuer.DataSource = tax.GetTaxList();
             this.cbxSteuerSplitt.DataSource = tax.GetTaxList();
@@ -82,12 +82,16 @@ namespace Kassenbuch {
         /// </summary>
         private void Booking_Activated(object sender, EventArgs e) {
             CreateAccount();
+            // The chosen projects are kept, so a project picked before the address list stays.
+            object projekt = this.cbxProjekt.SelectedItem, projektSplitt = this.cbxProjektSplitt.SelectedItem;
             CreateProject();
             FillTable();
 
             booking.project = this.project;
-            this.cbxProjekt.DataSource = project.liProject;
-            this.cbxProjektSplitt.DataSource = project.liProject;
+            this.cbxProjekt.DataSource = new List<string>(project.liProject);
+            this.cbxProjektSplitt.DataSource = new List<string>(project.liProject);
+            this.cbxProjekt.SelectedItem = projekt;
+            this.cbxProjektSplitt.SelectedItem = projektSplitt;
 
             if (person.Person_id != null) {
                 if (this.tabStandard.SelectedTab == this.tabStandardEinzel) {

@@ -68,8 +68,13 @@ public class FormsTests
         Client client = db.NewClient(2024);
         long aid = NewPerson(client, "Beispielstadt");
         long other = NewPerson(client, "Altstadt");
+        new Project { client = client, Project_name = "Sommerfest", Active = true }.SetProject();
         Main main = MainTests.Start(client);
         MainTests.Entry(main, "Buchung erfassen");
+        // The project chosen first stays chosen after the address list, and in this box alone
+        ComboBox projects = Get<ComboBox>(main.booking, "cbxProjekt");
+        projects.SelectedItem = "Sommerfest";
+        Assert.Equal(0, Get<ComboBox>(main.booking, "cbxProjektSplitt").SelectedIndex);
         using (new Dialogs(Dialogs.Click("OK")))
             Dialogs.Call(main.booking, "OpenAdressManagement");
         Assert.False(main.booking.Enabled);
@@ -85,6 +90,7 @@ public class FormsTests
         Assert.Equal(aid, main.booking.person.Person_id);
         Assert.True(main.booking.Enabled && main.booking.Visible && !main.adress.Visible);
         Assert.EndsWith("Erika Musterfrau", Get<TextBox>(main.booking, "tbxText").Text);
+        Assert.Equal("Sommerfest", projects.SelectedItem);
         Assert.Equal("", main.adress.form);
         main.Close();
     }
