@@ -72,8 +72,7 @@ namespace Kassenbuch
                cbxBestand.SelectedIndex = 0;
                cbxEA.SelectedIndex = 0;                // setzt Auswahl im Combobox aufs erste Element
 
-               string datum = DateTime.Now.ToString("dd.MM.") + client.Booking_year.ToString();
-               DateTime tmpDatum = Convert.ToDateTime(datum);                                        // Datum auf aktuelle Jahreszahl aus DB setzen
+               DateTime tmpDatum = DateTime.Today.AddYears(client.Booking_year - DateTime.Today.Year); // Datum auf aktuelle Jahreszahl aus DB setzen (29.02. wird ohne Schalttag zum 28.02.)
                clDatum.SetDate(tmpDatum);
 
                cbxProjekt.DataSource = project.liProject;                            // Instanzierung Projektfeld mit Projekten aus der Datenbank

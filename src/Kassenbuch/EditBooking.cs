@@ -152,11 +152,10 @@ namespace Kassenbuch
                 this.AcceptButton = btnNew;
             }
 
-            // Today's day and month in the booking year, e.g. "15.03." + 2023 gives 15.03.2023, so
-            // the calendars open inside the booking year. The conversion expects a culture that
-            // reads day.month.year.
-            String calendarString = DateTime.Now.ToString("dd.MM.") + client.Booking_year.ToString();
-            DateTime calenderDateTime = Convert.ToDateTime(calendarString);
+            // Today's day and month in the booking year, e.g. 15.03. and 2023 give 15.03.2023, so
+            // the calendars open inside the booking year. AddYears turns 29 February into the 28th
+            // when the booking year has no leap day.
+            DateTime calenderDateTime = DateTime.Today.AddYears(client.Booking_year - DateTime.Today.Year);
 
             clDatum.SetDate(calenderDateTime);
             clDatumSplitt.SetDate(calenderDateTime);
