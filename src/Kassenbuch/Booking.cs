@@ -1328,6 +1328,7 @@ namespace Kassenbuch
                 // The text may have become shorter since the selection was saved. In that case the
                 // insert point falls back to the start.
                 if (tbx.Text.Length < selectStart) selectStart = 0;
+                selectLength = Math.Min(selectLength, tbx.Text.Length - selectStart);
                 tbx.Focus();
                 tbx.Text = tbx.Text.Remove(selectStart, selectLength);
                 tbx.Text = tbx.Text.Insert(selectStart, cbx.SelectedValue.ToString());

@@ -2430,6 +2430,7 @@ namespace Kassenbuch
                 {
                     selectStart = 0;
                 }
+                selectLength = Math.Min(selectLength, tbx.Text.Length - selectStart);
                 
                 tbx.Focus();
                 tbx.Text = tbx.Text.Remove(selectStart, selectLength);
