@@ -584,9 +584,9 @@ namespace Kassenbuch
 
         private void dgvAdressen_CellDoubleClick(object sender, DataGridViewCellEventArgs e)
         {
-            if (this.dgvAdressen.Rows.Count > 0)
+            if (e.RowIndex >= 0)
             {
-                int zeile = this.dgvAdressen.CurrentCell.RowIndex;
+                int zeile = e.RowIndex;
                 // Jumps to the AID cell of the clicked row so Value is the id, whichever column
                 // was clicked.
                 this.dgvAdressen.CurrentCell = this.dgvAdressen["AID", zeile];

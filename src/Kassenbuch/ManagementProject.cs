@@ -107,7 +107,8 @@ namespace Kassenbuch
 
         private void dgvProjekte_CellMouseDoubleClick(object sender, DataGridViewCellMouseEventArgs e)
         {
-            int row = dgvProjekte.CurrentCell.RowIndex;
+            if (e.RowIndex < 0) return;
+            int row = e.RowIndex;
             // Moves the current cell to the PID column of the clicked row so that Value holds the
             // id.
             dgvProjekte.CurrentCell = dgvProjekte["PID", row];
