@@ -1073,7 +1073,7 @@ namespace Kassenbuch
                 var standardSplittBooking = new Classes.Booking();
                 // The current inventory account is copied before it is overwritten, so the check
                 // below can restore it.
-                standardSplittBooking.Account1 = booking.Account1.Clone().ToString();
+                standardSplittBooking.Account1 = booking.Account1;
                 booking.Account1 = cbxBestandSplitt.SelectedItem.ToString();
                 booking.Parent_id = parent_id;
                 booking.UpdateInventory();

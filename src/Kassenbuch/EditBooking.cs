@@ -943,7 +943,7 @@ namespace Kassenbuch
                     // After an update the stored cash account becomes the current one, so the next
                     // cash check no longer adds this split's stored amounts back as if they sat on
                     // another account.
-                    booking.Account1 = save_booking.Account1.Clone().ToString();
+                    booking.Account1 = save_booking.Account1;
                     // Rows are now saved, so cancel must no longer delete them.
                     bid = new List<long>();
                     

@@ -56,7 +56,7 @@ namespace Kassenbuch
                 // From here on, account.Account_number holds only the four-digit main account. The
                 // combo box and the number checks compare against that.
                 account.Account_number = account.Account_number.Substring(0, 4);
-                save_account.Account_number = account.Account_number.Clone().ToString();
+                save_account.Account_number = account.Account_number;
 
                 if(account.Start_figure != 0 || account.Start_figure == null)
                 {

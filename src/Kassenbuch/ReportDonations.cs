@@ -115,7 +115,7 @@ namespace Kassenbuch
             {
                 // Each person entry must carry its id after the first '#', or the index or the
                 // conversion below throws.
-                string[] number = cbxPerson.SelectedItem.ToString().ToString().Split('#');
+                string[] number = cbxPerson.SelectedItem.ToString().Split('#');
 
                 report.person_id = Convert.ToInt64(number[1]);
             }
