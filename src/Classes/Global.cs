@@ -37,6 +37,15 @@ namespace Classes
             return DateTime.TryParse(value, out d);
         }
 
+        // Enter druckt einen Bericht, während der Fokus im Datumsfeld bleibt; dessen Leave-Prüfung
+        // läuft dann hier. Wahr, wenn beide Felder leer sind oder ein Datum enthalten.
+        public bool DatesChecked(TextBox from, TextBox to, EventHandler leave)
+        {
+            if (from.Focused) leave(from, EventArgs.Empty);
+            if (to.Focused) leave(to, EventArgs.Empty);
+            return (from.Text == "" || IsDate(from.Text)) && (to.Text == "" || IsDate(to.Text));
+        }
+
         public DataSet convertDataReaderToDataSet(OleDbDataReader reader)
         {
             return new ElveNiaDB().convertDataReaderToDataSet(reader);

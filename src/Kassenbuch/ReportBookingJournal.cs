@@ -216,12 +216,8 @@ namespace Kassenbuch
 
         private void btnDruck_Click(object sender, EventArgs e)
         {
-            // Enter prints while the focus stays in a date box, so that box's Leave check runs
-            // here. A date that fails the check is not printed.
-            if (tbxDVon.Focused) Datum_Leave(tbxDVon, e);
-            if (tbxDBis.Focused) Datum_Leave(tbxDBis, e);
-            DateTime checkedDate;
-            if ((tbxDVon.Text != "" && !DateTime.TryParse(tbxDVon.Text, out checkedDate)) || (tbxDBis.Text != "" && !DateTime.TryParse(tbxDBis.Text, out checkedDate))) return;
+            // A date that fails the date boxes' check is not printed, also when Enter prints.
+            if (!global.DatesChecked(tbxDVon, tbxDBis, Datum_Leave)) return;
             string dDatumVon = tbxDVon.Text;
             string dDatumBis = tbxDBis.Text;
             string kontoVon = cbxKVon.SelectedItem.ToString();

@@ -318,12 +318,8 @@ namespace Kassenbuch {
         }
 
         private void btnDruck_Click(object sender, EventArgs e) {
-            // Enter prints while the focus stays in a date box, so that box's Leave check runs
-            // here. A date that fails the check is not printed.
-            if (tbxDVon.Focused) Datum_Leave(tbxDVon, e);
-            if (tbxDBis.Focused) Datum_Leave(tbxDBis, e);
-            DateTime checkedDate;
-            if ((tbxDVon.Text != "" && !DateTime.TryParse(tbxDVon.Text, out checkedDate)) || (tbxDBis.Text != "" && !DateTime.TryParse(tbxDBis.Text, out checkedDate))) return;
+            // A date that fails the date boxes' check is not printed, also when Enter prints.
+            if (!new Classes.Global().DatesChecked(tbxDVon, tbxDBis, Datum_Leave)) return;
             string _datum_von = tbxDVon.Text;
             string _datum_bis = tbxDBis.Text;
             string _konto_von = cbxKVon.SelectedItem.ToString();

@@ -39,12 +39,8 @@ namespace Kassenbuch
 
         private void btnDruck_Click(System.Object sender, System.EventArgs e)
         {
-            // Enter prints while the focus stays in a date box, so that box's Leave check runs
-            // here. A date that fails the check is not printed.
-            if (tbxDVon.Focused) Datum_Leave(tbxDVon, e);
-            if (tbxDBis.Focused) Datum_Leave(tbxDBis, e);
-            DateTime checkedDate;
-            if ((tbxDVon.Text != "" && !DateTime.TryParse(tbxDVon.Text, out checkedDate)) || (tbxDBis.Text != "" && !DateTime.TryParse(tbxDBis.Text, out checkedDate))) return;
+            // A date that fails the date boxes' check is not printed, also when Enter prints.
+            if (!new Classes.Global().DatesChecked(tbxDVon, tbxDBis, Datum_Leave)) return;
             // Index 0 is the blank entry put in front of the account list, so it means no account
             // was chosen.
             if (cbxKVon.SelectedIndex != 0)
