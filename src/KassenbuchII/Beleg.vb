@@ -70,7 +70,7 @@ Public Class Beleg
     Friend Shared Function createFromDataRow(row As DataRow) As Beleg
         Dim b As Beleg
         Try
-            b = New Beleg(row("Belegnummer"), If(IsDBNull(row("Belegdatum")), Nothing, CDate(row("Belegdatum"))), row("KBNummer"), If(IsDBNull(row("KBBelegnummer")), 0, CInt(row("KBBelegnummer"))), row("Abgeschlossen"))
+            b = New Beleg(row("Belegnummer"), If(IsDBNull(row("Belegdatum")), Nothing, CDate(row("Belegdatum"))), row("KBNummer"), If(IsDBNull(row("KBBelegnummer")), CType(Nothing, Integer?), CInt(row("KBBelegnummer"))), row("Abgeschlossen"))
         Catch ex As Exception
             XtraMessageBox.Show(ex.ToString)
             Return Nothing
