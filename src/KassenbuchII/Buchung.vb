@@ -147,6 +147,7 @@ Public Class Buchung
                             row("KStNummer"),
                             row("Geloescht"))
         Catch ex As Exception
+            XtraMessageBox.Show(ex.ToString)
             Return Nothing
         End Try
         Return b
