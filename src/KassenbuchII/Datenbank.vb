@@ -57,6 +57,11 @@ Public Class Datenbank
         Catch ex1 As SqlCeException
             If frmPasswort.ShowDialog() <> DialogResult.OK Then Form1.Close()
         Catch ex2 As Exception
+            XtraMessageBox.Show(ex2.Message,
+                                "Datenbankfehler",
+                                MessageBoxButtons.OK,
+                                MessageBoxIcon.Error)
+            Form1.Close()
         End Try
     End Sub
     Friend Shared Sub openConn(ByVal pw As String)
@@ -79,8 +84,9 @@ Public Class Datenbank
     End Function
     Friend Shared Sub setPasswort(pw As String)
         closeConn()
-        Dim engine As New SqlCeEngine(_ConnStr)
-        engine.Compact(String.Format(_EngineStringWithEncryption, pw))
+        Using engine As New SqlCeEngine(_ConnStr)
+            engine.Compact(String.Format(_EngineStringWithEncryption, pw))
+        End Using
         openConn(pw)
     End Sub
 
@@ -88,12 +94,13 @@ Public Class Datenbank
 
         closeConn()
         Dim conStrPW As String = _ConnStr & ";password={0}"
-        Dim engine As New SqlCeEngine(String.Format(conStrPW, oldPW))
-        If newPW = String.Empty Then
-            engine.Compact(String.Format(_EngineString, newPW))
-        Else
-            engine.Compact(String.Format(_EngineStringWithEncryption, newPW))
-        End If
+        Using engine As New SqlCeEngine(String.Format(conStrPW, oldPW))
+            If newPW = String.Empty Then
+                engine.Compact(String.Format(_EngineString, newPW))
+            Else
+                engine.Compact(String.Format(_EngineStringWithEncryption, newPW))
+            End If
+        End Using
 
         openConn(newPW)
     End Sub

@@ -191,7 +191,7 @@ namespace System.Data.SqlServerCe
         }
     }
 
-    public class SqlCeEngine
+    public class SqlCeEngine : IDisposable
     {
         readonly string source;
 
@@ -210,5 +210,8 @@ namespace System.Data.SqlServerCe
                 db.Run("VACUUM");
             }
         }
+
+        // Holds no open file between calls, so there is nothing to release.
+        public void Dispose() { }
     }
 }
