@@ -476,8 +476,9 @@ Partial Public Class Form1
             RibbonControl1.Pages("Druckvorschau").Groups.Item("Export").AllowMinimize = False
 
             ' Preview groups other than Background, Document and Close move into the Berichte
-            ' page, and the Druckvorschau page itself stays hidden.
-            For Each grp As DevExpress.XtraBars.Ribbon.RibbonPageGroup In RibbonControl1.Pages("Druckvorschau").Groups
+            ' page, and the Druckvorschau page itself stays hidden. The loop runs over a copy,
+            ' because a moved group leaves the Druckvorschau page's collection.
+            For Each grp As DevExpress.XtraBars.Ribbon.RibbonPageGroup In RibbonControl1.Pages("Druckvorschau").Groups.Cast(Of DevExpress.XtraBars.Ribbon.RibbonPageGroup).ToList()
                 Select Case grp.Name
                     Case Is = "Background"
                     Case Is = "Document"

@@ -92,7 +92,7 @@ namespace DevExpress.XtraBars.Ribbon
         public bool Contains(RibbonPageGroup group) => groups.Contains(group);
         public int IndexOf(RibbonPageGroup group) => groups.IndexOf(group);
         void GroupChanged(object sender, EventArgs e) => OnChanged();
-        public IEnumerator GetEnumerator() => groups.ToArray().GetEnumerator();
+        public IEnumerator GetEnumerator() => groups.GetEnumerator();
     }
 
     public class RibbonPage : Component
