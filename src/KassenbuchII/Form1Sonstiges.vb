@@ -306,8 +306,10 @@ Partial Public Class Form1
 
 
     Private Sub saveFormAndLayoutSettings()
-        My.Settings.Form1WindState = Me.WindowState 'Sichert die letzte Größe des Fensters, if must have sonst kommt beim Programmstart der Windowstate normal oder minimized.
-        My.Settings.Form1Size = Me.Size
+        If Me.WindowState <> FormWindowState.Minimized Then
+            My.Settings.Form1WindState = Me.WindowState 'Sichert die letzte Größe des Fensters, if must have sonst kommt beim Programmstart der Windowstate normal oder minimized.
+            My.Settings.Form1Size = Me.Size
+        End If
 
         'Die Spaltenbreite der Gridview wird am Ende der Sitzung gesichert und bei der nächsten Sitzung als Default-Layout übernommen.
         For i As Integer = 1 To 5
