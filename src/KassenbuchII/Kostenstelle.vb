@@ -202,8 +202,9 @@ Public Class KostenstellenComparer
         If kst Is Nothing Then
             Return 0
         End If
-        ' The hash is built from Name followed by IDNummer. A Nothing argument hashes to 0.
-        Return String.Format("{0}{1}", kst.Name, kst.IDNummer).GetHashCode()
+        ' Equals matches on Name or IDNummer alone, so every cost centre hashes to the same value.
+        ' A Nothing argument hashes to 0.
+        Return 0
     End Function
 End Class
 End Namespace
