@@ -19,7 +19,9 @@ Public Class ListOfBuchung
             If lisOfBel.isSplit(row("KBBelegnummer")) Then
                 belegNr = Beleg.getSplitID()
             Else
+                Dim anzahlBelege As Integer = lisOfBel.Count
                 lisOfBel.Add(row)
+                If lisOfBel.Count = anzahlBelege Then Exit Sub
                 belegNr = Beleg.getID()
             End If
             'Buchung

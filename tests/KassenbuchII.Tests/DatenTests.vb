@@ -44,6 +44,15 @@ Public Class DatenTests
                   Assert.Equal(190.2, kb.saldo, 2)
                   Assert.Equal(219.0, kb.saldo(#3/6/2024#), 2)
                   Assert.Equal(3, kb.nextKBBelegNr)
+
+                  ' Kann der neue Beleg nicht geschrieben werden (sein Kassenbuch gibt es nicht), bleibt
+                  ' auch die Buchung weg, statt am letzten Beleg zu landen.
+                  Dialoge.Gezeigt.Clear()
+                  Dialoge.antworte(Dialoge.mit(DialogResult.OK), Dialoge.mit(DialogResult.OK))
+                  Global.My.MyProject.Forms.Form1._CurrKB = New Kassenbuch With {.KBNummer = kb.KBNummer + 1}
+                  buche(kb, #3/12/2024#, "Kaffee", 7, 0, 4)
+                  Assert.Equal(3, ListOfBuchung.loadFromDB(kb.KBNummer).Count)
+                  Assert.Contains(Dialoge.Gezeigt, Function(t) t.Contains("Beleg konnte nicht eingetragen werden"))
               End Sub)
     End Sub
 
