@@ -199,11 +199,8 @@ Public Class KostenstellenComparer
     End Function
 
     Public Overloads Function GetHashCode(kst As Kostenstelle) As Integer Implements IEqualityComparer(Of Kostenstelle).GetHashCode
-        If kst Is Nothing Then
-            Return 0
-        End If
-        ' Equals matches on Name or IDNummer alone, so every cost centre hashes to the same value.
-        ' A Nothing argument hashes to 0.
+        ' Equals matches on Name or IDNummer alone, so every cost centre, and Nothing too, hashes to
+        ' the same value.
         Return 0
     End Function
 End Class
