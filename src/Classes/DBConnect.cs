@@ -327,11 +327,9 @@ namespace Classes
                 String SourcePath = this.getPath();
 
                 var JRO = Activator.CreateInstance(Type.GetType("JRO.JetEngine"));
-                // Delete the old database.
-                File.Delete(SourcePath);
-
-                // Copy the database from selected backup file.
-                File.Copy(backupPath, SourcePath);
+                // Copy the database from selected backup file over the old one, which stays
+                // as it was if the backup cannot be read.
+                File.Copy(backupPath, SourcePath, true);
 
                 // Release objects.
                 if (Marshal.IsComObject(JRO)) Marshal.ReleaseComObject(JRO);
@@ -448,7 +446,15 @@ namespace Classes
                         return;
                     }
                 }
-                connExp.Open();
+                try
+                {
+                    connExp.Open();
+                }
+                catch (Exception ex)
+                {
+                    MessageBox.Show(ex.Message);
+                    return;
+                }
 
                 OleDbCommand command = new OleDbCommand("Select * FROM Mandant", connExp);
                 OleDbDataReader reader = command.ExecuteReader();
