@@ -73,11 +73,11 @@ namespace Kassenbuch
       // prefix is not prefixed again.
       if (save_client.Client_ident == client.test_client && save_client.Client_name.Length > 5 && save_client.Client_name.Substring(0,5) != "Testm")
       {
-        save_client.Client_name = "Testmandant " + client.Client_name;
+        save_client.Client_name = "Testmandant " + save_client.Client_name;
       }
       if(save_client.Client_ident == client.training_client && save_client.Client_name.Length > 5 && save_client.Client_name.Substring(0,5) != "Schul")
       {              
-        save_client.Client_name = "Schulungsmandant " + client.Client_name;
+        save_client.Client_name = "Schulungsmandant " + save_client.Client_name;
       }
       if (global.IsNumber64(tbxGljahr.Text))
       {
