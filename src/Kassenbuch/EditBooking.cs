@@ -167,7 +167,7 @@ namespace Kassenbuch
         /// <summary>
         /// Runs each time the form gets focus, including on return from the address form. firstOpen
         /// skips the first activation, so loading does not append the name to the booking text.
-        /// Each later activation with a person set appends the name again.
+        /// Later activations append the name only if it is not in the text yet.
         /// </summary>
         private void EditBooking_Activated(object sender, EventArgs e)
         {
@@ -175,7 +175,7 @@ namespace Kassenbuch
             {
                 if (tabBuchen.SelectedTab == tabBuchenEinzel)
                 {
-                    if (!firstOpen)
+                    if (!firstOpen && !tbxText.Text.Contains(person.First_name + " " + person.Family_name))
                     {
                         tbxText.Text = tbxText.Text + person.First_name + " " + person.Family_name;
                     }
@@ -188,7 +188,7 @@ namespace Kassenbuch
                 }
                 if (tabBuchen.SelectedTab == tabBuchenSplitt)
                 {                    
-                    if (!firstOpen)
+                    if (!firstOpen && !tbxTextSplitt.Text.Contains(person.First_name + " " + person.Family_name))
                     {
                         tbxTextSplitt.Text = tbxTextSplitt.Text + person.First_name + " " + person.Family_name;
                     }
@@ -727,7 +727,7 @@ namespace Kassenbuch
            
             // Cash accounts (number starting with 101) also get the stock check. A negative result
             // returns at once, so only the cash warning is shown, not the error list.
-            if (save_booking.Account1.Substring(0, 3) == "101")
+            if (save_booking.Account1 != "" && save_booking.Account1.Substring(0, 3) == "101")
             { 
                 if (CheckCashBoxNegative())
                 {                    
@@ -1672,6 +1672,7 @@ namespace Kassenbuch
             }
             catch(Exception)
             {
+                save_booking.error = true;
                 MessageBox.Show("Bitte auf das Eingabeformat achten!", "Eingabefehler",
                     MessageBoxButtons.OK, MessageBoxIcon.Error);
 
