@@ -630,13 +630,8 @@ namespace Classes
 
                 string db_command;
                 db_command =
-                    @"INSERT INTO Buchungen SET " +
-                    " Betrag = @betr " +
-                    " WHERE Konto1 = @acc1" +
-                    " AND Datum = @date" +
-                    " AND Jahr = @year " +
-                    " AND MaID = @maid " +
-                    " AND (BText like '%Abschreibung%' OR BText like 'Abschreibung%')";
+                    @"INSERT INTO Buchungen (Betrag, Konto1, Datum, Jahr, MaID, BText) " +
+                    " VALUES (@betr, @acc1, @date, @year, @maid, @text)";
 
                 db.cmd = new OleDbCommand(db_command, db.conn);
                 db.cmd.Parameters.Add(new OleDbParameter("@betr", (object)figure));
@@ -644,6 +639,7 @@ namespace Classes
                 db.cmd.Parameters.Add(new OleDbParameter("@date", (object)this.booking_date.ToString().Substring(0, 10)));
                 db.cmd.Parameters.Add(new OleDbParameter("@year", (object)client.Booking_year));
                 db.cmd.Parameters.Add(new OleDbParameter("@maid", (object)client.Client_number));
+                db.cmd.Parameters.Add(new OleDbParameter("@text", (object)booking_text));
 
                 db.ExecQ();
             }
