@@ -226,12 +226,12 @@ Public Class Kassenbuch
         ' Nothing for a Date is its default value, so unset dates fail here.
         If von = Nothing Or bis = Nothing Then valide = False
         If von > bis Then valide = False
-        If Not IsNumeric(Bestand) Then
+        If IsNumeric(Bestand) Then
             If Bestand < 0 Then
                 valide = False
             End If
         End If
-        If Not IsNumeric(StNr) Then
+        If IsNumeric(StNr) Then
             If StNr < 1 Then
                 valide = False
             End If

@@ -52,7 +52,7 @@ Public Class frmKBSpeichern
 
         Select Case False
             Case Kassenbuch.checkConstraints(kbName, von, bis, bestand, stNr)
-                msg = "Bitte geben Sie einen Namen, ein Anfangs- und ein Enddatum ein." & vbCrLf & "Das Anfangsdatum darf nicht nach dem Enddatum liegen."
+                msg = "Bitte geben Sie einen Namen, ein Anfangs- und ein Enddatum ein." & vbCrLf & "Das Anfangsdatum darf nicht nach dem Enddatum liegen." & vbCrLf & "Der Anfangsbestand darf nicht negativ, die erste Belegnummer nicht kleiner als 1 sein."
             Case If(_Row Is Nothing, kbList.isUniqueKBName(kbName), kbList.isUniqueKBName(kbName, _Row))
                 msg = String.Format("Ein Kassenbuch mit dem Namen '{0}' existiert bereits.", kbName)
         End Select
