@@ -267,6 +267,14 @@ public class FormsTests
         // "Hinzufügen" without an amount adds nothing; a part added and then closed unsaved ("No")
         // is removed again, and the parts saved before stay.
         EditBooking edit = main.edit_booking;
+        // An address taken over goes into the text once, however often the form is activated again
+        long aid = NewPerson(client, "Beispielstadt");
+        using (new Dialogs(Dialogs.Click("OK")))
+            Dialogs.Call(edit, "OpenAdressManagement");
+        Get<Button>(OpenAddress(main, aid), "btnTakeOver").PerformClick();
+        main.OpenForm(main.booking);
+        main.OpenForm(edit);
+        Assert.Equal("Erika Musterfrau", Get<TextBox>(edit, "tbxTextSplitt").Text);
         ComboBox account = Get<ComboBox>(edit, "cbxEASplitt");
         account.SelectedIndex = account.FindStringExact("2000");
         using (var d = new Dialogs(Dialogs.Click("OK")))
@@ -279,6 +287,13 @@ public class FormsTests
         using (new Dialogs(Dialogs.Click("OK")))   // the total is exceeded
             Dialogs.Call(edit, "btnHinzufügen_Click", null, EventArgs.Empty);
         Assert.Equal(3, parts.Rows.Count);
+        // Posting with the blank cash account lists what is missing
+        Get<ComboBox>(edit, "cbxBestandSplitt").SelectedIndex = 0;
+        using (var d = new Dialogs(Dialogs.Click("OK")))
+        {
+            Get<Button>(edit, "btnBuchen").PerformClick();
+            Assert.Contains("Es wurde kein Bestandskonto ausgewählt.", d.Seen.Single());
+        }
         using (new Dialogs(Dialogs.Click("No")))
             Dialogs.Call(edit, "btnAbbrechen_Click", null, EventArgs.Empty);
         Assert.Equal(new object[] { 70.0, 30.0 }, Query(client, "SELECT Betrag FROM Buchungen WHERE MaID = @maid ORDER BY BID").Rows.Cast<DataRow>().Select(r => r[0]));

@@ -175,14 +175,17 @@ public class MainTests
     public void EditClientListsWhatIsMissingThenSavesTheCorrectedChange()
     {
         Client client = db.NewClient(2024);
+        new DBConnect().ExecQ("UPDATE Mandant SET Gliederungsnummer = '" + client.test_client + "', Gliederungsname = 'Testmandant Alt' WHERE MandantID = " + client.client_id);
         Main main = Start(client);
-        // An incomplete save lists its reason; the corrected one goes through in the same dialog.
+        // An incomplete save lists its reason; the corrected one goes through in the same dialog,
+        // and the test branch keeps the name typed, behind its prefix.
         using (var d = new Dialogs(Dialogs.On<EditClient>(f =>
         {
             Text(f, "tbxOrt", "Neustadt");
             Text(f, "tbxPLZ", "1234");
             Click(f, "btnAnlegen");
             Text(f, "tbxPLZ", "12347");
+            Text(f, "tbxGlname", "Kasse Süd");
             Click(f, "btnAnlegen");
             if (f.Visible) f.Close();
         }), Dialogs.Click("OK")))
@@ -193,6 +196,7 @@ public class MainTests
         Assert.Equal("12347", main.client.Post_code);
         Assert.Equal("Neustadt", main.client.Location);
         Assert.Equal("Neustadt", main.navigation.client.Location);
+        Assert.Equal("Testmandant Kasse Süd", main.client.Client_name);
         main.Close();
     }
 
@@ -239,6 +243,10 @@ public class MainTests
             Assert.True(connect.CreateBackup(folder));
         string backup = Directory.GetFiles(folder, "*BackEnd.backup").Single();
         Client later = db.NewClient(2025);
+        // A backup that cannot be read leaves the database as it is
+        using (new Dialogs(Dialogs.Click("OK")))
+            Assert.False(connect.ResetBackup(Path.Combine(folder, "fehlt.backup")));
+        Assert.Single(new Client().GetAllClients().Tables["Mandant"].Select("MandantID = " + later.client_id));
         using (new Dialogs(Dialogs.Click("OK")))
             Assert.True(connect.ResetBackup(backup));
         DataTable clients = new Client().GetAllClients().Tables["Mandant"];
@@ -265,6 +273,14 @@ public class MainTests
             string export = Directory.GetFiles(desktop, "*.export").Single();
             int maxMaID = new Client().GetAllClients().Tables["Mandant"].Rows.Cast<DataRow>().Max(r => Convert.ToInt32(r["MandantID"]));
             client.DeleteClient();
+            // A file that is no export database is refused with its reason
+            string other = Path.Combine(desktop, "Notiz.export");
+            File.WriteAllText(other, "Notiz");
+            using (var d = new Dialogs(Dialogs.File(other), Dialogs.Click("OK")))
+            {
+                new DBConnect().ImportClient();
+                Assert.Equal(2, d.Seen.Count);
+            }
             using (new Dialogs(Dialogs.File(export)))
                 new DBConnect().ImportClient();
             DataRow imported = new Client().GetAllClients().Tables["Mandant"].Select("Gliederungsname = '" + client.Client_name + "'").Single();

@@ -17,12 +17,17 @@ Public Class DatenTests
         aufUI(Sub()
                   neueDatenbank()
                   Dim liste = ListOfKassenbuch.loadFromDB
-                  Dim ok, doppelt As Boolean
+                  Dim ok, doppelt, negativ, ohneNummer As Boolean
                   liste.Add("Kasse 2024", #1/1/2024#, #12/31/2024#, 150.5, 1, "{Jahr}-{Nr}", 3, ok)
                   liste.Add("Kasse 2024", #1/1/2025#, #12/31/2025#, 0, 1, "{Nr}", 3, doppelt)
+                  ' Ein negativer Anfangsbestand und eine Startnummer unter 1 werden ebenso abgelehnt.
+                  liste.Add("Kasse 2025", #1/1/2025#, #12/31/2025#, -10, 1, "{Nr}", 3, negativ)
+                  liste.Add("Kasse 2026", #1/1/2026#, #12/31/2026#, 0, 0, "{Nr}", 3, ohneNummer)
 
                   Assert.True(ok)
                   Assert.False(doppelt)
+                  Assert.False(negativ)
+                  Assert.False(ohneNummer)
                   Dim kb = ListOfKassenbuch.loadFromDB().Single
                   Assert.Equal({"Kasse 2024", "150,5", "1", "{Jahr}-{Nr}", "3", "31.12.2024"}, {kb.Name, kb.Anfangsbestand.ToString, kb.Startnummer.ToString, kb.Belegformat, kb.LängeBelegnummer.ToString, kb.Enddatum.ToShortDateString})
               End Sub)
