@@ -95,13 +95,15 @@ namespace Kassenbuch {
 
             if (person.Person_id != null) {
                 if (this.tabStandard.SelectedTab == this.tabStandardEinzel) {
-                    if (!this.tbxText.Text.Contains(person.First_name + " " + person.Family_name))
+                    if (!this.tbxText.Text.Contains(person.First_name + " " + person.Family_name)) {
                         this.tbxText.Text += person.First_name + " " + person.Family_name;
+                    }
                     this.btnAdressen.Text = "Adresse ändern";
                 }
                 if (this.tabStandard.SelectedTab == this.tabStandardSplitt) {
-                    if (!this.tbxTextSplitt.Text.Contains(person.First_name + " " + person.Family_name))
+                    if (!this.tbxTextSplitt.Text.Contains(person.First_name + " " + person.Family_name)) {
                         this.tbxTextSplitt.Text += person.First_name + " " + person.Family_name;
+                    }
                     this.btnAdressenSplitt.Text = "Adresse ändern";
                 }
             }
