@@ -175,7 +175,9 @@ public class MainTests
     public void EditClientListsWhatIsMissingThenSavesTheCorrectedChange()
     {
         Client client = db.NewClient(2024);
-        new DBConnect().ExecQ("UPDATE Mandant SET Gliederungsnummer = '" + client.test_client + "', Gliederungsname = 'Testmandant Alt' WHERE MandantID = " + client.client_id);
+        client.Client_ident = client.test_client;
+        client.Client_name = "Testmandant Alt";
+        client.UpdateClient();
         Main main = Start(client);
         // An incomplete save lists its reason; the corrected one goes through in the same dialog,
         // and the test branch keeps the name typed, behind its prefix.
